@@ -1,0 +1,51 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents SaveNamedStateToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RecallNamedStateToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ManageNamedStatesToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents SetReferenceToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents lgAnalog As LinGauge
+    Friend WithEvents mdsDisplayPwr As MDS
+    Friend WithEvents mdsDisplayFreq As MDS
+    Friend WithEvents mdsOptionalInd As MDS
+    Friend WithEvents mdsMeasTick As MDS
+    Friend WithEvents mdsPass As MDS
+    Friend WithEvents mdsFail As MDS
+    Friend WithEvents mdsDC As MDS
+    Friend WithEvents mdsAvg As MDS
+    Friend WithEvents mdsCrF As MDS
+    Friend WithEvents mdsPk As MDS
+    Friend WithEvents ToolStripSeparator49 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiColorGreen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiColorYellow As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiColorBlue As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiColorRed As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiColorGray As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiColorWhite As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnOffset As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents drpMnuMeasOffsets As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents drpMnuOffsetSetup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnResp As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents drpMnuResponseEnabled As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents drpMnuResponseSetup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnDutyCycle As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents drpMnuDCEnabled As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SetupToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnLimits As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents drpMnuLimitsEnabled As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SetupToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents btnFilter As System.Windows.Forms.ToolStripButton
+    Friend WithEvents mnuCopy As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator50 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuBurstMeasurement As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents slFreq As LBSlider
+    Friend WithEvents NewToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NewPowerMeterToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents PulseLoggerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CWLoggerToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

@@ -1,0 +1,57 @@
+Partial Class frmMeasurementLogger
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents cmdPause As System.Windows.Forms.Button
+    Friend WithEvents lvMeas As System.Windows.Forms.ListView
+    Friend WithEvents colIdx As System.Windows.Forms.ColumnHeader
+    Friend WithEvents colReferenceSensor As System.Windows.Forms.ColumnHeader
+    Friend WithEvents colReferenceValue As System.Windows.Forms.ColumnHeader
+    Friend WithEvents colMeasSensor As System.Windows.Forms.ColumnHeader
+    Friend WithEvents colMeasValue As System.Windows.Forms.ColumnHeader
+    Friend WithEvents colDate As System.Windows.Forms.ColumnHeader
+    Friend WithEvents colTime As System.Windows.Forms.ColumnHeader
+    Friend WithEvents tmrBuff As System.Windows.Forms.Timer
+    Friend WithEvents cmdMeas As System.Windows.Forms.Button
+    Friend WithEvents cmdSetFreq As System.Windows.Forms.Button
+    Friend WithEvents udFreqGHz As System.Windows.Forms.NumericUpDown
+    Friend WithEvents ToolTip1 As ToolTip
+    Friend WithEvents Label1 As Label
+    Friend WithEvents colFreq As ColumnHeader
+    Friend WithEvents SaveFileDialogMeas As SaveFileDialog
+    Friend WithEvents tabScalarMeasurements As TabControl
+    Friend WithEvents tabMeasurements As TabPage
+    Friend WithEvents tabCalibration As TabPage
+    Friend WithEvents GroupBox2 As GroupBox
+    Friend WithEvents cmdCalSelected As Button
+    Friend WithEvents cmdCalAll As Button
+    Friend WithEvents GroupBox1 As GroupBox
+    Friend WithEvents cmdLoadCorrectionDataFromFile As Button
+    Friend WithEvents cmdSaveCorrectionDataToFile As Button
+    Friend WithEvents cmdCalibrationListInsert As Button
+    Friend WithEvents lvCal As ListView
+    Friend WithEvents colFrequency As ColumnHeader
+    Friend WithEvents colCorr As ColumnHeader
+    Friend WithEvents SaveFileDialogCal As SaveFileDialog
+    Friend WithEvents OpenFileDialogCal As OpenFileDialog
+    Friend WithEvents ToolTip2 As ToolTip
+    Friend WithEvents colDummy As ColumnHeader
+    Friend WithEvents cmdDelete As Button
+    Friend WithEvents tmrCalibrationMeasurements As Timer
+    Friend WithEvents chkEnableCalCorr As CheckBox
+    Friend WithEvents StatusStrip1 As StatusStrip
+    Friend WithEvents tsslMeasureSensor As ToolStripStatusLabel
+    Friend WithEvents tsslReferenceSensor As ToolStripStatusLabel
+    Friend WithEvents cmdAutoMeas As Button
+    Friend WithEvents lblPauseResumeSupport As Label
+    Friend WithEvents tmrAutoMeasurements As Timer
+    Friend WithEvents ToolStrip1 As ToolStrip
+    Friend WithEvents ToolStripDropDownButton1 As ToolStripDropDownButton
+    Friend WithEvents mnuIdx As ToolStripMenuItem
+    Friend WithEvents mnuFreqGHz As ToolStripMenuItem
+    Friend WithEvents mnuMeasSensor As ToolStripMenuItem
+    Friend WithEvents mnuMeasValue As ToolStripMenuItem
+    Friend WithEvents mnuRefSensor As ToolStripMenuItem
+    Friend WithEvents mnuRefValue As ToolStripMenuItem
+    Friend WithEvents mnuDate As ToolStripMenuItem
+    Friend WithEvents mnuTime As ToolStripMenuItem
+End Class

@@ -1,0 +1,63 @@
+Partial Class RgrTest_Tabbed
+    Inherits System.Windows.Forms.Form
+
+    Private WithEvents grpCurrentDevice As System.Windows.Forms.GroupBox
+    Private WithEvents btnClear As System.Windows.Forms.Button
+    Private WithEvents lblModelNum As System.Windows.Forms.Label
+    Private WithEvents lstOptions As System.Windows.Forms.ListBox
+    Private WithEvents lblCurrMN As System.Windows.Forms.Label
+    Private WithEvents lblAddr As System.Windows.Forms.Label
+    Private WithEvents udAddress As System.Windows.Forms.NumericUpDown
+    Private WithEvents lblIdx As System.Windows.Forms.Label
+    Private WithEvents udIndex As System.Windows.Forms.NumericUpDown
+    Private WithEvents lblSerNo As System.Windows.Forms.Label
+    Private WithEvents txtSerNo As System.Windows.Forms.TextBox
+    Private WithEvents chkAutoFill As System.Windows.Forms.CheckBox
+    Private WithEvents lblSensorList As System.Windows.Forms.Label
+    Private WithEvents lstLB_SensorList As System.Windows.Forms.ListBox
+    Private WithEvents btnLB_SensorList As System.Windows.Forms.Button
+    Private WithEvents lblLB_SensorCount As System.Windows.Forms.Label
+    Private WithEvents btnLB_SensorCount As System.Windows.Forms.Button
+    Private WithEvents btnCloseAll As System.Windows.Forms.Button
+    Private WithEvents tabMain As System.Windows.Forms.TabControl
+    Private WithEvents tabIndexAddress As System.Windows.Forms.TabPage
+    Private WithEvents lblLB_DriverVersion As System.Windows.Forms.Label
+    Private WithEvents btnLB_DriverVersion As System.Windows.Forms.Button
+    Private WithEvents lblLB_GetSerNo_Addr As System.Windows.Forms.Label
+    Private WithEvents btnLB_GetSerNo_Addr As System.Windows.Forms.Button
+    Private WithEvents lblLB_GetSerNo_Idx As System.Windows.Forms.Label
+    Private WithEvents btnLB_GetSerNo_Idx As System.Windows.Forms.Button
+    Private WithEvents lblIsSensorConnected_Addr_Rstl As System.Windows.Forms.Label
+    Private WithEvents lblIsSensorConnected_Addr_Parm As System.Windows.Forms.Label
+    Private WithEvents lblLB_IsSensorConnected_Addr As System.Windows.Forms.Label
+    Private WithEvents udLB_IsSensorConnected_Addr As System.Windows.Forms.NumericUpDown
+    Private WithEvents btnLB_IsSensorConnected_Addr As System.Windows.Forms.Button
+    Private WithEvents lblIsSensorConnected_SN_Rslt As System.Windows.Forms.Label
+    Private WithEvents lblIsSensorConnected_SN_Parm As System.Windows.Forms.Label
+    Private WithEvents txtLB_IsSensorConnected_SN As System.Windows.Forms.TextBox
+    Private WithEvents lblLB_IsSensorConnected_SN As System.Windows.Forms.Label
+    Private WithEvents btnLB_IsSensorConnected_SN As System.Windows.Forms.Button
+    Private WithEvents lblLB_GetModelNumber_Addr As System.Windows.Forms.Label
+    Private WithEvents btnLB_GetModelNumber_Addr As System.Windows.Forms.Button
+    Private WithEvents lblLB_GetModelNumber_Idx As System.Windows.Forms.Label
+    Private WithEvents btnLB_GetModelNumber_Idx As System.Windows.Forms.Button
+    Private WithEvents lblLB_GetModelNumber_SN As System.Windows.Forms.Label
+    Private WithEvents btnLB_GetModelNumber_SN As System.Windows.Forms.Button
+    Private WithEvents lblLB_SetCalDueDate As System.Windows.Forms.Label
+    Private WithEvents lblLB_GetCalDueDate As System.Windows.Forms.Label
+    Private WithEvents btnLB_GetCalDueDate As System.Windows.Forms.Button
+    Private WithEvents dtLB_SetCalDueDate As System.Windows.Forms.DateTimePicker
+    Private WithEvents btnLB_SetCalDueDate As System.Windows.Forms.Button
+    Private WithEvents lblLB_BlinkLED_SN As System.Windows.Forms.Label
+    Private WithEvents lblLB_BlinkLED_Addr As System.Windows.Forms.Label
+    Private WithEvents lblLB_BlinkLED_Idx As System.Windows.Forms.Label
+    Private WithEvents lblLB_ChangeAddress As System.Windows.Forms.Label
+    Private WithEvents lblLB_SetAddress_SN As System.Windows.Forms.Label
+    Private WithEvents udLB_SetAddress_SN_Addr As System.Windows.Forms.NumericUpDown
+    Private WithEvents btnLB_SetAddress_SN As System.Windows.Forms.Button
+    Private WithEvents lblLB_SetAddress_Idx As System.Windows.Forms.Label
+    Private WithEvents lblVersion As System.Windows.Forms.Label
+    Private WithEvents btnLB_GetFirmwareVersion As System.Windows.Forms.Button
+    Private WithEvents lblLB_GetIndex_SN As System.Windows.Forms.Label
+
+End Class
