@@ -184,6 +184,24 @@ Partial Public Class CDFDisplay
         Return
     End Sub
 
+    Private Sub CDFDisplay_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+        ' Axis labels in the margins FixSizing leaves: one percent label per decade left of the
+        ' grid, the dB value of each 10 dB line below it, and the reference power under those.
+        Dim g As Graphics = e.Graphics
+        Dim fBrush As New SolidBrush(m_FontColor)
+        Dim lineHeight As Single = g.MeasureString("100.0000%", Font).Height
+        Dim pcFormat As New StringFormat With {.Alignment = StringAlignment.Far, .LineAlignment = StringAlignment.Center}
+        Dim dbFormat As New StringFormat With {.Alignment = StringAlignment.Center}
+        For Each pc As PER_CENT_VALUES In [Enum].GetValues(GetType(PER_CENT_VALUES))
+            g.DrawString(Format(m_GridScale.Top / 10 ^ pc, "0.0000") & "%", Font, fBrush, Me.CDFGrid.Left, Me.CDFGrid.Top + Me.CDFGrid.Height * pc / PER_CENT_VALUES.V_000_000_PER_CENT, pcFormat)
+        Next
+        For dB As Single = m_GridScale.Left To m_GridScale.Right Step 10
+            g.DrawString(dB & " dB", Font, fBrush, Me.CDFGrid.Left + (dB - m_GridScale.Left) * Me.CDFGrid.Width / m_GridScale.Width, Me.CDFGrid.Bottom + lineHeight / 2, dbFormat)
+        Next
+        g.DrawString("Ref " & Format(m_RefInDBM, "0.00") & " dBm", Font, fBrush, Me.CDFGrid.Left + Me.CDFGrid.Width / 2, Me.CDFGrid.Bottom + lineHeight * 1.5, dbFormat)
+        fBrush.Dispose() : pcFormat.Dispose() : dbFormat.Dispose()
+    End Sub
+
     Private Sub CDFGrid_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles CDFGrid.Paint
         Dim g As Graphics = e.Graphics
         ' Number of log decades from top to bottom. With the defaults this is log10(100) -
