@@ -455,6 +455,7 @@ Public Class GPCartGrid
                 ' points into that same object. The marker notation color is reapplied in both
                 ' cases.
                 m_trace = New Trace(NewTrace)
+                m_trace.TraceColor = m_traceColor
                 m_trace.MkrNotationColor = m_notationColor
             Else
                 m_trace.CopyNewTraceData(NewTrace)

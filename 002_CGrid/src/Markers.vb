@@ -534,7 +534,7 @@ Public Class Markers
                 If (m_mkrs(mkrIdx).MrkActv And m_mkrNotationOn) Then
                     fnt = New Font(GridFontName, defaultFontSize, FontStyle.Underline)
                 Else
-                    fnt = New Font(GridFontName, defaultFontSize - 2.0, FontStyle.Regular)
+                    fnt = New Font(GridFontName, defaultFontSize - 2.0F, FontStyle.Regular)
                 End If
             Case MkrSizes.VERY_SMALL
                 pt(1).X = 6 : pt(1).Y = 6
@@ -542,9 +542,9 @@ Public Class Markers
                 mkrSizeX = Math.Abs(pt(1).X - pt(0).X)
                 mkrSizeY = Math.Abs(pt(1).Y - pt(0).Y)
                 If (m_mkrs(mkrIdx).MrkActv And m_mkrNotationOn) Then
-                    fnt = New Font(GridFontName, defaultFontSize - 2.0, FontStyle.Underline)
+                    fnt = New Font(GridFontName, defaultFontSize - 2.0F, FontStyle.Underline)
                 Else
-                    fnt = New Font(GridFontName, defaultFontSize - 4.0, FontStyle.Regular)
+                    fnt = New Font(GridFontName, defaultFontSize - 4.0F, FontStyle.Regular)
                 End If
 
             Case MkrSizes.SMALL
@@ -555,7 +555,7 @@ Public Class Markers
                 If (m_mkrs(mkrIdx).MrkActv And m_mkrNotationOn) Then
                     fnt = New Font(GridFontName, defaultFontSize, FontStyle.Underline)
                 Else
-                    fnt = New Font(GridFontName, defaultFontSize - 2.0, FontStyle.Regular)
+                    fnt = New Font(GridFontName, defaultFontSize - 2.0F, FontStyle.Regular)
                 End If
             Case MkrSizes.MEDIUM
                 pt(1).X = 12 : pt(1).Y = 12
@@ -565,7 +565,7 @@ Public Class Markers
                 If (m_mkrs(mkrIdx).MrkActv And m_mkrNotationOn) Then
                     fnt = New Font(GridFontName, defaultFontSize, FontStyle.Underline)
                 Else
-                    fnt = New Font(GridFontName, defaultFontSize - 2.0, FontStyle.Regular)
+                    fnt = New Font(GridFontName, defaultFontSize - 2.0F, FontStyle.Regular)
                 End If
             Case MkrSizes.LARGE
                 pt(1).X = 15 : pt(1).Y = 15
@@ -573,9 +573,9 @@ Public Class Markers
                 mkrSizeX = Math.Abs(pt(1).X - pt(0).X)
                 mkrSizeY = Math.Abs(pt(1).Y - pt(0).Y)
                 If (m_mkrs(mkrIdx).MrkActv And m_mkrNotationOn) Then
-                    fnt = New Font(GridFontName, defaultFontSize + 4.0, FontStyle.Underline)
+                    fnt = New Font(GridFontName, defaultFontSize + 4.0F, FontStyle.Underline)
                 Else
-                    fnt = New Font(GridFontName, defaultFontSize + 2.0, FontStyle.Regular)
+                    fnt = New Font(GridFontName, defaultFontSize + 2.0F, FontStyle.Regular)
                 End If
             Case MkrSizes.VERY_LARGE
                 pt(1).X = 18 : pt(1).Y = 18
@@ -583,9 +583,9 @@ Public Class Markers
                 mkrSizeX = Math.Abs(pt(1).X - pt(0).X)
                 mkrSizeY = Math.Abs(pt(1).Y - pt(0).Y)
                 If (m_mkrs(mkrIdx).MrkActv And m_mkrNotationOn) Then
-                    fnt = New Font(GridFontName, defaultFontSize + 6.0, FontStyle.Underline)
+                    fnt = New Font(GridFontName, defaultFontSize + 6.0F, FontStyle.Underline)
                 Else
-                    fnt = New Font(GridFontName, defaultFontSize + 4.0, FontStyle.Regular)
+                    fnt = New Font(GridFontName, defaultFontSize + 4.0F, FontStyle.Regular)
                 End If
         End Select
         ' A width of 0 draws a one-pixel line whatever the world transform is.

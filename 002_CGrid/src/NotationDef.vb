@@ -39,7 +39,7 @@ Public Class NotationDef
     Private m_ClientRect As RectangleF
     Private m_NotationOn As Boolean = True
     Private m_FontName As String = Gbl.GridFontName
-    Private m_FontSize As Single = 8
+    Private m_FontSize As Single = Gbl.GridFontSize
     Private m_FontStyle As FontStyle = FontStyle.Regular
     Private m_FontColor As Color = Color.LightGray
 
@@ -172,6 +172,34 @@ Public Class NotationDef
         Next
         Return totalSize
     End Function
+    ''' <summary>
+    ''' Lays out the 25 cells in pixels before each paint. Column 0 and row 0 are the left and top
+    ''' borders, columns and rows 1 to 3 span the grid, column 4 and row 4 are the right and bottom
+    ''' borders. With dynamic borders on, each border grows to fit the visible text in it.
+    ''' </summary>
+    Public Sub SetUpNotation(ByVal g As Graphics, ByVal rect As RectangleF, ByVal border As BorderDefinition)
+        Dim need(3) As Single
+        ClientRect = rect
+        CalcTextSize(g, Nothing, m_ClientRect)
+        For i As Integer = 0 To NUM_ROWS - 1
+            If m_Notation(i, LEFT_COL).Visible Then need(SIDES.LEFT) = Max(need(SIDES.LEFT), m_Notation(i, LEFT_COL).MeasuredSize.Width + 1)
+            If m_Notation(TOP_ROW, i).Visible Then need(SIDES.TOP) = Max(need(SIDES.TOP), m_Notation(TOP_ROW, i).MeasuredSize.Height + 1)
+            If m_Notation(i, RIGHT_COL).Visible Then need(SIDES.RIGHT) = Max(need(SIDES.RIGHT), m_Notation(i, RIGHT_COL).MeasuredSize.Width + 1)
+            If m_Notation(BOT_ROW, i).Visible Then need(SIDES.BOTTOM) = Max(need(SIDES.BOTTOM), m_Notation(BOT_ROW, i).MeasuredSize.Height + 1)
+        Next
+        For side As Integer = SIDES.FIRST_SIDE To SIDES.LAST_SIDE
+            border.DynamicBorders(side) = Max(border.Borders(side), If(border.DynamicBordersEnabled, need(side) / If(side Mod 2 = 0, rect.Width, rect.Height), 0))
+        Next
+        Dim gl As Single = rect.Left + rect.Width * border.DynamicBorders(SIDES.LEFT), gr As Single = rect.Right - rect.Width * border.DynamicBorders(SIDES.RIGHT)
+        Dim gt As Single = rect.Top + rect.Height * border.DynamicBorders(SIDES.TOP), gb As Single = rect.Bottom - rect.Height * border.DynamicBorders(SIDES.BOTTOM)
+        Dim l() As Single = {rect.Left, gl, gl, gl, gr}, r() As Single = {gl, gr, gr, gr, rect.Right}
+        Dim t() As Single = {rect.Top, gt, gt, gt, gb}, b() As Single = {gt, gb, gb, gb, rect.Bottom}
+        For irow As Integer = 0 To NUM_ROWS - 1
+            For ic As Integer = 0 To NUM_COLS - 1
+                m_Notation(irow, ic).RegionRect = RectangleF.FromLTRB(l(ic), t(irow), r(ic), b(irow))
+            Next
+        Next
+    End Sub
     Public Function ActiveRegionCnt() As Integer
         Dim total As Integer = 0
         For irow As Integer = 0 To NUM_ROWS - 1
@@ -428,6 +456,12 @@ Public Class NotationCell
             Return m_TextSize
         End Try
     End Function
+    Friend ReadOnly Property MeasuredSize() As SizeF
+        'the size TextSize last measured
+        Get
+            Return m_TextSize
+        End Get
+    End Property
     Public Property MaxSize() As SizeF
         'the maximum allowed notation area 
         Get

@@ -77,6 +77,15 @@ Public Class Trace
       End Set
    End Property
 
+   Public Property MkrStyle(ByVal idx As Integer) As GPCartGrid.MkrStyles
+      Get
+         Return m_mkrs.MkrStyle(idx)
+      End Get
+      Set(ByVal Value As GPCartGrid.MkrStyles)
+         m_mkrs.MkrStyle(idx) = Value
+      End Set
+   End Property
+
    Public Property MkrColor(ByVal idx As Integer) As Color
       Get
          Return m_mkrs.MkrColor(idx)
@@ -617,6 +626,15 @@ Public Class Trace
       End Set
    End Property
 
+
+   Public Property GateActiveSide(ByVal idx As Integer) As GPCartGrid.GateSide
+      Get
+         Return m_gates.ActiveSide(idx)
+      End Get
+      Set(ByVal Value As GPCartGrid.GateSide)
+         m_gates.ActiveSide(idx) = Value
+      End Set
+   End Property
 
    Public Property GatePosition(ByVal idx As Integer) As Single()
       Get
