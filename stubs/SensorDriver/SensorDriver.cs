@@ -18,7 +18,7 @@
 //   power   pulse-top power, or the CW power, dBm (-10)
 //   period, width   pulse period and width, us (0, 0); a width of 0 or >= the period is CW
 //   floor   power between the pulses, dBm (-70)
-//   noise   reading noise, dB standard deviation for one reading (0.02); averaging divides it by sqrt(count)
+//   noise   reading noise, dB standard deviation for one reading (0.01); averaging divides it by sqrt(count)
 //   ttl     1 = a TTL trigger reaches the trigger input, 0 = none: external-trigger measurements time out (1)
 //   filter, trigger, recorder, calwty, bestmatch   installed options, 1 or 0 (1, 1, 1, 1, 0)
 //   wty, calopt, caldue   warranty and cal option expiry, cal due date, yy/mm/dd (30/12/31, 30/12/31, 27/01/01)
@@ -143,7 +143,7 @@ public abstract class LB_API2_Declarations
             Model = (MODEL_NUMBER)Enum.Parse(typeof(MODEL_NUMBER), s("model", "LB479A"), true);
             Fw = s("fw", "SIM-1.00"); Conn = (CONN_TYPES)Enum.Parse(typeof(CONN_TYPES), s("conn", "N_TYPE"), true);
             Power = num("power", -10); Period = num("period", 0); Width = num("width", 0); Floor = num("floor", -70);
-            Noise = num("noise", 0.02); Ttl = s("ttl", "1") == "1";
+            Noise = num("noise", 0.01); Ttl = s("ttl", "1") == "1";
             Opt = new[] { "filter", "trigger", "recorder", "calwty", "bestmatch" }.Select((n, i) => s(n, i < 4 ? "1" : "0") == "1" ? ST_ON : ST_OFF).ToArray();
             Wty = day("wty", "30/12/31"); CalOpt = day("calopt", "30/12/31"); CalDue = day("caldue", "27/01/01");
         }
@@ -182,7 +182,8 @@ public abstract class LB_API2_Declarations
         string file = Env("SENSOR_SIM_FILE"), addrs = StateFile("addresses.txt"), k = file + "|" + addrs;
         if (k != key) { key = k; known.Clear(); devs = null; }
         DateTime ft = file == null ? DateTime.MinValue : Stamp(file), at = Stamp(addrs);
-        if (devs != null && ft == fileTime && at == addrTime) return;
+        // A file changed within the last second is read again on every call: two changes may share a time stamp.
+        if (devs != null && ft == fileTime && at == addrTime && (DateTime.UtcNow - (ft > at ? ft : at)).TotalSeconds > 1) return;
         try
         {
             var lines = file == null ? Defaults : File.Exists(file) ? File.ReadAllLines(file) : new string[0];
