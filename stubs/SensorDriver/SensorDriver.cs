@@ -805,7 +805,7 @@ public abstract class LB_API2_Declarations
         {
             var d = Mk(addr, mkr); if (d == null || d.MMode[mkr] != MARKER_MODE.DELTA_MKR || !Valid(d, RefOf(mkr))) return -1;
             double i = d.MIdx[RefOf(mkr)] + Math.Round(s * 1e6 / d.Dt);
-            if (!In(d, (int)Math.Max(-1, Math.Min(i, int.MaxValue)))) return -1;
+            if (!(i >= 0 && i < d.Ana.Length)) return -1;
             d.MIdx[mkr] = (int)i; return 1;
         }
     }
@@ -824,8 +824,8 @@ public abstract class LB_API2_Declarations
     {
         lock (G)
         {
-            var t = A(addr)?.Trace; if (t == null) return 0;
-            var on = t.Where(x => x > C(addr).MeasThr).ToArray();
+            var d = A(addr); var t = d?.Trace; if (t == null) return 0;
+            var on = t.Where(x => x > d.C.MeasThr).ToArray();
             double avg = Db(t.Average(Mw)), pk = t.Max();
             if (what == 1 && on.Length == 0) return 0;
             v = what == 0 ? avg : what == 1 ? Db(on.Average(Mw)) : what == 2 ? pk - avg : what == 3 ? pk : (double)on.Length / t.Length;
