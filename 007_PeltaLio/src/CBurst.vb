@@ -1,6 +1,6 @@
 Imports System.Threading
 
-Public Class CBurst
+Public Class CPulse
 
 
 #Region "Members"
@@ -24,6 +24,7 @@ Public Class CBurst
     ''' </summary>
     Friend measRsltPls As PULSE_MEAS    'The most recent measurements         
     Friend gblSysMeasMtx As Mutex    'gblSysMeasMtx holds the current controller measurement 
+    Friend myMain As frmMain
 #End Region
 
 #Region "Constructor"  'Public Sub New([parameters])

@@ -51,6 +51,8 @@ Public Interface ISource
 End Interface
 
 Public Interface IMeasSource
+    ReadOnly Property SN As String
+    ReadOnly Property Addr As Integer
 
 
     ''' <summary>
@@ -88,6 +90,8 @@ Public Interface IMeasSink
 End Interface
 
 Public Interface ICWMeasurementSource
+    ReadOnly Property SN As String
+    ReadOnly Property Addr As Integer
 
     Event NewCWData(ByVal source As ICWMeasurementSource, ByVal freq As Double, ByVal value As Double)
     Delegate Sub DisconnectEventHandler(ByVal source As ICWMeasurementSource)
@@ -103,6 +107,8 @@ Public Interface ICWMeasurementSink
 End Interface
 
 Public Interface IPulseMeasurementSource
+    ReadOnly Property SN As String
+    ReadOnly Property Addr As Integer
     Event NewPulseData(ByVal source As IPulseMeasurementSource, ByVal freq As Double, _
                          ByVal pulse As Double, ByVal peak As Double, ByVal avg As Double, ByVal dc As Double, ByVal crF As Double)
     Event Disconnect(ByVal identity As IPulseMeasurementSource)
@@ -117,6 +123,8 @@ Public Interface IPulseMeasurementSink
 End Interface
 
 Public Interface IBurstMeasurementSource
+    ReadOnly Property SN As String
+    ReadOnly Property Addr As Integer
     Event NewBurstData(ByVal source As IBurstMeasurementSource, ByVal freq As Double, ByVal Offset_us As Double, ByVal Sweep_us As Double, ByVal Peak As Double, ByVal Avg As Double, ByVal Min As Double)
     Delegate Sub DisconnectEventHandler(ByVal source As IBurstMeasurementSource)
 End Interface

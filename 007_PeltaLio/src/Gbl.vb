@@ -8,4 +8,5 @@ Option Compare Binary
 Module Gbl
 	Public pmForms As frmMain()
 	Public shuttingdown As Boolean = False
+	Public validDeviceSelected As Boolean = False
 End Module

@@ -31,6 +31,10 @@ Module GblThreadDecls
         RECORDEROUT_MODE
         SHUTTING_DOWN
     End Enum
+    ''' <summary>
+    ''' The measurement mode of CW readings.
+    ''' </summary>
+    Public Const FUNC_CW As MEAS_MODE = MEAS_MODE.CW
     ' for timer control handler
     Public Enum TMR_INTERVALS
         SLOWEST

@@ -8,10 +8,6 @@ Partial Public Class frmMeasurementLogger
 
 #Region "Constants"
 
-    ''' <summary>
-    ''' Giga correction factor
-    ''' </summary>
-    Private Const DBL_GIGA As Double = 1000000000.0#
 
     ''' <summary>
     ''' Shown in txtCalData when no cal data file name is set.
@@ -618,7 +614,7 @@ Partial Public Class frmMeasurementLogger
 
 #End Region
 
-    Private Delegate Sub CorrectionDataEventHandler(ByVal snsr As IMeasSource, ByVal freq As Double, ByVal val As Double)
+    Public Delegate Sub CorrectionDataEventHandler(ByVal snsr As IMeasSource, ByVal freq As Double, ByVal val As Double)
 
 End Class
 

@@ -31,7 +31,7 @@ Public Class dlgBurst
         End Get
     End Property
 
-    Public ReadOnly Property SN As String
+    Public ReadOnly Property SN As String Implements IBurstMeasurementSource.SN
         Get
             Return CAC.myFrmMain.SN
         End Get

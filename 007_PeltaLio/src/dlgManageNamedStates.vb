@@ -1,5 +1,6 @@
 Public Class dlgManageNamedStates
     Private m_names() As String
+    Friend currDev As SensorDescription_NET
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         Me.DialogResult = System.Windows.Forms.DialogResult.OK

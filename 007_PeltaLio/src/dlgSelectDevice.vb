@@ -268,7 +268,7 @@ Public Class dlgSelectDevice
         Timer1.Enabled = Me.Visible
     End Sub
 
-    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Dim NumSensors As Integer = LB_SensorCnt()
         ' The list is reloaded only when the sensor count changes, and the timer is stopped after
         ' one check.

@@ -439,7 +439,7 @@ Partial Public Class frmMain
     ''' Switching to single always chooses internal single, by clicking its menu item so the usual
     ''' handler runs.
     ''' </summary>
-    Public Sub SetToSingleTrigger() Implements ISource.SetToSingleTrigger
+    Public Sub SetToSingleTrigger()
         If Not IsSingleTrigger() Then
             Me.tsmiTrgInternalSingle.PerformClick()
         End If

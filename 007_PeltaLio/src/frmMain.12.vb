@@ -224,7 +224,7 @@ Partial Public Class frmMain
 
     Private Sub ManageNamedStatesToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ManageNamedStatesToolStripMenuItem.Click
         Dim cac As New CChangeAttributeController
-        Dim dlg As New dlgManageNamedStates
+        Dim dlg As New dlgManageNamedStates With {.currDev = currDevNet}
         Dim nMaxNameBufSize As Integer = 1000
         Dim sNameBuf As String = StrDup(nMaxNameBufSize, vbNullChar)
         Dim lReturn As Integer

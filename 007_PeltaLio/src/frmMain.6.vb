@@ -28,7 +28,7 @@ Partial Public Class frmMain
     ''' Reports the Device's DeviceAddress
     ''' </summary>
     ''' <value>Device's DeviceAddress</value>
-    Public ReadOnly Property Addr() As Integer
+    Public ReadOnly Property Addr() As Integer Implements ICWMeasurementSource.Addr, IPulseMeasurementSource.Addr, IBurstMeasurementSource.Addr, IMeasSource.Addr
         Get
             Return currDevNet.DeviceAddress
         End Get
@@ -38,7 +38,7 @@ Partial Public Class frmMain
     ''' Reports the Device's SerialNumber
     ''' </summary>
     ''' <value>Device's SerialNumber</value>
-    Public ReadOnly Property SN() As String
+    Public ReadOnly Property SN() As String Implements ICWMeasurementSource.SN, IPulseMeasurementSource.SN, IBurstMeasurementSource.SN, IMeasSource.SN
         Get
             Return currDevNet.SerialNumber
         End Get

@@ -234,6 +234,7 @@ Partial Public Class frmMain
 
             'Dimension the Resources
             Call UpdateFrequencySlider()
+            CAL_DATA_LOADED.Loaded = True
         Catch ex As Exception
             'we are boned, we need to get outta dodge, and dang quick....
             MessageBox.Show("some kind of start up error occurred")

@@ -7,7 +7,6 @@ Partial Public Class frmMeasurementLogger
 
     'INITIAL CAL SCREEN Measurement Tabular Control
 
-    Private Const DBL_GIGA As Double = 1000000000.0
 
     Private Const POWER_FORMAT As String = "##0.0000" ' format for power
 

@@ -1,10 +1,6 @@
 Partial Public Class frmMeasurementLogger
   Inherits System.Windows.Forms.Form
   Implements IMeasSink
-    ''' <summary>
-    ''' Frequencies are held in Hz and shown in GHz; this constant converts between them.
-    ''' </summary>
-    Private Const DBL_GIGA As Double = 1000000000.0
     'declarations for the backend connection
     'state variables
 
