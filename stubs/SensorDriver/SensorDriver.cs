@@ -270,6 +270,12 @@ public abstract class LB_API2_Declarations
     {
         lock (G) { var d = A(addr); if (d == null || len < 1) return -1; fixed (byte* p = &buf0) Ascii(d.Fw, p, len); return 1; }
     }
+    public static unsafe int LB_DriverVersion(ref byte buf0, int len)   // the driver's own version, ASCII in len bytes
+    {
+        if (len < 1) return -1;
+        fixed (byte* p = &buf0) Ascii("SIM-DRV 1.00", p, len);
+        return 1;
+    }
     public static int LB_GetModelNumber_SN(string sn, ref MODEL_NUMBER mn) { lock (G) { var d = S(sn); if (d != null) mn = d.Model; return R(d); } }
     public static int LB_GetModelNumber_Idx(int idx, ref MODEL_NUMBER mn) { lock (G) { var d = I(idx); if (d != null) mn = d.Model; return R(d); } }
     public static int LB_GetModelNumber_Addr(int addr, ref MODEL_NUMBER mn) { lock (G) { var d = A(addr); if (d != null) mn = d.Model; return R(d); } }
