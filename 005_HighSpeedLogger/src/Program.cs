@@ -1,0 +1,20 @@
+using System;
+using System.Windows.Forms;
+
+namespace High_Speed_Logger
+{
+    static class Program
+    {
+        // ==========================================================================
+        /// <summary>
+        /// The main entry point for the application.
+        /// </summary>
+        [STAThread]
+        static void Main()
+        {
+            Application.EnableVisualStyles();
+            Application.SetCompatibleTextRenderingDefault(false);
+            Application.Run(new Logger());
+        }
+    }
+}
