@@ -9,7 +9,12 @@ Public Class RgrTst_SetGetResponse
         Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Close()
     End Sub
-    Friend Property Response() As LB2_Declarations.ResponsePoints()
+    Public ReadOnly Property numPts() As Integer
+        Get
+            Return lstResponse.Items.Count
+        End Get
+    End Property
+    Public Property Response() As LB2_Declarations.ResponsePoints()
         Get
             ' An empty list returns a zero-length array, not Nothing.
             Dim ResponsePoints(-1) As LB2_Declarations.ResponsePoints
