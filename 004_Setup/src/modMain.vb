@@ -371,6 +371,11 @@ Module modMain
         dlg.Alt1OSDescription = aryOS(OSIdx).AltInstDir1.InstDirDesc
         dlg.Alt2OSName = aryOS(OSIdx).AltInstDir2.InstDirName
         dlg.Alt2OSDescription = aryOS(OSIdx).AltInstDir2.InstDirDesc
+        ' Hides the second option when there is no second alternate, whose blank name would
+        ' start this launcher again.
+        dlg.NumberOfAlternateInstalls = 0 + _
+          IIf(aryOS(OSIdx).AltInstDir1.InstDirName = Nothing, 0, 1) + _
+          IIf(aryOS(OSIdx).AltInstDir2.InstDirName = Nothing, 0, 1)
 
         DlgResult = dlg.ShowDialog()
         bFirstForm = Not (bFirstForm)
