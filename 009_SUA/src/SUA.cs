@@ -128,13 +128,25 @@ namespace SUA
         }
 
         /// <summary>
+        /// The user's Startup folder. Mono has none (an empty path), so the XDG autostart folder
+        /// stands in for it there.
+        /// </summary>
+        private static string StartupFolder()
+        {
+            string startup = System.Environment.GetFolderPath(System.Environment.SpecialFolder.Startup);
+            if (startup != "")
+                return startup;
+            return Directory.CreateDirectory(Path.Combine(System.Environment.GetFolderPath(System.Environment.SpecialFolder.ApplicationData), "autostart")).FullName;
+        }
+
+        /// <summary>
         /// Checks if the Dallaren AutoStart shortcut is found in the Startup folder
         /// </summary>
         /// <returns>boolean value of true if found, otherwise false</returns>
         private static bool AutoStartIsSetup()
         {
             // create a File Info record to the link
-            FileInfo lnk = new FileInfo(System.Environment.GetFolderPath(System.Environment.SpecialFolder.Startup) + "\\" + DALLAREN_AUTOSTART_LINK);
+            FileInfo lnk = new FileInfo(Path.Combine(StartupFolder(), DALLAREN_AUTOSTART_LINK));
 
             // if it exists then return true
             return lnk.Exists;
@@ -319,17 +331,17 @@ namespace SUA
                 // create the shortcut that automatically launches the app
                 string executableFullPathName = Application.ExecutablePath;
                 string executableStartPath = Application.StartupPath;
-                string userStartupPath = System.Environment.GetFolderPath(System.Environment.SpecialFolder.Startup);
+                string userStartupPath = StartupFolder();
 
                 WshShell shell = new WshShell();
                 // Same Startup folder and file name that AutoStartIsSetup looks for.
-                IWshRuntimeLibrary.WshShortcut sc = (IWshRuntimeLibrary.WshShortcut) shell.CreateShortcut(userStartupPath + "\\" + DALLAREN_AUTOSTART_LINK);
+                IWshRuntimeLibrary.WshShortcut sc = (IWshRuntimeLibrary.WshShortcut) shell.CreateShortcut(Path.Combine(userStartupPath, DALLAREN_AUTOSTART_LINK));
 
                 // the dallaren_48x48.ico is placed in the directory of the executable
-                string iconFullPathName = executableStartPath + "\\" + DALLAREN_ICON_RESOURCE_NAME;
+                string iconFullPathName = Path.Combine(executableStartPath, DALLAREN_ICON_RESOURCE_NAME);
 
                 sc.WindowStyle = 1;
-                sc.IconLocation = executableStartPath + "\\" + DALLAREN_ICON_RESOURCE_NAME;
+                sc.IconLocation = iconFullPathName;
 
                 // create the icon file if it does not exists
                 FileInfo icoFileInfo = new FileInfo(iconFullPathName);
@@ -365,7 +377,7 @@ namespace SUA
                 if (AutoStartIsSetup())
                 {
                     // remove the link from the Startup folder
-                    FileSystem.Kill(System.Environment.GetFolderPath(System.Environment.SpecialFolder.Startup) + "\\" + DALLAREN_AUTOSTART_LINK);
+                    FileSystem.Kill(Path.Combine(StartupFolder(), DALLAREN_AUTOSTART_LINK));
                 }
             }
         }
