@@ -1,5 +1,5 @@
 using System.Windows.Forms;
-using LB_API2_Declarations;
+using static LB_API2_Declarations;
 
 namespace Dallaren_TestHarness
 {

@@ -97,11 +97,6 @@ namespace Dallaren_TestHarness
         }
 
 		/// <summary>
-		/// Built fresh by each trace capture and only appended to by the copy button, so copying
-		/// twice without a new capture doubles the clipboard text.
-		/// </summary>
-		StringBuilder sb;
-		/// <summary>
 		/// Captures one trace into trAry. The sensor must be connected and initialized before the
 		/// trace length is asked for, and the buffer is sized from that length before the call
 		/// fills it.
