@@ -253,7 +253,8 @@ public abstract class LB_API2_Declarations
     public static int LB_GetAddress_Idx(int idx) { lock (G) return I(idx)?.Addr ?? -1; }
     static int SetAddress(Dev d, int addr)
     {
-        if (d == null || addr < 1 || addr > 255) return -1;
+        // An address that another sensor holds is refused (LB_AddressConflictExists reports conflicts from the file).
+        if (d == null || addr < 1 || addr > 255 || devs.Any(o => o != d && o.Addr == addr)) return -1;
         d.Addr = addr; Keep(d, "addr", addr.ToString()); return 1;
     }
     public static int LB_SetAddress_Idx(int idx, int newAddr) { lock (G) return SetAddress(I(idx), newAddr); }

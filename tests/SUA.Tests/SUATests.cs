@@ -93,7 +93,7 @@ namespace SUA.Tests
             });
         }
 
-        [Fact(Skip = "blocked: the sensor stand-in's LB_ChangeAddress accepts an address another sensor holds")]
+        [Fact]
         public void SetAddrRefusesATakenAddress()
         {
             string messages = InSensorManager(f =>
