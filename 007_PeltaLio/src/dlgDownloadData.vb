@@ -18,7 +18,7 @@ Public Class dlgDownloadData
         Controls.Add(New Label With {.Text = "Reading sensor data, please wait...", .Dock = DockStyle.Fill, .TextAlign = ContentAlignment.MiddleCenter})
     End Sub
 
-    Private Sub dlgDownloadData_Shown(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Shown
+    Private Sub dlgDownloadData_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         tmrPoll.Enabled = True
     End Sub
 

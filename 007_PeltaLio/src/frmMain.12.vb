@@ -31,6 +31,7 @@ Partial Public Class frmMain
         Dim sNameBuf As String = StrDup(nMaxNameBufSize, vbNullChar)
 
         cac.lclSystemMtx = gblSysMeasMtx
+        cac.myFrmMain = Me
 
         lReturn = LB_GetNamedStateCount(currDevNet.DeviceAddress)
 
@@ -177,6 +178,7 @@ Partial Public Class frmMain
         Dim lReturn As Integer
 
         cac.lclSystemMtx = gblSysMeasMtx
+        cac.myFrmMain = Me
 
         ' Measurements stay paused from listing the names until after the dialog closes. Every
         ' exit path below resumes them, including the empty-name return.

@@ -1,0 +1,139 @@
+Imports System.IO
+Imports System.Threading
+Imports PeltaLio
+
+''' <summary>
+''' The program, started once through its own start (My.MyApplication.Run) on its UI thread, against
+''' two simulated sensors of the tests' own. It must end when its last meter window closes.
+''' </summary>
+Public Class ProgramFixture
+    Implements IDisposable
+
+    Private ReadOnly ui As Thread
+    Private ReadOnly ready As New ManualResetEvent(False)
+    Private failure As Exception
+    Friend picker As dlgSelectDevice
+
+    Public Sub New()
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "PeltaLio.Tests")
+        If Directory.Exists(dir) Then Directory.Delete(dir, True)
+        Directory.CreateDirectory(dir)
+        File.WriteAllText(Path.Combine(dir, "sensors.txt"), "sn=111111 model=LB480A addr=3" & vbLf &
+                          "sn=222222 model=LB679A addr=9 power=0 period=100 width=10" & vbLf)
+        Environment.SetEnvironmentVariable("SENSOR_SIM_FILE", Path.Combine(dir, "sensors.txt"))
+        Environment.SetEnvironmentVariable("SENSOR_SIM_DIR", dir)
+        ui = New Thread(Sub()
+                            AddHandler Application.ThreadException, Sub(s, e) failure = If(failure, e.Exception)
+                            Dim start As New System.Windows.Forms.Timer With {.Interval = 100}
+                            AddHandler start.Tick, Sub()
+                                                       start.Stop()
+                                                       picker = Global.PeltaLio.My.MyProject.Forms.dlgSelectDevice
+                                                       ready.Set()
+                                                   End Sub
+                            start.Start()
+                            Dim app As New Global.PeltaLio.My.MyApplication
+                            app.Run({})
+                        End Sub)
+        ui.SetApartmentState(ApartmentState.STA)
+        ui.Start()
+        ready.WaitOne(30000)
+    End Sub
+
+    ''' <summary>
+    ''' Runs script on the program's UI thread and rethrows what failed there.
+    ''' </summary>
+    Friend Sub OnUi(ByVal script As Action)
+        picker.Invoke(Sub()
+                          Try
+                              script()
+                          Catch ex As Exception
+                              failure = If(failure, ex)
+                          End Try
+                      End Sub)
+        Dim ex1 As Exception = Interlocked.Exchange(failure, Nothing)
+        If ex1 IsNot Nothing Then Throw New Exception("on the UI thread", ex1)
+    End Sub
+
+    ''' <summary>
+    ''' Chooses the picker's sensor at index and clicks OK (the picker is shown again through the
+    ''' first meter's New Power Meter item): the meter window it opens, once it has read its sensor.
+    ''' </summary>
+    Friend Function OpenMeter(ByVal index As Integer) As frmMain
+        Dim count As Integer = If(pmForms Is Nothing, 0, pmForms.Length)
+        If Not picker.Visible Then pmForms(0).NewPowerMeterToolStripMenuItem.PerformClick()
+        picker.cboSerNo.SelectedIndex = index
+        picker.OK_Button.PerformClick()
+        Assert.Equal(count + 1, pmForms.Length)
+        Dim meter As frmMain = pmForms(count)
+        ' The start-up worker ends when its "reading sensor" window closes itself.
+        Dim until As Date = Now.AddSeconds(20)
+        While meter.bwStartup.IsBusy And Now < until
+            Application.DoEvents()
+            Thread.Sleep(50)
+        End While
+        Assert.False(meter.bwStartup.IsBusy, "the reading-sensor window did not close")
+        Return meter
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        OnUi(Sub()
+                 For Each meter As frmMain In pmForms.ToArray()
+                     meter.Close()
+                 Next
+             End Sub)
+        Assert.True(ui.Join(60000), "the program did not end when its last meter closed")
+    End Sub
+End Class
+
+Public Class StartTests
+    Implements IClassFixture(Of ProgramFixture)
+
+    Private ReadOnly program As ProgramFixture
+
+    Public Sub New(ByVal fixture As ProgramFixture)
+        program = fixture
+    End Sub
+
+    <Fact>
+    Public Sub PickerListsTheSensors_OkOpensAMeterForTheChosenOne()
+        program.OnUi(Sub()
+                         Dim picker As dlgSelectDevice = program.picker
+                         Assert.Equal({"111111     3     1", "222222     9     2"},
+                                      picker.cboSerNo.Items.Cast(Of String).Select(Function(s) s.TrimEnd()))
+                         Dim meter As frmMain = program.OpenMeter(1)
+                         Assert.Equal("LB679A Example Instruments Corp: SN=222222  Addr=9", meter.Text)
+                         Assert.False(picker.Visible)
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub MeterMenus_OpenTheirDialogs()
+        program.OnUi(Sub()
+                         Dim m As frmMain = program.OpenMeter(0)
+                         Dim opened As New List(Of String)
+                         Using closer As New System.Windows.Forms.Timer With {.Interval = 50}
+                             ' Each modal dialog is noted and cancelled from inside its own ShowDialog.
+                             AddHandler closer.Tick, Sub()
+                                                         For Each f As dlgSetupBase In Application.OpenForms.OfType(Of dlgSetupBase).Where(Function(d) d.Visible).ToArray()
+                                                             opened.Add(f.GetType().Name)
+                                                             f.Cancel_Button.PerformClick()
+                                                         Next
+                                                     End Sub
+                             closer.Start()
+                             For Each item As ToolStripItem In {m.mnuMeasAvg, m.btnAvg, m.mnuLimitsSetup, m.mnuDCSetup, m.mnuSetupLogger,
+                                     m.mnuTriggerTimeout, m.tsmiSetupRecorder, m.tsmiRecall, m.mnuExtAvgSetup, m.tsmiExtAvgSetup,
+                                     m.SaveNamedStateToolStripMenuItem, m.RecallNamedStateToolStripMenuItem, m.SetReferenceToolStripMenuItem,
+                                     m.mnuModePeakPwr, m.mnuPulseSetup, m.SetReferenceToolStripMenuItem}
+                                 item.PerformClick()
+                             Next
+                         End Using
+                         Assert.Equal({"dlgAveraging", "dlgAveraging", "dlgLimitsSetup", "dlgDutyCycle", "dlgLogger",
+                                      "dlgTriggerTimeout", "dlgRecorder", "dlgRecall", "dlgExtAvg", "dlgExtAvg",
+                                      "dlgSaveNamedState", "dlgRecallNamedState", "dlgSetCWRef", "dlgPulse", "dlgSetPulseRef"}, opened)
+                         m.mnuEnableLogger.PerformClick()
+                         Assert.True(Global.PeltaLio.My.MyProject.Forms.m_frmLogger.Visible)
+                         m.mnuEnableLogger.PerformClick()
+                         Assert.False(Global.PeltaLio.My.MyProject.Forms.m_frmLogger.Visible)
+                     End Sub)
+    End Sub
+End Class
