@@ -629,7 +629,7 @@ public abstract class LB_API2_Declarations
         }
     }
     public static int LB_WriteStateToINI(int addr) => Save(addr, ".ini", "State");
-    public static int LB_ReadStateFromINI(int addr) => Load(addr, ".ini", "State", 0);
+    public static int LB_ReadStateFromINI(int addr) => Load(addr, ".ini", "State", 1);   // no INI yet: the defaults, CW
     public static int LB_Store(int addr, int register) => register < 0 || register > 9 ? -1 : Save(addr, ".registers", register.ToString());
     public static int LB_Recall(int addr, int register) => register < 0 || register > 9 ? -1 : Load(addr, ".registers", register.ToString(), 1);
     public static int LB_SaveCurrStateTo(int addr, string name) => Save(addr, ".states", name);
