@@ -3,7 +3,7 @@
    It reads and writes the INI file itself, by Windows' rules: '\' separates folders, section and
    key names match in any case, spaces around names and values are dropped, and lines starting
    with ';' are comments. Strings come as UTF-8 (CharSet.Auto under Mono), so sizes count bytes.
-   It holds the functions that modWin32API declares. */
+   It holds the two functions of modWin32API that the program calls (through IniFile). */
 #include <ctype.h>
 #include <stdio.h>
 #include <stdlib.h>
@@ -99,35 +99,6 @@ static int done(out_t *o) {
   return o->len;
 }
 
-/* Without app: the section names; without key: the key names of section app; else the value of
-   key, or def. */
-unsigned GetPrivateProfileString(const char *app, const char *key, const char *def, char *buf,
-                                 int size, const char *file) {
-  ini_t f;
-  out_t o = {buf, size > 0 ? size : 0, 0};
-  char k[LINE], v[LINE];
-  int i, at, end;
-  load(&f, file);
-  if (!app) {
-    for (i = 0; i < f.n; i++) if (header(&f, i, k)) add(&o, k);
-  } else if (!key) {
-    at = section(&f, app, &end);
-    for (i = at + 1; at >= 0 && i < end; i++) if (entry(&f, i, k, v)) add(&o, k);
-  } else {
-    if (find(&f, app, key, v, &at, &end) < 0) trim(def ? def : "", def ? strlen(def) : 0, v);
-    if (o.size) snprintf(buf, o.size, "%s", v);
-    o.len = o.size ? strlen(buf) : 0;
-    unload(&f);
-    return o.len;
-  }
-  unload(&f);
-  return done(&o);
-}
-
-int GetPrivateProfileSectionNames(char *buf, unsigned size, const char *file) {
-  return GetPrivateProfileString(NULL, NULL, NULL, buf, size, file);
-}
-
 int GetPrivateProfileInt(const char *app, const char *key, int def, const char *file) {
   ini_t f;
   char v[LINE];
@@ -150,31 +121,4 @@ int GetPrivateProfileSection(const char *app, char *buf, unsigned size, const ch
     if (entry(&f, i, k, v)) snprintf(kv, sizeof kv, "%s=%s", k, v), add(&o, kv);
   unload(&f);
   return done(&o);
-}
-
-/* Sets key in section app to str; without str deletes the key, without key the section. */
-int WritePrivateProfileString(const char *app, const char *key, const char *str, const char *file) {
-  ini_t f;
-  char v[LINE];
-  int i, j, at, end, last;
-  FILE *fp;
-  if (!app) return 0;
-  load(&f, file);
-  i = key ? find(&f, app, key, v, &at, &end) : -1;
-  if (!key) at = section(&f, app, &end);
-  for (last = at, j = at + 1; at >= 0 && j < end; j++) if (f.line[j][strspn(f.line[j], " \t")]) last = j;
-  if (!(fp = fopen(f.path, "w"))) return unload(&f), 0;
-  for (j = 0; j < f.n; j++) {
-    if (!key && at >= 0 && j >= at && j < end) continue;
-    if (j == i) {
-      if (str) fprintf(fp, "%s=%s\r\n", key, str);
-      continue;
-    }
-    fprintf(fp, "%s\r\n", f.line[j]);
-    if (key && str && i < 0 && j == last) fprintf(fp, "%s=%s\r\n", key, str);
-  }
-  if (key && str && at < 0) fprintf(fp, "[%s]\r\n%s=%s\r\n", app, key, str);
-  fclose(fp);
-  unload(&f);
-  return 1;
 }
