@@ -85,8 +85,16 @@ Public Class ProgramFixture
     End Sub
 End Class
 
+''' <summary>
+''' Every test class of the program shares one fixture: one UI thread per test process.
+''' </summary>
+<CollectionDefinition("Program")>
+Public Class ProgramCollection
+    Implements ICollectionFixture(Of ProgramFixture)
+End Class
+
+<Collection("Program")>
 Public Class StartTests
-    Implements IClassFixture(Of ProgramFixture)
 
     Private ReadOnly program As ProgramFixture
 
