@@ -16,6 +16,14 @@ Public Class dlgOffset
         Me.Close()
     End Sub
 
+    ''' <summary>
+    ''' Closing with the title bar's X resumes the measurements too; after OK or Cancel the mutex is
+    ''' already released and only the timers are set again.
+    ''' </summary>
+    Private Sub dlgOffset_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        CAC.ResumeMeasurements()
+    End Sub
+
     Friend Property Offset() As Double
         Get
             Return CDbl(NumEntry1.DecimalValue)
@@ -36,7 +44,7 @@ Public Class dlgOffset
         NE.UpperLimit = 200
     End Sub
     ''' <summary>
-    ''' Measurements stay paused until OK or Cancel is clicked.
+    ''' Measurements stay paused until the dialog closes.
     ''' </summary>
     Private Sub dlgOffset_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         CAC.PauseMeasurements()

@@ -1,0 +1,250 @@
+Imports System.IO
+Imports System.Threading
+Imports PeltaLio
+
+<Collection("Program")>
+Public Class WindowsTests
+
+    Private ReadOnly program As ProgramFixture
+
+    Public Sub New(ByVal fixture As ProgramFixture)
+        program = fixture
+    End Sub
+
+    ''' <summary>
+    ''' The meter window of the sensor at the picker's index: the one already open, or a new one.
+    ''' </summary>
+    Private Function Meter(ByVal index As Integer) As frmMain
+        Dim sn As String = program.picker.cboSerNo.Items(index).ToString().Substring(0, 6)
+        Dim open As frmMain = If(pmForms, {}).FirstOrDefault(Function(m) m.SN.Trim() = sn.Trim())
+        Return If(open, program.OpenMeter(index))
+    End Function
+
+    ''' <summary>
+    ''' Runs job while a timer hands each modal window it opens to answer, which clicks one of its
+    ''' buttons; returns the texts of the message boxes seen.
+    ''' </summary>
+    Private Shared Function Answering(ByVal answer As Action(Of Form, String), ByVal job As Action) As List(Of String)
+        Dim seen As New List(Of String), busy As Boolean
+        Using t As New System.Windows.Forms.Timer With {.Interval = 50}
+            AddHandler t.Tick, Sub()
+                                   If busy Then Return
+                                   busy = True
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible).ToArray()
+                                       Dim text As String = TryCast(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f), String)
+                                       If text IsNot Nothing Then seen.Add(text)
+                                       answer(f, text)
+                                   Next
+                                   busy = False
+                               End Sub
+            t.Start()
+            job()
+        End Using
+        Return seen
+    End Function
+
+    ''' <summary>
+    ''' Clicks the button of f whose text (without its access key) is text.
+    ''' </summary>
+    Private Shared Sub Click(ByVal f As Control, ByVal text As String)
+        All(f).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = text).PerformClick()
+    End Sub
+
+    Private Shared Function All(ByVal c As Control) As IEnumerable(Of Control)
+        Return {c}.Concat(c.Controls.Cast(Of Control).SelectMany(Function(x) All(x)))
+    End Function
+
+    Private Shared Sub Pump(ByVal ms As Integer)
+        Dim until As Date = Now.AddMilliseconds(ms)
+        While Now < until
+            Application.DoEvents()
+            Thread.Sleep(20)
+        End While
+    End Sub
+
+    <Fact>
+    Public Sub Offset_ShowsTheSensorsOffset_OkSendsTheNewOne()
+        program.OnUi(Sub()
+                         Dim m As frmMain = Meter(0)
+                         Dim shown As Double = Double.NaN
+                         Answering(Sub(f, text)
+                                       Dim d As dlgOffset = TryCast(f, dlgOffset)
+                                       If d Is Nothing Then Return
+                                       shown = d.Offset
+                                       d.NumEntry1.DecimalValue = 3.25D
+                                       d.OK_Button.PerformClick()
+                                   End Sub, Sub() m.mnuOffsetSetup.PerformClick())
+                         Dim offset As Double
+                         LB_GetOffset(m.Addr, offset)
+                         Assert.Equal(0.0, shown)
+                         Assert.Equal(3.25, offset)
+                         ' Closed with its title bar's X, it gives the measurements back too.
+                         Answering(Sub(f, text) If TypeOf f Is dlgOffset Then f.Close(), Sub() m.mnuOffsetSetup.PerformClick())
+                         Dim free As Boolean = Tasks.Task.Run(Function()
+                                                                  Dim got As Boolean = m.gblSysMeasMtx.WaitOne(1000)
+                                                                  If got Then m.gblSysMeasMtx.ReleaseMutex()
+                                                                  Return got
+                                                              End Function).Result
+                         Assert.True(free, "the meter's measurement mutex is still held")
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Response_ShowsTheSensorsTable_AddedPointGoesBackToTheSensor()
+        program.OnUi(Sub()
+                         Dim m As frmMain = Meter(0)
+                         Dim table() As ResponsePoints = {New ResponsePoints With {.Frequency = 1000000000.0, .Amplitude = 0.5}}
+                         LB_SetResponse(m.Addr, table(0), 1)
+                         Dim rows As New List(Of String), graph As frmRespGraph = Nothing
+                         Answering(Sub(f, text)
+                                       Dim d As dlgResponse = TryCast(f, dlgResponse)
+                                       If d Is Nothing Then Return
+                                       rows.AddRange(d.lstData.Items.Cast(Of String))
+                                       d.neFreq.DecimalValue = 2.5D
+                                       d.neLevel.DecimalValue = -1.25D
+                                       d.tsmiAdd.PerformClick()
+                                       d.btnShowGraph.PerformClick()
+                                       graph = Application.OpenForms.OfType(Of frmRespGraph).Single()
+                                       d.OK_Button.PerformClick()
+                                   End Sub, Sub() m.mnuResponseSetup.PerformClick())
+                         Dim n As Integer = 10
+                         ReDim table(9)
+                         LB_GetResponse(m.Addr, table(0), n)
+                         Assert.Equal({"     1.000         0.500"}, rows)
+                         Assert.Equal({1000000000.0, 0.5, 2500000000.0, -1.25}, {table(0).Frequency, table(0).Amplitude, table(1).Frequency, table(1).Amplitude})
+                         Assert.Equal(2, n)
+                         Assert.False(graph.Visible)
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SetFrequency_ShowsTheMetersFrequency_OkSendsTheNewOne()
+        program.OnUi(Sub()
+                         Dim m As frmMain = Meter(0)
+                         Dim shown As Double
+                         Answering(Sub(f, text)
+                                       Dim d As dlgSetFrequency = TryCast(f, dlgSetFrequency)
+                                       If d Is Nothing Then Return
+                                       shown = d.Freq
+                                       d.neFreq.DecimalValue = 2.4D
+                                       d.OK_Button.PerformClick()
+                                   End Sub, Sub() m.mnuSetFrequency.PerformClick())
+                         Dim hz As Double
+                         LB_GetFrequency(m.Addr, hz)
+                         Assert.Equal(1.0, shown)
+                         Assert.Equal(2400000000.0, hz)
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ManageNamedStates_ListsTheSensorsStates_DeleteRemovesOne()
+        program.OnUi(Sub()
+                         Dim m As frmMain = Meter(0)
+                         LB_SaveCurrStateTo(m.Addr, "alpha")
+                         LB_SaveCurrStateTo(m.Addr, "beta")
+                         Dim names As New List(Of String)
+                         Answering(Sub(f, text)
+                                       Dim d As dlgManageNamedStates = TryCast(f, dlgManageNamedStates)
+                                       If d Is Nothing Then Return
+                                       names.AddRange(d.lstStateNames.Items.Cast(Of String))
+                                       d.lstStateNames.SelectedIndex = 0
+                                       d.Delete_Button.PerformClick()
+                                       d.OK_Button.PerformClick()
+                                   End Sub, Sub() m.ManageNamedStatesToolStripMenuItem.PerformClick())
+                         Dim buf As String = Space(100), size As Integer = 100
+                         LB_GetNamedStateNames(m.Addr, buf, size)
+                         Assert.Equal({"alpha", "beta"}, names)
+                         Assert.Equal("beta" & vbTab, buf)
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Burst_OneShotAndContinuous_LoggedToItsFileAndToTheBurstLogger()
+        program.OnUi(Sub()
+                         Dim m As frmMain = Meter(1)
+                         m.mnuBurstMeasurement.PerformClick()
+                         Dim b As dlgBurst = m.dlgBurst1
+                         Dim log As String = Path.Combine(Path.GetTempPath(), "PeltaLio.Tests", "burst.txt")
+                         File.Delete(log)
+                         b.txtPathAndFile.Text = log
+                         b.chkLoggingOn.Checked = True
+                         b.Button1.PerformClick()
+                         Dim lg As frmBurstLogger = m.frmBurstLog1
+                         b.btnStart.PerformClick()
+                         Assert.InRange(CDbl(b.txtPk.Text), -0.1, 0.1)
+                         b.chkContinuous.Checked = True
+                         b.btnStart.PerformClick()
+                         Pump(700)
+                         b.chkContinuous.Checked = False
+                         Pump(600)
+                         Dim lines() As String = File.ReadAllLines(log)
+                         Assert.True(lines.Length >= 5, String.Join(vbLf, lines))
+                         Assert.Equal(lines.Length - 2, lg.lv.Items.Count)
+                         Assert.Equal(vbTab & vbTab & "Trg: " & vbTab & "Freq (GHz)", lines(0) & vbTab & lines(1).Substring(0, 16))
+                         Dim last() As String = {(m.dblFrequency / 1000000000.0).ToString("0.000000"), "0", "2", "2", b.txtPk.Text, b.txtAvg.Text, b.txtMin.Text}
+                         Assert.EndsWith(vbTab & "Int Auto" & vbTab & String.Join(vbTab, last) & vbTab, lines.Last())
+                         Assert.Equal({"222222", last(0), "0.00", "2.00"}.Concat(last.Skip(4)), lg.lv.Items(lg.lv.Items.Count - 1).SubItems.Cast(Of ListViewItem.ListViewSubItem).Skip(1).Take(7).Select(Function(x) x.Text))
+                         b.Close()
+                         lg.Close()
+                     End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' A logger's jobs, its rows made by measure: rows arrive, none while paused; Save as the given
+    ''' type (1 csv, 2 tab, 3 txt) writes the header and rows with that separator; Copy puts them on
+    ''' the clipboard tab separated; Delete removes the selected row; a column item hides its column.
+    ''' </summary>
+    Private Shared Sub CheckLogger(ByVal lv As ListView, ByVal pause As Button, ByVal save As ToolStripItem, ByVal copy As ToolStripItem,
+                                   ByVal delete As ToolStripItem, ByVal column As ToolStripMenuItem, ByVal type As Integer, ByVal measure As Action)
+        measure()
+        measure()
+        Pump(700)
+        Dim n As Integer = lv.Items.Count
+        Assert.True(n >= 2, "no rows")
+        pause.PerformClick()
+        measure()
+        Pump(700)
+        Assert.Equal(n, lv.Items.Count)
+        pause.PerformClick()
+        Dim file As String = Path.Combine(Path.GetTempPath(), "PeltaLio.Tests", "log." & {"csv", "tab", "txt"}(type - 1))
+        Answering(Sub(f, text) SaveAs(f, file, type), Sub() save.PerformClick())
+        Dim sep As String = {",", vbTab, "        "}(type - 1)
+        Dim rows As IEnumerable(Of String) = lv.Items.Cast(Of ListViewItem).Select(Function(r) String.Join(sep, r.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(c) c.Text)) & sep)
+        Dim header As String = String.Join(sep, lv.Columns.Cast(Of ColumnHeader).Select(Function(c) c.Text)) & sep
+        Assert.Equal({header}.Concat(rows), IO.File.ReadAllLines(file))
+        copy.PerformClick()
+        Assert.Equal(IO.File.ReadAllText(file).Replace(sep, vbTab), Clipboard.GetText())
+        lv.Items(0).Selected = True
+        delete.PerformClick()
+        Assert.Equal(n - 1, lv.Items.Count)
+        Dim width As Integer = lv.Columns(CInt(column.Tag)).Width
+        column.PerformClick()
+        Assert.Equal(0, lv.Columns(CInt(column.Tag)).Width)
+        column.PerformClick()
+        Assert.Equal(width, lv.Columns(CInt(column.Tag)).Width)
+    End Sub
+
+    ''' <summary>
+    ''' Answers a file dialog with a file name and, from 1, a file type.
+    ''' </summary>
+    Private Shared Sub SaveAs(ByVal f As Form, ByVal file As String, Optional ByVal type As Integer = 1)
+        Dim boxes As List(Of ComboBox) = All(f).Where(Function(c) c.GetType() Is GetType(ComboBox)).Cast(Of ComboBox).ToList()
+        boxes.First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDownList).SelectedIndex = type - 1
+        boxes.First(Function(c) c.DropDownStyle <> ComboBoxStyle.DropDownList).Text = file
+        All(f).OfType(Of Button).First(Function(b) b.Text = "Save" Or b.Text = "Open").PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub BurstLogger_PauseSaveCopyDeleteColumns()
+        program.OnUi(Sub()
+                         Dim m As frmMain = Meter(1)
+                         m.BurstLoggerToolStripMenuItem.PerformClick()
+                         m.mnuBurstMeasurement.PerformClick()
+                         Dim lg As frmBurstLogger = m.frmBurstLog1
+                         CheckLogger(lg.lv, lg.cmdPause, lg.SaveToolStripButton, lg.CopyToolStripButton, lg.DeleteToolStripButton, lg.PeakdBmToolStripMenuItem, 1,
+                                     Sub() m.dlgBurst1.btnStart.PerformClick())
+                         m.dlgBurst1.Close()
+                         lg.Close()
+                     End Sub)
+    End Sub
+End Class
