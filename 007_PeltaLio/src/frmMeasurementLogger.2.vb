@@ -137,7 +137,8 @@ Partial Public Class frmMeasurementLogger
 
         If singleSensorCal.Count > 0 Then
             If singleSensorCal.Count = 1 Then
-                interpolated_extrapolated_dB = CDbl(singleSensorCal(0))
+                corr_dB = singleSensorCal.Values(0)
+                interpolated_extrapolated_dB = val - corr_dB
             ElseIf singleSensorCal.Count = 2 Or freq < singleSensorCal.Keys.Item(0) Then
                 freqLow = singleSensorCal.Keys(0)
                 freqHigh = singleSensorCal.Keys(1)
@@ -213,7 +214,8 @@ Partial Public Class frmMeasurementLogger
         If singleSensorCal.Count > 0 Then
 
             If singleSensorCal.Count = 1 Then
-                interpolated_extrapolated_dB = CDbl(singleSensorCal(0))
+                corr_dB = singleSensorCal.Values(0)
+                interpolated_extrapolated_dB = valMeas - valRef + corr_dB
             ElseIf singleSensorCal.Count = 2 Or freq < singleSensorCal.Keys.Item(0) Then
                 freqLow = singleSensorCal.Keys(0)
                 freqHigh = singleSensorCal.Keys(1)
@@ -497,6 +499,8 @@ Partial Public Class frmMeasurementLogger
                                     itm.SubItems.Add("")
                                     itm.SubItems.Add("")
                                 End If
+                            Else
+                                itm.SubItems.AddRange({"", "", ""})
                             End If
                             itm.SubItems.Add(_measSnsr.SN.Trim.ToUpper)
                             itm.SubItems.Add(val.ToString("F3"))
@@ -557,6 +561,8 @@ Partial Public Class frmMeasurementLogger
                                     itm.SubItems.Add("")
                                     itm.SubItems.Add("")
                                 End If
+                            Else
+                                itm.SubItems.AddRange({"", "", ""})
                             End If
                             itm.SubItems.Add(_measSnsr.SN.Trim.ToUpper)
                             itm.SubItems.Add(val.ToString("F3"))

@@ -14,7 +14,7 @@ Public Class WindowsTests
     ''' <summary>
     ''' The meter window of the sensor at the picker's index: the one already open, or a new one.
     ''' </summary>
-    Private Function Meter(ByVal index As Integer) As frmMain
+    Friend Function Meter(ByVal index As Integer) As frmMain
         Dim sn As String = program.picker.cboSerNo.Items(index).ToString().Substring(0, 6)
         Dim open As frmMain = If(pmForms, {}).FirstOrDefault(Function(m) m.SN.Trim() = sn.Trim())
         Return If(open, program.OpenMeter(index))
@@ -24,7 +24,7 @@ Public Class WindowsTests
     ''' Runs job while a timer hands each modal window it opens to answer, which clicks one of its
     ''' buttons; returns the texts of the message boxes seen.
     ''' </summary>
-    Private Shared Function Answering(ByVal answer As Action(Of Form, String), ByVal job As Action) As List(Of String)
+    Friend Shared Function Answering(ByVal answer As Action(Of Form, String), ByVal job As Action) As List(Of String)
         Dim seen As New List(Of String), busy As Boolean
         Using t As New System.Windows.Forms.Timer With {.Interval = 50}
             AddHandler t.Tick, Sub()
@@ -50,11 +50,11 @@ Public Class WindowsTests
         All(f).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = text).PerformClick()
     End Sub
 
-    Private Shared Function All(ByVal c As Control) As IEnumerable(Of Control)
+    Friend Shared Function All(ByVal c As Control) As IEnumerable(Of Control)
         Return {c}.Concat(c.Controls.Cast(Of Control).SelectMany(Function(x) All(x)))
     End Function
 
-    Private Shared Sub Pump(ByVal ms As Integer)
+    Friend Shared Sub Pump(ByVal ms As Integer)
         Dim until As Date = Now.AddMilliseconds(ms)
         While Now < until
             Application.DoEvents()
@@ -247,4 +247,74 @@ Public Class WindowsTests
                          lg.Close()
                      End Sub)
     End Sub
+    ''' <summary>
+    ''' Opens Scalar Measurements from the meter and sets it up: on the reflection tab (through =
+    ''' Nothing) or the through tab (0 gain, 1 loss), with the reference meter or none.
+    ''' </summary>
+    Friend Function Scalar(ByVal meas As frmMain, ByVal ref As frmMain, ByVal through As Integer?) As frmMeasurementLogger
+        meas.ListOfSensorsToolStripMenuItem.PerformClick()
+        Dim setup As frmRatioMeasSetup = Application.OpenForms.OfType(Of frmRatioMeasSetup).Single()
+        Pump(100)
+        setup.tabMeasurements.SelectedIndex = If(through.HasValue, 1, 0)
+        Dim boxes() As ComboBox = If(through.HasValue, {setup.cboThroughMeasurementSensor, setup.cboThroughReferenceSensor},
+                                     {setup.cboReflectionMeasurementSensor, setup.cboReflectionReferenceSensor})
+        boxes(0).SelectedIndex = boxes(0).Items.IndexOf("Addr: " & meas.Addr & "    SN: " & meas.SN)
+        boxes(1).SelectedIndex = If(ref Is Nothing, boxes(1).Items.Count - 1, boxes(1).Items.IndexOf("Addr: " & ref.Addr & "    SN: " & ref.SN))
+        If through.HasValue Then setup.cboThroughMeasurement.SelectedIndex = through.Value
+        setup.cmdOk.PerformClick()
+        Scalar = Application.OpenForms.OfType(Of frmMeasurementLogger).Single()
+        Pump(100)
+    End Function
+
+    <Fact>
+    Public Sub ScalarCalibrationTab_AddInsertDelete_SavedAndLoadedBack()
+        program.OnUi(Sub()
+                         Dim lg As frmMeasurementLogger = Scalar(Meter(0), Nothing, 1)
+                         Try
+                             lg.tabScalarMeasurements.SelectedIndex = 1
+                             lg.udCorrStepFreq.Value = 0.5D
+                             lg.cmdAddCalibration.PerformClick()
+                             Dim answers As New Queue(Of String)({"2.5", "1.5"})
+                             Answering(Sub(f, text)
+                                           All(f).OfType(Of TextBox).Single().Text = answers.Dequeue()
+                                           Click(f, "OK")
+                                       End Sub, Sub() lg.cmdCalibrationListInsert.PerformClick())
+                             lg.lvCal.Items(0).Selected = True
+                             lg.cmdDelete.PerformClick()
+                             Dim rows() As String = {"1.500000 0.0000", "2.000000 0.0000", "2.500000 1.5000"}
+                             Dim table As Func(Of String()) = Function() lg.lvCal.Items.Cast(Of ListViewItem).Select(Function(r) r.Text & " " & r.SubItems(1).Text).ToArray()
+                             Assert.Equal(rows, table())
+                             Dim file As String = Path.Combine(Path.GetTempPath(), "PeltaLio.Tests", "cal.csv")
+                             Answering(Sub(f, text) SaveAs(f, file), Sub() lg.cmdSaveCorrectionDataToFile.PerformClick())
+                             Assert.Equal({"Freq (GHz),Corr (dB)", "1500000000,0.000", "2000000000,0.000", "2500000000,1.500"}, IO.File.ReadAllLines(file))
+                             lg.lvCal.Items(2).Selected = True
+                             lg.cmdDelete.PerformClick()
+                             Dim seen As List(Of String) = Answering(Sub(f, text) If text Is Nothing Then SaveAs(f, file) Else Click(f, "OK"),
+                                                                     Sub() lg.cmdLoadCorrectionDataFromFile.PerformClick())
+                             Assert.Equal(rows, table())
+                             Assert.Equal({"Calibration enabled"}, seen)
+                             Assert.Equal("Cal File: " & file, lg.txtCalData.Text)
+                         Finally
+                             lg.Close()
+                         End Try
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ScalarFrequencyList_KeepsTheNumericLinesOnce()
+        program.OnUi(Sub()
+                         Dim lg As frmMeasurementLogger = Scalar(Meter(0), Nothing, Nothing)
+                         Try
+                             Dim file As String = Path.Combine(Path.GetTempPath(), "PeltaLio.Tests", "freqs.csv")
+                             IO.File.WriteAllLines(file, {"GHz", "1.5", "12.25", "1.5", "2"})
+                             lg.tabScalarMeasurements.SelectedIndex = 2
+                             Answering(Sub(f, text) SaveAs(f, file), Sub() lg.cmdLoadFreqList.PerformClick())
+                             Assert.Equal({"      1.500000", "      2.000000", "     12.250000"}, lg.lstFreqList.Items.Cast(Of String))
+                             Assert.Equal("Num Points = 3", lg.lblPtCnt.Text)
+                         Finally
+                             lg.Close()
+                         End Try
+                     End Sub)
+    End Sub
+
 End Class
