@@ -724,7 +724,8 @@ Partial Public Class frmMeasurementLogger
     End Sub
 
     Public Sub RemoveRefSource(ByVal source As IMeasSource) Implements IMeasSink.RemoveRefSource
-
+        ' A reference source is joined as a measurement source is, and leaves the same way.
+        RemoveMeasSource(source)
     End Sub
 
 #End Region

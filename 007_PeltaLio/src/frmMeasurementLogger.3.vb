@@ -31,6 +31,16 @@ Partial Public Class frmMeasurementLogger
     End Sub
 
     Public Sub RemoveMeasSource(ByVal source As IMeasSource) Implements IMeasSink.RemoveMeasSource
+        RemoveHandler source.NewMeasData, AddressOf NewMeasData
+        If TypeOf source Is ISource Then RemoveHandler CType(source, ISource).TriggerModeChanged, AddressOf SetupFreqAndTriggerControls
+    End Sub
+
+    ''' <summary>
+    ''' A closed logger leaves its sensors, so that their readings no longer drive its timers.
+    ''' </summary>
+    Private Sub frmMeasurementLogger_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        If _refSnsr IsNot Nothing Then RemoveRefSource(_refSnsr)
+        If _measSnsr IsNot Nothing Then RemoveMeasSource(_measSnsr)
     End Sub
 
     Public Sub AddMeasSource(ByVal source As IMeasSource) Implements IMeasSink.AddMeasSource
@@ -211,11 +221,10 @@ Partial Public Class frmMeasurementLogger
         Dim refsrc As ISource = Nothing
         Dim meassrc As ISource = Nothing
 
-        ' This test relies on the declaration order of MEASUREMENT_TYPE: every value from VSWR to
-        ' RHO_SINGLE_SENSOR counts as dual sensor, and every value from GAIN_SINGLE_SENSOR to
-        ' RETURN_LOSS_SINGLE_SENSOR counts as single sensor. Reordering the enum changes which
-        ' sensors gate the controls. A value inside both ranges takes this first branch.
-        If ((_measType >= MEASUREMENT_TYPE.VSWR) And (_measType <= MEASUREMENT_TYPE.RHO_SINGLE_SENSOR)) Then ' any dual sensor measurement type
+        ' This test relies on the declaration order of MEASUREMENT_TYPE: every value from RHO to
+        ' LOSS counts as dual sensor, and every value from RHO_SINGLE_SENSOR to LOSS_SINGLE_SENSOR
+        ' counts as single sensor. Reordering the enum changes which sensors gate the controls.
+        If ((_measType >= MEASUREMENT_TYPE.RHO) And (_measType <= MEASUREMENT_TYPE.LOSS)) Then ' any dual sensor measurement type
             If (Not IsNothing(_refSnsr)) AndAlso TypeOf (_refSnsr) Is ISource Then
                 refsrc = CType(_refSnsr, ISource)
             End If
@@ -235,7 +244,7 @@ Partial Public Class frmMeasurementLogger
                     udFreqGHz.Enabled = False
                 End If
             End If
-        ElseIf ((_measType >= MEASUREMENT_TYPE.GAIN_SINGLE_SENSOR) And (_measType <= MEASUREMENT_TYPE.RETURN_LOSS_SINGLE_SENSOR)) _
+        ElseIf ((_measType >= MEASUREMENT_TYPE.RHO_SINGLE_SENSOR) And (_measType <= MEASUREMENT_TYPE.LOSS_SINGLE_SENSOR)) _
             Then ' any single sensor measurement
             If (Not IsNothing(_measSnsr)) AndAlso TypeOf (_measSnsr) Is ISource Then
                 meassrc = CType(_measSnsr, ISource)
