@@ -75,8 +75,118 @@ Partial Public Class frmMain
     Private Sub SetupLoggerForm(ByVal columns As String)
         frmLogger.Text = "Logging: " & strLoggerPathAndFileName & "  SN=" & SN
         frmLogger.lstLog.Items.Clear()
-        frmLogger.lstLog.Items.Add("Date/Time" & vbTab & "Frequency (Hz)" & vbTab & columns)
+        logHeader = "Date/Time" & vbTab & "Frequency (Hz)" & vbTab & columns
+        frmLogger.lstLog.Items.Add(logHeader)
         frmLogger.Show()
         blnLoggerSetup = True
+    End Sub
+
+    Private logHeader As String
+
+    ''' <summary>
+    ''' The CW display loop: in continuous triggering each tick lets the CW thread take its next
+    ''' reading; each new reading is shown, checked, logged and handed on to the loggers.
+    ''' </summary>
+    Private Sub tmrCW_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrCW.Tick
+        If Not SingleTrigger() Then m_gateCW.Set()
+        Dim rslt As CW_MEAS
+        SyncLock measRsltCW
+            rslt = measRsltCW.Clone()
+            measRsltCW.Changed = False
+        End SyncLock
+        If Not NewReading(rslt.Changed, rslt.Success) Then Exit Sub
+        cwMeas = rslt.measCW
+        mdsDisplayPwr.DisplayText = DisplayString(cwMeas, displayPwrUnits)
+        ShowReading(cwMeas, rslt.llStyle, rslt.PF, cwMeas.ToString())
+        RaiseEvent NewCWData(Me, dblFrequency, cwMeas)
+        RaiseEvent NewMeasData(Me, dblFrequency, cwMeas)
+    End Sub
+
+    ''' <summary>
+    ''' The pulse display loop, as the CW one: pulse on the main display, then peak, average, duty
+    ''' cycle (percent) and crest factor.
+    ''' </summary>
+    Private Sub tmrPls_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrPls.Tick
+        If Not SingleTrigger() Then m_gatePls.Set()
+        Dim rslt As PULSE_MEAS
+        SyncLock measRsltPls
+            ' Clone works the crest factor out in dB from the units of the readings.
+            measRsltPls.measUnits = displayPwrUnits
+            rslt = measRsltPls.Clone()
+            measRsltPls.Changed = False
+        End SyncLock
+        If Not NewReading(rslt.Changed, rslt.Success) Then Exit Sub
+        plsPulse = rslt.measPlsPulse : plsPk = rslt.measPlsPeak : plsAvg = rslt.measPlsAvg : plsDC = rslt.measPlsDC : plsCrf = rslt.measCrF
+        mdsDisplayPwr.DisplayText = DisplayString(plsPulse, displayPwrUnits)
+        mdsPk.DisplayText = "Pk  " & DisplayString(plsPk, displayPwrUnits).Trim()
+        mdsAvg.DisplayText = "Avg " & DisplayString(plsAvg, displayPwrUnits).Trim()
+        mdsDC.DisplayText = "DC  " & (plsDC * 100).ToString("##0.000") & " %"
+        mdsCrF.DisplayText = "CrF " & plsCrf.ToString("##0.000") & " dB"
+        ShowReading(plsPulse, rslt.llStyle, rslt.PF, String.Join(vbTab, plsPulse, plsPk, plsAvg, plsDC * 100, plsCrf))
+        RaiseEvent NewPulseData(Me, dblFrequency, plsPulse, plsPk, plsAvg, plsDC * 100, plsCrf)
+        RaiseEvent NewMeasData(Me, dblFrequency, plsPulse)
+    End Sub
+
+    ''' <summary>
+    ''' Recorder-out mode: the recorder thread's gate stays set, so it measures back to back; its
+    ''' readings are shown.
+    ''' </summary>
+    Private Sub tmrRO_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles tmrRO.Tick
+        m_gateRO.Set()
+        SyncLock measRsltRO
+            If measRsltRO.Changed And measRsltRO.Success Then mdsDisplayPwr.DisplayText = DisplayString(measRsltRO.measCW, displayPwrUnits)
+            measRsltRO.Changed = False
+        End SyncLock
+    End Sub
+
+    ''' <summary>
+    ''' Whether a reading is to be shown: not in the first ticks after a units change (a reading
+    ''' taken before it is in the old units) nor while a measurement is set up. A failed reading
+    ''' checks that the sensor is still there.
+    ''' </summary>
+    Private Function NewReading(ByVal changed As Boolean, ByVal success As Boolean) As Boolean
+        If unitsChangedCntr > 0 Then
+            unitsChangedCntr -= 1
+            Return False
+        End If
+        If Not changed Or blnMeasuring Then Return False
+        btnMeasure.Text = "Single Meas"
+        If Not success AndAlso Not IsDeviceStillValid() Then ClearDisplays()
+        Return success
+    End Function
+
+    ''' <summary>
+    ''' What each reading does beside its own displays: the needle (in the gauge's unit prefix for
+    ''' W and V), pass or fail when limits are on, the measure tick, the moving average, and a log
+    ''' line when logging is on.
+    ''' </summary>
+    Private Sub ShowReading(ByVal value As Double, ByVal llStyle As LIMIT_STYLE, ByVal pf As PASS_FAIL_RESULT, ByVal logColumns As String)
+        lgAnalog.Value = value / 10 ^ (3 * ("zafpnum kMGTPE".IndexOf(lgAnalog.NotationUnitPrefix.PadRight(1)) - 7))
+        mdsPass.Visible = llStyle <> LIMIT_STYLE.LIMITS_OFF
+        mdsFail.Visible = mdsPass.Visible
+        mdsPass.DisplayText = IIf(pf = PASS_FAIL_RESULT.PASS, "Pass", " Off")
+        mdsPass.BackColor = IIf(pf = PASS_FAIL_RESULT.PASS, m_displayForeColor, Color.DimGray)
+        mdsFail.DisplayText = IIf(pf = PASS_FAIL_RESULT.FAIL, "Fail", " Off")
+        mdsFail.BackColor = IIf(pf = PASS_FAIL_RESULT.FAIL, Color.Red, Color.DimGray)
+        mdsMeasTick.DisplayText = "\|/-".Chars(("\|/-".IndexOf(mdsMeasTick.DisplayText.Chars(0)) + 1) Mod 4) & " "
+        If m_movingAverageCount < m_MaxMovingAveragesCount Then m_movingAverageCount += 1
+        m_movingAverage += (value - m_movingAverage) / Math.Max(1, m_movingAverageCount)
+        If mnuEnableLogger.Checked Then LogLine(logColumns)
+    End Sub
+
+    ''' <summary>
+    ''' Adds a reading to the logger window and, when logging to a file, to the file: the header
+    ''' first, on a new file when overwriting.
+    ''' </summary>
+    Private Sub LogLine(ByVal columns As String)
+        Dim line As String = Now.ToString() & vbTab & dblFrequency & vbTab & columns
+        Dim lg As frmLogger = My.Forms.m_frmLogger
+        If lg IsNot Nothing AndAlso Not lg.IsDisposed Then lg.lstLog.Items.Add(line)
+        If Not blnLogDataToFile Or strLoggerPathAndFileName = Nothing Then Exit Sub
+        Using w As New IO.StreamWriter(strLoggerPathAndFileName, blnHeaderWritten Or Not blnOverwriteExistingFile)
+            If Not blnHeaderWritten Then w.WriteLine(logHeader)
+            w.WriteLine(line)
+        End Using
+        blnHeaderWritten = True
     End Sub
 End Class

@@ -97,7 +97,7 @@ Partial Public Class frmMain
     ''' Disables all the measurement timers
     ''' </summary>
     Public Sub DisableAllMeasurementTimeres()
-        Dim tm = Me.TriggerMode
+        savedTriggerMode = Me.TriggerMode
         ' Switching to internal single trigger through the menu runs the same handler as a user
         ' click.
         mnuInternalSingle.PerformClick()

@@ -75,6 +75,15 @@ Public Class ProgramFixture
         Return meter
     End Function
 
+    ''' <summary>
+    ''' The meter window of the sensor at the picker's index: the one a test already opened (the
+    ''' picker refuses a sensor in use), or a new one.
+    ''' </summary>
+    Friend Function Meter(ByVal index As Integer) As frmMain
+        Dim sn As String = picker.cboSerNo.Items(index).ToString().Substring(0, 6)
+        Return If(If(pmForms, {}).FirstOrDefault(Function(m) m.SN = sn), OpenMeter(index))
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         OnUi(Sub()
                  For Each meter As frmMain In pmForms.ToArray()
@@ -108,7 +117,7 @@ Public Class StartTests
                          Dim picker As dlgSelectDevice = program.picker
                          Assert.Equal({"111111     3     1", "222222     9     2"},
                                       picker.cboSerNo.Items.Cast(Of String).Select(Function(s) s.TrimEnd()))
-                         Dim meter As frmMain = program.OpenMeter(1)
+                         Dim meter As frmMain = program.Meter(1)
                          Assert.Equal("LB679A Example Instruments Corp: SN=222222  Addr=9", meter.Text)
                          Assert.False(picker.Visible)
                      End Sub)
@@ -117,7 +126,7 @@ Public Class StartTests
     <Fact>
     Public Sub MeterMenus_OpenTheirDialogs()
         program.OnUi(Sub()
-                         Dim m As frmMain = program.OpenMeter(0)
+                         Dim m As frmMain = program.Meter(0)
                          Dim opened As New List(Of String)
                          Using closer As New System.Windows.Forms.Timer With {.Interval = 50}
                              ' Each modal dialog is noted and cancelled from inside its own ShowDialog.
