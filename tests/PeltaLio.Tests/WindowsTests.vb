@@ -12,15 +12,6 @@ Public Class WindowsTests
     End Sub
 
     ''' <summary>
-    ''' The meter window of the sensor at the picker's index: the one already open, or a new one.
-    ''' </summary>
-    Friend Function Meter(ByVal index As Integer) As frmMain
-        Dim sn As String = program.picker.cboSerNo.Items(index).ToString().Substring(0, 6)
-        Dim open As frmMain = If(pmForms, {}).FirstOrDefault(Function(m) m.SN.Trim() = sn.Trim())
-        Return If(open, program.OpenMeter(index))
-    End Function
-
-    ''' <summary>
     ''' Runs job while a timer hands each modal window it opens to answer, which clicks one of its
     ''' buttons; returns the texts of the message boxes seen.
     ''' </summary>
@@ -54,6 +45,13 @@ Public Class WindowsTests
         Return {c}.Concat(c.Controls.Cast(Of Control).SelectMany(Function(x) All(x)))
     End Function
 
+    ''' <summary>
+    ''' A file in the test process's own folder, beside the simulated sensors' file.
+    ''' </summary>
+    Private Shared Function Temp(ByVal name As String) As String
+        Return Path.Combine(Path.GetDirectoryName(Environment.GetEnvironmentVariable("SENSOR_SIM_FILE")), name)
+    End Function
+
     Friend Shared Sub Pump(ByVal ms As Integer)
         Dim until As Date = Now.AddMilliseconds(ms)
         While Now < until
@@ -65,19 +63,26 @@ Public Class WindowsTests
     <Fact>
     Public Sub Offset_ShowsTheSensorsOffset_OkSendsTheNewOne()
         program.OnUi(Sub()
-                         Dim m As frmMain = Meter(0)
-                         Dim shown As Double = Double.NaN
-                         Answering(Sub(f, text)
-                                       Dim d As dlgOffset = TryCast(f, dlgOffset)
-                                       If d Is Nothing Then Return
-                                       shown = d.Offset
-                                       d.NumEntry1.DecimalValue = 3.25D
-                                       d.OK_Button.PerformClick()
-                                   End Sub, Sub() m.mnuOffsetSetup.PerformClick())
-                         Dim offset As Double
-                         LB_GetOffset(m.Addr, offset)
-                         Assert.Equal(0.0, shown)
+                         Dim m As frmMain = program.Meter(0)
+                         Dim was, offset As Double
+                         LB_GetOffset(m.Addr, was)
+                         ' Shows the offset, sends value with OK: the offset shown.
+                         Dim setTo As Func(Of Double, Double) = Function(value)
+                                                                    Dim shown As Double = Double.NaN
+                                                                    Answering(Sub(f, text)
+                                                                                  Dim d As dlgOffset = TryCast(f, dlgOffset)
+                                                                                  If d Is Nothing Then Return
+                                                                                  shown = d.Offset
+                                                                                  d.NumEntry1.DecimalValue = CDec(value)
+                                                                                  d.OK_Button.PerformClick()
+                                                                              End Sub, Sub() m.mnuOffsetSetup.PerformClick())
+                                                                    LB_GetOffset(m.Addr, offset)
+                                                                    Return shown
+                                                                End Function
+                         Assert.Equal(was, setTo(3.25))
                          Assert.Equal(3.25, offset)
+                         Assert.Equal(3.25, setTo(was))
+                         Assert.Equal(was, offset)
                          ' Closed with its title bar's X, it gives the measurements back too.
                          Answering(Sub(f, text) If TypeOf f Is dlgOffset Then f.Close(), Sub() m.mnuOffsetSetup.PerformClick())
                          Dim free As Boolean = Tasks.Task.Run(Function()
@@ -92,7 +97,7 @@ Public Class WindowsTests
     <Fact>
     Public Sub Response_ShowsTheSensorsTable_AddedPointGoesBackToTheSensor()
         program.OnUi(Sub()
-                         Dim m As frmMain = Meter(0)
+                         Dim m As frmMain = program.Meter(0)
                          Dim table() As ResponsePoints = {New ResponsePoints With {.Frequency = 1000000000.0, .Amplitude = 0.5}}
                          LB_SetResponse(m.Addr, table(0), 1)
                          Dim rows As New List(Of String), graph As frmRespGraph = Nothing
@@ -110,6 +115,7 @@ Public Class WindowsTests
                          Dim n As Integer = 10
                          ReDim table(9)
                          LB_GetResponse(m.Addr, table(0), n)
+                         LB_SetResponse(m.Addr, table(0), 0)
                          Assert.Equal({"     1.000         0.500"}, rows)
                          Assert.Equal({1000000000.0, 0.5, 2500000000.0, -1.25}, {table(0).Frequency, table(0).Amplitude, table(1).Frequency, table(1).Amplitude})
                          Assert.Equal(2, n)
@@ -120,26 +126,33 @@ Public Class WindowsTests
     <Fact>
     Public Sub SetFrequency_ShowsTheMetersFrequency_OkSendsTheNewOne()
         program.OnUi(Sub()
-                         Dim m As frmMain = Meter(0)
-                         Dim shown As Double
-                         Answering(Sub(f, text)
-                                       Dim d As dlgSetFrequency = TryCast(f, dlgSetFrequency)
-                                       If d Is Nothing Then Return
-                                       shown = d.Freq
-                                       d.neFreq.DecimalValue = 2.4D
-                                       d.OK_Button.PerformClick()
-                                   End Sub, Sub() m.mnuSetFrequency.PerformClick())
-                         Dim hz As Double
-                         LB_GetFrequency(m.Addr, hz)
-                         Assert.Equal(1.0, shown)
+                         Dim m As frmMain = program.Meter(0)
+                         Dim was, hz As Double
+                         LB_GetFrequency(m.Addr, was)
+                         ' Shows the frequency, sends value (GHz) with OK: the frequency shown.
+                         Dim setTo As Func(Of Double, Double) = Function(value)
+                                                                    Dim shown As Double
+                                                                    Answering(Sub(f, text)
+                                                                                  Dim d As dlgSetFrequency = TryCast(f, dlgSetFrequency)
+                                                                                  If d Is Nothing Then Return
+                                                                                  shown = d.Freq
+                                                                                  d.neFreq.DecimalValue = CDec(value)
+                                                                                  d.OK_Button.PerformClick()
+                                                                              End Sub, Sub() m.mnuSetFrequency.PerformClick())
+                                                                    LB_GetFrequency(m.Addr, hz)
+                                                                    Return shown
+                                                                End Function
+                         Assert.Equal(was / 1000000000.0, setTo(2.4))
                          Assert.Equal(2400000000.0, hz)
+                         Assert.Equal(2.4, setTo(was / 1000000000.0))
+                         Assert.Equal(was, hz)
                      End Sub)
     End Sub
 
     <Fact>
     Public Sub ManageNamedStates_ListsTheSensorsStates_DeleteRemovesOne()
         program.OnUi(Sub()
-                         Dim m As frmMain = Meter(0)
+                         Dim m As frmMain = program.Meter(0)
                          LB_SaveCurrStateTo(m.Addr, "alpha")
                          LB_SaveCurrStateTo(m.Addr, "beta")
                          Dim names As New List(Of String)
@@ -161,10 +174,10 @@ Public Class WindowsTests
     <Fact>
     Public Sub Burst_OneShotAndContinuous_LoggedToItsFileAndToTheBurstLogger()
         program.OnUi(Sub()
-                         Dim m As frmMain = Meter(1)
+                         Dim m As frmMain = program.Meter(1)
                          m.mnuBurstMeasurement.PerformClick()
                          Dim b As dlgBurst = m.dlgBurst1
-                         Dim log As String = Path.Combine(Path.GetTempPath(), "PeltaLio.Tests", "burst.txt")
+                         Dim log As String = Temp("burst.txt")
                          File.Delete(log)
                          b.txtPathAndFile.Text = log
                          b.chkLoggingOn.Checked = True
@@ -190,23 +203,24 @@ Public Class WindowsTests
     End Sub
 
     ''' <summary>
-    ''' A logger's jobs, its rows made by measure: rows arrive, none while paused; Save as the given
-    ''' type (1 csv, 2 tab, 3 txt) writes the header and rows with that separator; Copy puts them on
-    ''' the clipboard tab separated; Delete removes the selected row; a column item hides its column.
+    ''' A logger's jobs, its rows made by measure: rows arrive, none while paused; while paused, Save
+    ''' as the given type (1 csv, 2 tab, 3 txt) writes the header and rows with that separator, Copy
+    ''' puts them on the clipboard tab separated, Delete removes the selected row, a column item
+    ''' hides its column; after Resume, rows arrive again.
     ''' </summary>
     Private Shared Sub CheckLogger(ByVal lv As ListView, ByVal pause As Button, ByVal save As ToolStripItem, ByVal copy As ToolStripItem,
                                    ByVal delete As ToolStripItem, ByVal column As ToolStripMenuItem, ByVal type As Integer, ByVal measure As Action)
         measure()
         measure()
         Pump(700)
+        pause.PerformClick()
+        Pump(700)
         Dim n As Integer = lv.Items.Count
         Assert.True(n >= 2, "no rows")
-        pause.PerformClick()
         measure()
         Pump(700)
         Assert.Equal(n, lv.Items.Count)
-        pause.PerformClick()
-        Dim file As String = Path.Combine(Path.GetTempPath(), "PeltaLio.Tests", "log." & {"csv", "tab", "txt"}(type - 1))
+        Dim file As String = Temp("log." & {"csv", "tab", "txt"}(type - 1))
         Answering(Sub(f, text) SaveAs(f, file, type), Sub() save.PerformClick())
         Dim sep As String = {",", vbTab, "        "}(type - 1)
         Dim rows As IEnumerable(Of String) = lv.Items.Cast(Of ListViewItem).Select(Function(r) String.Join(sep, r.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(c) c.Text)) & sep)
@@ -222,6 +236,10 @@ Public Class WindowsTests
         Assert.Equal(0, lv.Columns(CInt(column.Tag)).Width)
         column.PerformClick()
         Assert.Equal(width, lv.Columns(CInt(column.Tag)).Width)
+        pause.PerformClick()
+        measure()
+        Pump(700)
+        Assert.True(lv.Items.Count > n - 1, "no rows after Resume")
     End Sub
 
     ''' <summary>
@@ -237,7 +255,7 @@ Public Class WindowsTests
     <Fact>
     Public Sub BurstLogger_PauseSaveCopyDeleteColumns()
         program.OnUi(Sub()
-                         Dim m As frmMain = Meter(1)
+                         Dim m As frmMain = program.Meter(1)
                          m.BurstLoggerToolStripMenuItem.PerformClick()
                          m.mnuBurstMeasurement.PerformClick()
                          Dim lg As frmBurstLogger = m.frmBurstLog1
@@ -247,11 +265,48 @@ Public Class WindowsTests
                          lg.Close()
                      End Sub)
     End Sub
+
+    <Fact>
+    Public Sub CwLogger_PauseSaveCopyDeleteColumns()
+        program.OnUi(Sub()
+                         Dim m As frmMain = program.Meter(0)
+                         If Not m.mnuAvgPwr.Checked Then m.mnuAvgPwr.PerformClick()
+                         m.tsmiTrgInternalContinuous.PerformClick()
+                         m.CWLoggerToolStripMenuItem.PerformClick()
+                         Dim lg As frmCWLogger = m.frmCWLog1
+                         CheckLogger(lg.lv, lg.cmdPause, lg.SaveToolStripButton, lg.CopyToolStripButton, lg.DeleteToolStripButton, lg.mnuAvg_dBm, 2, Sub() Pump(300))
+                         lg.Close()
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PulseLogger_PauseSaveCopyDeleteColumns()
+        program.OnUi(Sub()
+                         Dim m As frmMain = program.Meter(1)
+                         m.mnuModePeakPwr.PerformClick()
+                         m.tsmiTrgInternalContinuous.PerformClick()
+                         m.PulseLoggerToolStripMenuItem.PerformClick()
+                         Dim lg As frmPulseLogger = m.frmPulseLog1
+                         Try
+                             CheckLogger(lg.lv, lg.cmdPause, lg.SaveToolStripButton, lg.CopyToolStripButton, lg.DeleteToolStripButton, lg.mnuCrest_dB, 3, Sub() Pump(300))
+                             Assert.Equal({"222222", "1.000000"}, lg.lv.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Skip(1).Take(2).Select(Function(c) c.Text))
+                         Finally
+                             lg.Close()
+                             m.mnuAvgPwr.PerformClick()
+                         End Try
+                         Pump(500)
+                     End Sub)
+    End Sub
     ''' <summary>
     ''' Opens Scalar Measurements from the meter and sets it up: on the reflection tab (through =
     ''' Nothing) or the through tab (0 gain, 1 loss), with the reference meter or none.
     ''' </summary>
     Friend Function Scalar(ByVal meas As frmMain, ByVal ref As frmMain, ByVal through As Integer?) As frmMeasurementLogger
+        ' In single triggering first, so that no reading of the continuous one arrives late.
+        For Each m As frmMain In {meas, ref}.Where(Function(x) x IsNot Nothing)
+            m.tsmiTrgInternalSingle.PerformClick()
+        Next
+        Pump(700)
         meas.ListOfSensorsToolStripMenuItem.PerformClick()
         Dim setup As frmRatioMeasSetup = Application.OpenForms.OfType(Of frmRatioMeasSetup).Single()
         Pump(100)
@@ -263,13 +318,14 @@ Public Class WindowsTests
         If through.HasValue Then setup.cboThroughMeasurement.SelectedIndex = through.Value
         setup.cmdOk.PerformClick()
         Scalar = Application.OpenForms.OfType(Of frmMeasurementLogger).Single()
-        Pump(100)
+        ' For its first half second a new logger drops readings (it is clearing its list).
+        Pump(600)
     End Function
 
     <Fact>
     Public Sub ScalarCalibrationTab_AddInsertDelete_SavedAndLoadedBack()
         program.OnUi(Sub()
-                         Dim lg As frmMeasurementLogger = Scalar(Meter(0), Nothing, 1)
+                         Dim lg As frmMeasurementLogger = Scalar(program.Meter(0), Nothing, 1)
                          Try
                              lg.tabScalarMeasurements.SelectedIndex = 1
                              lg.udCorrStepFreq.Value = 0.5D
@@ -284,7 +340,7 @@ Public Class WindowsTests
                              Dim rows() As String = {"1.500000 0.0000", "2.000000 0.0000", "2.500000 1.5000"}
                              Dim table As Func(Of String()) = Function() lg.lvCal.Items.Cast(Of ListViewItem).Select(Function(r) r.Text & " " & r.SubItems(1).Text).ToArray()
                              Assert.Equal(rows, table())
-                             Dim file As String = Path.Combine(Path.GetTempPath(), "PeltaLio.Tests", "cal.csv")
+                             Dim file As String = Temp("cal.csv")
                              Answering(Sub(f, text) SaveAs(f, file), Sub() lg.cmdSaveCorrectionDataToFile.PerformClick())
                              Assert.Equal({"Freq (GHz),Corr (dB)", "1500000000,0.000", "2000000000,0.000", "2500000000,1.500"}, IO.File.ReadAllLines(file))
                              lg.lvCal.Items(2).Selected = True
@@ -297,15 +353,21 @@ Public Class WindowsTests
                          Finally
                              lg.Close()
                          End Try
+                         ' Closed, it no longer takes the meter's readings as calibration points.
+                         Dim m As frmMain = program.Meter(0)
+                         Assert.Empty(Answering(Agree(), Sub()
+                                                             m.tsmiTrgInternalContinuous.PerformClick()
+                                                             Pump(1500)
+                                                         End Sub))
                      End Sub)
     End Sub
 
     <Fact>
     Public Sub ScalarFrequencyList_KeepsTheNumericLinesOnce()
         program.OnUi(Sub()
-                         Dim lg As frmMeasurementLogger = Scalar(Meter(0), Nothing, Nothing)
+                         Dim lg As frmMeasurementLogger = Scalar(program.Meter(0), Nothing, Nothing)
                          Try
-                             Dim file As String = Path.Combine(Path.GetTempPath(), "PeltaLio.Tests", "freqs.csv")
+                             Dim file As String = Temp("freqs.csv")
                              IO.File.WriteAllLines(file, {"GHz", "1.5", "12.25", "1.5", "2"})
                              lg.tabScalarMeasurements.SelectedIndex = 2
                              Answering(Sub(f, text) SaveAs(f, file), Sub() lg.cmdLoadFreqList.PerformClick())
@@ -316,5 +378,40 @@ Public Class WindowsTests
                          End Try
                      End Sub)
     End Sub
+
+    ''' <summary>
+    ''' Gives the two sensors steady CW signals (no noise), first the meter at index 0; the sensors
+    ''' file as it was.
+    ''' </summary>
+    Private Shared Function Signals(ByVal first As Double, ByVal second As Double) As String
+        Dim file As String = Environment.GetEnvironmentVariable("SENSOR_SIM_FILE")
+        Signals = IO.File.ReadAllText(file)
+        IO.File.WriteAllText(file, String.Format(Globalization.CultureInfo.InvariantCulture, "sn=111111 model=LB480A addr=3 power={0} noise=0{2}sn=222222 model=LB679A addr=9 power={1} noise=0{2}", first, second, vbLf))
+    End Function
+
+    ''' <summary>
+    ''' Answers each message box with OK, or Yes to a question, and each input box with the next of
+    ''' inputs.
+    ''' </summary>
+    Private Shared Function Agree(Optional ByVal inputs As Queue(Of String) = Nothing) As Action(Of Form, String)
+        Return Sub(f, text)
+                   If text Is Nothing Then All(f).OfType(Of TextBox).Single().Text = inputs.Dequeue()
+                   Click(f, If(All(f).Any(Function(c) c.Text = "Yes"), "Yes", "OK"))
+               End Sub
+    End Function
+
+    ''' <summary>
+    ''' Lets the program run until done holds, for at most 10 s.
+    ''' </summary>
+    Private Shared Sub Until(ByVal done As Func(Of Boolean))
+        Dim limit As Date = Now.AddSeconds(10)
+        While Not done() And Now < limit
+            Pump(20)
+        End While
+    End Sub
+
+    Private Shared Function Cells(ByVal lv As ListView) As String()()
+        Return lv.Items.Cast(Of ListViewItem).Select(Function(r) r.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(c) c.Text).ToArray()).ToArray()
+    End Function
 
 End Class
