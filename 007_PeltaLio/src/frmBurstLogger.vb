@@ -242,8 +242,9 @@ Public Class frmBurstLogger
         tmrBuff.Enabled = False
         If (buff.Count > 0) Then
             Me.lv.BeginUpdate()
+            ' The queued rows themselves: under Mono a clone's values are laid out on the first row.
             For Each l As ListViewItem In buff
-                lv.Items.Add(l.Clone)
+                lv.Items.Add(l)
             Next
             buff.Clear()
             Me.lv.EndUpdate()

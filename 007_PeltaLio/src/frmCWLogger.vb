@@ -254,9 +254,10 @@ Partial Public Class frmCWLogger
             lv.BeginUpdate()
 
             ' Rows are copied into the list in arrival order. The buffer is then emptied, so each
-            ' reading appears once.
+            ' reading appears once. The rows themselves: under Mono a clone's values are laid out on
+            ' the first row.
             For Each l As ListViewItem In buff
-                lv.Items.Add(l.Clone)
+                lv.Items.Add(l)
 
             Next
 

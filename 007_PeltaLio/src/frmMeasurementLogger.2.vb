@@ -705,8 +705,9 @@ Partial Public Class frmMeasurementLogger
             Me.lvMeas.BeginUpdate()
 
             For Each itm As ListViewItem In _buff
-                ' Clones are added, so lvMeas never holds the instances kept in _buff.
-                lvMeas.Items.Add(itm.Clone)
+                ' The buffered rows themselves are added (the buffer is cleared below): under Mono a
+                ' clone's values are laid out on the first row, not on their own.
+                lvMeas.Items.Add(itm)
             Next itm ' item in the buffer
 
             ' clear the buffer (fresh start for next timed dataset)

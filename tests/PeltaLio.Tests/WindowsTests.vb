@@ -203,10 +203,10 @@ Public Class WindowsTests
     End Sub
 
     ''' <summary>
-    ''' A logger's jobs, its rows made by measure: rows arrive, none while paused; while paused, Save
-    ''' as the given type (1 csv, 2 tab, 3 txt) writes the header and rows with that separator, Copy
-    ''' puts them on the clipboard tab separated, Delete removes the selected row, a column item
-    ''' hides its column; after Resume, rows arrive again.
+    ''' A logger's jobs, its rows made by measure: rows arrive, their values laid out on them, none
+    ''' while paused; while paused, Save as the given type (1 csv, 2 tab, 3 txt) writes the header
+    ''' and rows with that separator, Copy puts them on the clipboard tab separated, Delete removes
+    ''' the selected row, a column item hides its column; after Resume, rows arrive again.
     ''' </summary>
     Private Shared Sub CheckLogger(ByVal lv As ListView, ByVal pause As Button, ByVal save As ToolStripItem, ByVal copy As ToolStripItem,
                                    ByVal delete As ToolStripItem, ByVal column As ToolStripMenuItem, ByVal type As Integer, ByVal measure As Action)
@@ -217,6 +217,7 @@ Public Class WindowsTests
         Pump(700)
         Dim n As Integer = lv.Items.Count
         Assert.True(n >= 2, "no rows")
+        Assert.Equal(lv.Items(1).Bounds.Y, lv.Items(1).SubItems(2).Bounds.Y)
         measure()
         Pump(700)
         Assert.Equal(n, lv.Items.Count)
