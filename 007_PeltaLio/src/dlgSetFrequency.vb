@@ -86,6 +86,14 @@ Public Class dlgSetFrequency
         Me.Close()
     End Sub
 
+    ''' <summary>
+    ''' Closing with the title bar's X resumes the measurements too; after OK or Cancel the mutex is
+    ''' already released and only the timers are set again.
+    ''' </summary>
+    Private Sub dlgSetFrequency_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
+        CAC.ResumeMeasurements()
+    End Sub
+
 #Region "Frequency Engineering Units Property - MHz or GHz (default) "
     Dim freqUnits As GblThreadDecls.FRQ_UNITS
     ''' <summary>
@@ -168,8 +176,8 @@ Public Class dlgSetFrequency
 
     Friend CAC As New CChangeAttributeController
     ''' <summary>
-    ''' Measurements pause here. Cancel resumes them, and OK resumes them whether the value is
-    ''' accepted or rejected.
+    ''' Measurements pause here. Cancel and closing resume them, and OK resumes them whether the value
+    ''' is accepted or rejected.
     ''' </summary>
     Private Sub dlgSetFrequency_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         CAC.PauseMeasurements()

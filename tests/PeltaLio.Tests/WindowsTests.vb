@@ -60,6 +60,17 @@ Public Class WindowsTests
         End While
     End Sub
 
+    ''' <summary>
+    ''' Whether another thread can take the meter's measurement mutex.
+    ''' </summary>
+    Private Shared Function MutexIsFree(ByVal m As frmMain) As Boolean
+        Return Tasks.Task.Run(Function()
+                                  Dim got As Boolean = m.gblSysMeasMtx.WaitOne(1000)
+                                  If got Then m.gblSysMeasMtx.ReleaseMutex()
+                                  Return got
+                              End Function).Result
+    End Function
+
     <Fact>
     Public Sub Offset_ShowsTheSensorsOffset_OkSendsTheNewOne()
         program.OnUi(Sub()
@@ -85,12 +96,7 @@ Public Class WindowsTests
                          Assert.Equal(was, offset)
                          ' Closed with its title bar's X, it gives the measurements back too.
                          Answering(Sub(f, text) If TypeOf f Is dlgOffset Then f.Close(), Sub() m.mnuOffsetSetup.PerformClick())
-                         Dim free As Boolean = Tasks.Task.Run(Function()
-                                                                  Dim got As Boolean = m.gblSysMeasMtx.WaitOne(1000)
-                                                                  If got Then m.gblSysMeasMtx.ReleaseMutex()
-                                                                  Return got
-                                                              End Function).Result
-                         Assert.True(free, "the meter's measurement mutex is still held")
+                         Assert.True(MutexIsFree(m), "the meter's measurement mutex is still held")
                      End Sub)
     End Sub
 
@@ -146,6 +152,9 @@ Public Class WindowsTests
                          Assert.Equal(2400000000.0, hz)
                          Assert.Equal(2.4, setTo(was / 1000000000.0))
                          Assert.Equal(was, hz)
+                         ' Closed with its title bar's X, it gives the measurements back too.
+                         Answering(Sub(f, text) If TypeOf f Is dlgSetFrequency Then f.Close(), Sub() m.mnuSetFrequency.PerformClick())
+                         Assert.True(MutexIsFree(m), "the meter's measurement mutex is still held")
                      End Sub)
     End Sub
 
