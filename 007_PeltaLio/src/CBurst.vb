@@ -5,7 +5,7 @@ Public Class CPulse
 
 #Region "Members"
     Public Const DEFAULT_MEAS_WAIT As Int64 = 50
-    Private m_ID As Int32
+    Friend m_ID As Int32    ' the sensor's address, which frmMain's Set Address changes
 
     Private m_areTakeOneMeas As AutoResetEvent
     Private m_measMtx As Mutex

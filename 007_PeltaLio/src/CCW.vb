@@ -13,7 +13,7 @@ Public Class CCW
     ''' </summary>
     Public Const DEFAULT_MEAS_WAIT As Long = 50
 
-    Private m_ID As Int32
+    Friend m_ID As Int32    ' the sensor's address, which frmMain's Set Address changes
     Private m_areTakeOneMeas As AutoResetEvent
     Private m_stopMeas As ManualResetEvent
     Private m_latency As Int64

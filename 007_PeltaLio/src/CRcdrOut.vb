@@ -6,7 +6,7 @@ Imports System.Threading
 '''   readings go to measRsltRO.
 ''' </summary>
 Public Class CRcdrOut
-    Private m_ID As Int32
+    Friend m_ID As Int32    ' the sensor's address, which frmMain's Set Address changes
     Private m_gate As ManualResetEvent
     Private m_stopMeas As ManualResetEvent
 

@@ -296,7 +296,7 @@ Partial Public Class frmMain
         unitsChangedCntr = 5
     End Sub
 
-    Private Sub btnPreset_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPreset.Click
+    Private Sub btnPreset_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnPreset.Click, mnuPreset.Click
         Preset()
     End Sub
 

@@ -189,4 +189,125 @@ Partial Public Class frmMain
         End Using
         blnHeaderWritten = True
     End Sub
+
+    Private Sub btnMeasurementMode_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnMeasurementMode.Click
+        If mnuAvgPwr.Checked Then mnuModePeakPwr.PerformClick() Else mnuAvgPwr.PerformClick()
+    End Sub
+
+    Private Sub btnRec_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnRec.Click
+        tsmiEnableRecorder.PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' The power display is the way to the power-units menu.
+    ''' </summary>
+    Private Sub mdsDisplayPwr_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mdsDisplayPwr.Click
+        cmsPwrUnits.Show(Cursor.Position)
+    End Sub
+
+    Private Sub mdsDisplayPwr_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles mdsDisplayPwr.MouseMove
+        mdsDisplayPwr.Cursor = Cursors.Hand
+    End Sub
+
+    ''' <summary>
+    ''' The units of the power display's menu are those of their twins in the Display menu.
+    ''' </summary>
+    Private Sub tsmiPwrUnits_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsmidBm.Click, tsmidBW.Click, tsmidBKW.Click, tsmidbuV.Click, tsmidbmV.Click, tsmidbV.Click, tsmiWatts.Click, tsmiVolts.Click, tsmidbRelative.Click
+        Dim items() As ToolStripMenuItem = {tsmidBm, tsmidBW, tsmidBKW, tsmidbuV, tsmidbmV, tsmidbV, tsmiWatts, tsmiVolts, tsmidbRelative}
+        Dim twins() As ToolStripMenuItem = {mnuPwrUnitsdBm, mnuPwrUnitsdBW, mnuPwrUnitsdBkW, mnuPwrUnitsdBuV, mnuPwrUnitsdBmV, mnuPwrUnitsdBV, mnuPwrUnitsWatts, mnuPwrUnitsVolts, mnuPwrUnitsdBRel}
+        twins(Array.IndexOf(items, sender)).PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' The five update rates, slowest to fastest: the clicked one is checked (Ctrl+ and Ctrl- step
+    ''' from it) and sets the measurement threads' pause from TIMER_INTERVALS.
+    ''' </summary>
+    Private Sub mnuUpdateRate_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuVerySlowUpdateRate.Click, mnuSlowUpdateRate.Click, mnuMediumUpdateRate.Click, mnuFastUpdateRate.Click, mnuFastestUpdateRate.Click
+        For Each item As ToolStripMenuItem In mnuUpdateRate.DropDownItems
+            item.Checked = item Is sender
+        Next
+        gblSysMeasMtx.WaitOne()
+        m_CWMeas.Latency = TIMER_INTERVALS(mnuUpdateRate.DropDownItems.IndexOf(sender))
+        m_PulseMeas.Latency = m_CWMeas.Latency
+        gblSysMeasMtx.ReleaseMutex()
+    End Sub
+
+    ''' <summary>
+    ''' Trigger in inverted, trigger out enabled and inverted (checked on click) send their new
+    ''' state; the workers call the driver, so they run under the mutex here.
+    ''' </summary>
+    Private Sub mnuTriggerInOut_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuTriggerInInverted.Click, mnuTriggerOutEnabled.Click, mnuTriggerOutInverted.Click
+        Dim st As FEATURE_STATE = IIf(CType(sender, ToolStripMenuItem).Checked, FEATURE_STATE.ST_ON, FEATURE_STATE.ST_OFF)
+        gblSysMeasMtx.WaitOne()
+        If sender Is mnuTriggerInInverted Then
+            SetupTriggerInInvertButtons(st)
+        ElseIf sender Is mnuTriggerOutEnabled Then
+            SetupTriggerOutMenusButtons(st)
+        Else
+            SetupTriggerOutInvertButtons(st)
+        End If
+        gblSysMeasMtx.ReleaseMutex()
+    End Sub
+
+    ''' <summary>
+    ''' Gives the sensor a new address that no other sensor holds; the caption and the measurement
+    ''' threads follow it.
+    ''' </summary>
+    Private Sub mnuSetAddress_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuSetAddress.Click
+        Dim dlg As New dlgSetAddress With {.Address = currDevNet.DeviceAddress}
+        If dlg.ShowDialog() <> DialogResult.OK OrElse dlg.Address = currDevNet.DeviceAddress Then Exit Sub
+        gblSysMeasMtx.WaitOne()
+        Dim done As Boolean = LB_WillAddressConflict(dlg.Address) = 0 AndAlso LB_SetAddress_Idx(currDevNet.DeviceIndex, dlg.Address) > 0
+        If done Then
+            Me.Text = Me.Text.Replace("Addr=" & currDevNet.DeviceAddress, "Addr=" & dlg.Address)
+            currDevNet.DeviceAddress = dlg.Address
+            currDev.DeviceAddress = dlg.Address
+            m_CWMeas.m_ID = dlg.Address
+            m_PulseMeas.m_ID = dlg.Address
+            m_RecorderOutMeas.m_ID = dlg.Address
+        End If
+        gblSysMeasMtx.ReleaseMutex()
+        If Not done Then MsgBox("Address " & dlg.Address & " is held by another sensor.", vbExclamation, "Set Address")
+    End Sub
+
+    ''' <summary>
+    ''' Stores the sensor's state in a register, the counterpart of Recall (the dialog counts from
+    ''' 1, the driver from 0).
+    ''' </summary>
+    Private Sub tsmiStore_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsmiStore.Click
+        dlgStore.register = 1
+        If dlgStore.ShowDialog() <> DialogResult.OK Then Exit Sub
+        gblSysMeasMtx.WaitOne()
+        LB_Store(currDevNet.DeviceAddress, dlgStore.register - 1)
+        gblSysMeasMtx.ReleaseMutex()
+    End Sub
+
+    ''' <summary>
+    ''' The two smaller layouts, one at a time: Compact keeps the digital display with its slider
+    ''' and buttons, Very Compact the display alone without the toolbar. Unchecking either goes
+    ''' back to the default layout, which clicks a checked one to leave it.
+    ''' </summary>
+    Private Sub mnuViewCompactDisplay_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuViewCompactDisplay.Click, mnuViewVeryCompactDisplay.Click
+        Dim very As Boolean = sender Is mnuViewVeryCompactDisplay
+        ToolStrip2.Visible = Not (very And mnuViewVeryCompactDisplay.Checked)
+        ' The slider and buttons cut off below the display give no scroll bars.
+        spcMain.Panel1.AutoScroll = ToolStrip2.Visible
+        If CType(sender, ToolStripMenuItem).Checked Then
+            mnuViewCompactDisplay.Checked = Not very
+            mnuViewVeryCompactDisplay.Checked = very
+            mnuViewAnalog.Checked = False
+            mnuViewDigital.Checked = True
+            spcMain.Panel1Collapsed = False
+            spcMain.Panel2Collapsed = True
+            Me.ClientSize = New Size(ClientSize.Width, IIf(very, pnlDisplay.Bottom, slFreq.Bottom) + 8)
+        Else
+            mnuDefaultConfig.PerformClick()
+        End If
+    End Sub
+
+    Private Sub mnuHelpAbout_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuHelpAbout.Click
+        With My.Application.Info
+            MsgBox(.Title & " " & .Version.ToString() & vbCrLf & .Copyright, vbInformation, "About " & .Title)
+        End With
+    End Sub
 End Class

@@ -288,7 +288,7 @@ Partial Public Class frmMain
     REM <         You have to single measurement and set the measurement  >
     REM <                         mode to single                          >
     REM <=================================================================>
-    Private Sub btnMeasure_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMeasure.Click
+    Private Sub btnMeasure_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMeasure.Click, mnuSingleMeas.Click
         ' A press while blnMeasuring is set does nothing.
         If Not blnMeasuring Then
 
@@ -402,7 +402,7 @@ Partial Public Class frmMain
     REM <               Of the device to identify the device              >
     REM <=================================================================>
 
-    Private Sub btnID_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnID.Click
+    Private Sub btnID_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnID.Click, mnuID.Click
 
         ' In VB a String compared = Nothing is also True for an empty string, so the LED blinks
         ' only when a serial number is set.

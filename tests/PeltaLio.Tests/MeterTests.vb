@@ -3,8 +3,9 @@ Imports PeltaLio
 
 ''' <summary>
 ''' The meter window's readings and menus against the fixture's two sensors, given a steady signal
-''' (no noise) for the test and their own signals back after it: the first, an LB480A at address 3,
-''' at -12.5 dBm CW; the second, an LB679A, 0 dBm pulses of 10 us every 100 us.
+''' (no noise) for the test: the first, an LB480A at address 3, at -12.5 dBm CW; the second, an
+''' LB679A, 0 dBm pulses of 10 us every 100 us. After it, their own signals come back and the
+''' meters go back to CW, dBm and continuous triggering.
 ''' </summary>
 <Collection("Program")>
 Public Class MeterTests
@@ -21,6 +22,7 @@ Public Class MeterTests
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
+        program.OnUi(Sub() Array.ForEach({0, 1}, Sub(i) Meter(i)))
         File.WriteAllText(simFile, signals)
     End Sub
 
@@ -35,10 +37,10 @@ Public Class MeterTests
     End Function
 
     ''' <summary>
-    ''' Lets the program run until done holds, for at most 10 s; whether it holds.
+    ''' Lets the program run until done holds, for at most the given time; whether it holds.
     ''' </summary>
-    Private Shared Function Until(ByVal done As Func(Of Boolean)) As Boolean
-        Dim limit As Date = Now.AddSeconds(10)
+    Private Shared Function Until(ByVal done As Func(Of Boolean), Optional ByVal seconds As Double = 10) As Boolean
+        Dim limit As Date = Now.AddSeconds(seconds)
         While Not done() And Now < limit
             Application.DoEvents()
             Threading.Thread.Sleep(20)
@@ -47,20 +49,52 @@ Public Class MeterTests
     End Function
 
     ''' <summary>
-    ''' Runs click while a timer hands the modal dialog of type T that it opens to answer.
+    ''' Runs click while a timer hands the modal dialog of type T that it opens to answer, then
+    ''' clicks its OK, and hands each message box's caption to box, then clicks its default button;
+    ''' the captions.
     ''' </summary>
-    Private Shared Sub Answering(Of T As dlgSetupBase)(ByVal answer As Action(Of T), ByVal click As Action)
+    Private Shared Function Answering(Of T As dlgSetupBase)(ByVal answer As Action(Of T), ByVal click As Action, Optional ByVal box As Action(Of String) = Nothing) As List(Of String)
+        Dim boxes As New List(Of String), busy As Boolean
         Using tmr As New System.Windows.Forms.Timer With {.Interval = 50}
             AddHandler tmr.Tick, Sub()
-                                     For Each d As T In Application.OpenForms.OfType(Of T).Where(Function(f) f.Visible).ToArray()
-                                         answer(d)
-                                         d.OK_Button.PerformClick()
+                                     If busy Then Return
+                                     busy = True
+                                     For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal And x.Visible).ToArray()
+                                         If TypeOf f Is T Then
+                                             answer(f)
+                                             CType(f, T).OK_Button.PerformClick()
+                                         Else
+                                             boxes.Add(f.Text)
+                                             box?.Invoke(f.Text)
+                                             f.AcceptButton.PerformClick()
+                                         End If
                                      Next
+                                     busy = False
                                  End Sub
             tmr.Start()
             click()
         End Using
-    End Sub
+        Return boxes
+    End Function
+
+    ''' <summary>
+    ''' Answers the dialog of type T that click opens with the number n in its entry.
+    ''' </summary>
+    Private Shared Function Entering(Of T As dlgSetupBase)(ByVal n As Integer, ByVal click As ToolStripItem) As List(Of String)
+        Return Answering(Of T)(Sub(d) d.Controls.OfType(Of LBNumEntry).Single().DecimalValue = n, AddressOf click.PerformClick)
+    End Function
+
+    ''' <summary>
+    ''' The number of CW readings that m hands on while the program runs for the given time.
+    ''' </summary>
+    Private Shared Function Readings(ByVal m As frmMain, ByVal seconds As Double) As Integer
+        Dim count As Integer
+        Dim counter As ICWMeasurementSource.NewCWDataEventHandler = Sub(s, f, v) count += 1
+        AddHandler m.NewCWData, counter
+        Until(Function() False, seconds)
+        RemoveHandler m.NewCWData, counter
+        Return count
+    End Function
 
     <Fact>
     Public Sub CwReading_InTheDisplayUnits_OnTheDisplayAndTheGauge()
@@ -77,11 +111,13 @@ Public Class MeterTests
     Public Sub PulseReadings_OnTheirDisplays()
         program.OnUi(Sub()
                          Dim m As frmMain = Meter(1)
-                         m.mnuModePeakPwr.PerformClick()
+                         m.btnMeasurementMode.PerformClick()
+                         Assert.True(m.mnuModePeakPwr.Checked)
                          Assert.True(Until(Function() m.mdsDC.DisplayText = "DC  10.000 %"), m.mdsDC.DisplayText)
                          Assert.Equal({"0.000 dBm", "Pk  0.000 dBm", "Avg -10.000 dBm", "CrF 10.000 dB"},
                                       {m.mdsDisplayPwr.DisplayText.Trim(), m.mdsPk.DisplayText, m.mdsAvg.DisplayText, m.mdsCrF.DisplayText})
-                         m.mnuAvgPwr.PerformClick()
+                         m.btnMeasurementMode.PerformClick()
+                         Assert.True(m.mnuAvgPwr.Checked)
                          Assert.False(m.mdsPk.Visible)
                      End Sub)
     End Sub
@@ -131,5 +167,149 @@ Public Class MeterTests
                          Assert.Equal({"111111", "1.000000", "-12.500"}, lv.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Skip(1).Take(3).Select(Function(s) s.Text))
                          m.frmCWLog1.Close()
                      End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub UpdateRate_SlowestAndFastest_SetHowOftenReadingsCome()
+        program.OnUi(Sub()
+                         Dim m As frmMain = Meter(0)
+                         m.mnuVerySlowUpdateRate.PerformClick()
+                         Assert.Equal({True, False, False, False, False}, m.mnuUpdateRate.DropDownItems.Cast(Of ToolStripMenuItem).Select(Function(i) i.Checked))
+                         Readings(m, 0.5)
+                         Assert.InRange(Readings(m, 2), 0, 1)
+                         m.mnuFastestUpdateRate.PerformClick()
+                         Assert.True(m.mnuFastestUpdateRate.Checked And Not m.mnuVerySlowUpdateRate.Checked)
+                         Readings(m, 4.5)
+                         Assert.InRange(Readings(m, 1), 6, 40)
+                         m.mnuMediumUpdateRate.PerformClick()
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SingleTrigger_NoReadingUntilSingleMeas()
+        program.OnUi(Sub()
+                         Dim m As frmMain = Meter(0)
+                         m.tsmiTrgInternalSingle.PerformClick()
+                         Assert.True(m.mnuSingleMeas.Enabled)
+                         Readings(m, 1)
+                         Assert.Equal(0, Readings(m, 1))
+                         m.mnuSingleMeas.PerformClick()
+                         Assert.Equal(1, Readings(m, 1))
+                         Assert.Equal("Single Meas", m.btnMeasure.Text)
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TriggerInAndOut_ItemsSendTheirStateToTheSensor()
+        program.OnUi(Sub()
+                         Dim m As frmMain = Meter(0)
+                         Dim outOn, inInv, outInv As FEATURE_STATE
+                         m.mnuTriggerOutEnabled.PerformClick()
+                         m.mnuTriggerInInverted.PerformClick()
+                         m.mnuTriggerOutInverted.PerformClick()
+                         LB_GetTTLTriggerOutEnabled(m.Addr, outOn)
+                         LB_GetTTLTriggerInInverted(m.Addr, inInv)
+                         LB_GetTTLTriggerOutInverted(m.Addr, outInv)
+                         Assert.Equal({FEATURE_STATE.ST_ON, FEATURE_STATE.ST_ON, FEATURE_STATE.ST_ON}, {outOn, inInv, outInv})
+                         m.btnTriggerOut.PerformClick()
+                         m.mnuTriggerInInverted.PerformClick()
+                         m.mnuTriggerOutInverted.PerformClick()
+                         LB_GetTTLTriggerOutEnabled(m.Addr, outOn)
+                         LB_GetTTLTriggerInInverted(m.Addr, inInv)
+                         LB_GetTTLTriggerOutInverted(m.Addr, outInv)
+                         Assert.Equal({FEATURE_STATE.ST_OFF, FEATURE_STATE.ST_OFF, FEATURE_STATE.ST_OFF}, {outOn, inInv, outInv})
+                         Assert.False(m.mnuTriggerOutEnabled.Checked)
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SetAddress_MovesTheSensorAndItsMeasurements_RefusesAnAddressInUse()
+        program.OnUi(Sub()
+                         Dim m As frmMain = Meter(0)
+                         Assert.Empty(Entering(Of dlgSetAddress)(5, m.mnuSetAddress))
+                         Assert.Equal(5, LB_GetAddress_SN("111111"))
+                         Assert.EndsWith("SN=111111  Addr=5", m.Text)
+                         File.WriteAllText(simFile, File.ReadAllText(simFile).Replace("power=-12.5", "power=-7.25"))
+                         Assert.True(Until(Function() m.mdsDisplayPwr.DisplayText.Trim() = "-7.250 dBm"), m.mdsDisplayPwr.DisplayText)
+                         Assert.Equal({"Set Address"}, Entering(Of dlgSetAddress)(9, m.mnuSetAddress))
+                         Assert.Equal(5, m.Addr)
+                         Entering(Of dlgSetAddress)(3, m.mnuSetAddress)
+                         Assert.Equal(3, LB_GetAddress_SN("111111"))
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Store_ThenRecall_BringsTheStoredUnitsBack()
+        program.OnUi(Sub()
+                         Dim m As frmMain = Meter(0)
+                         m.mnuPwrUnitsdBW.PerformClick()
+                         Entering(Of dlgStore)(4, m.tsmiStore)
+                         m.mnuPwrUnitsdBm.PerformClick()
+                         Entering(Of dlgRecall)(4, m.tsmiRecall)
+                         Assert.True(m.mnuPwrUnitsdBW.Checked)
+                         Assert.True(Until(Function() m.mdsDisplayPwr.DisplayText.Trim() = "-42.500 dBW"), m.mdsDisplayPwr.DisplayText)
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub PowerDisplayMenu_ItsUnitsAreTheDisplayMenus()
+        program.OnUi(Sub()
+                         Dim m As frmMain = Meter(0)
+                         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(m.mdsDisplayPwr, {EventArgs.Empty})
+                         Assert.True(m.cmsPwrUnits.Visible)
+                         m.tsmidBW.PerformClick()
+                         m.cmsPwrUnits.Close()
+                         Assert.True(m.mnuPwrUnitsdBW.Checked And m.tsmidBW.Checked)
+                         Assert.True(Until(Function() m.mdsDisplayPwr.DisplayText.Trim() = "-42.500 dBW"), m.mdsDisplayPwr.DisplayText)
+                         m.tsmiVolts.PerformClick()
+                         Assert.True(Until(Function() m.mdsDisplayPwr.DisplayText.Trim() = "53.026 mV"), m.mdsDisplayPwr.DisplayText)
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub CompactViews_OneAtATime_DefaultLayoutLeavesThem()
+        program.OnUi(Sub()
+                         Dim m As frmMain = Meter(0)
+                         m.mnuViewCompactDisplay.PerformClick()
+                         Assert.True(m.spcMain.Panel2Collapsed And m.ToolStrip2.Visible)
+                         Assert.Equal(m.slFreq.Bottom + 8, m.ClientSize.Height)
+                         m.mnuViewVeryCompactDisplay.PerformClick()
+                         Assert.False(m.mnuViewCompactDisplay.Checked Or m.ToolStrip2.Visible)
+                         Assert.Equal(m.pnlDisplay.Bottom + 8, m.ClientSize.Height)
+                         m.mnuDefaultConfig.PerformClick()
+                         Assert.False(m.mnuViewVeryCompactDisplay.Checked Or m.spcMain.Panel2Collapsed)
+                         Assert.True(m.ToolStrip2.Visible)
+                         Assert.Equal(New Drawing.Size(904, 418), m.Size)
+                         m.mnuViewCompactDisplay.PerformClick()
+                         m.mnuViewCompactDisplay.PerformClick()
+                         Assert.False(m.spcMain.Panel2Collapsed)
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Recorder_ShowsTheRecorderReadingsWhileOn_LeavingPresetsTheMeter()
+        program.OnUi(Sub()
+                         Dim m As frmMain = Meter(0)
+                         Dim onAfter, onWhileOn As FEATURE_STATE
+                         Dim shown As String = Nothing
+                         Dim boxes As List(Of String) = Answering(Of dlgSetupBase)(Nothing, AddressOf m.btnRec.PerformClick,
+                             Sub(caption)
+                                 If Not caption.StartsWith("Recorder Out") Then Return
+                                 LB_GetRecorderOutEnabled(m.Addr, onWhileOn)
+                                 File.WriteAllText(simFile, File.ReadAllText(simFile).Replace("power=-12.5", "power=-4"))
+                                 Until(Function() m.mdsDisplayPwr.DisplayText.Trim() = "-4.000 dBm")
+                                 shown = m.mdsDisplayPwr.DisplayText.Trim()
+                             End Sub)
+                         Assert.Equal({"Entering Recorder Out", "Recorder Out - SN:111111 Addr: 3", "Exit Recorder Out"}, boxes)
+                         Assert.Equal("-4.000 dBm", shown)
+                         LB_GetRecorderOutEnabled(m.Addr, onAfter)
+                         Assert.Equal({FEATURE_STATE.ST_ON, FEATURE_STATE.ST_OFF}, {onWhileOn, onAfter})
+                         Assert.True(m.tmrCW.Enabled And Not m.tmrRO.Enabled)
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub About_ShowsTheProgramsNameAndVersion()
+        program.OnUi(Sub() Assert.Equal({"About PeltaLio"}, Answering(Of dlgSetupBase)(Nothing, AddressOf Meter(0).mnuHelpAbout.PerformClick)))
     End Sub
 End Class

@@ -15,7 +15,8 @@ Public Class ProgramFixture
     Friend picker As dlgSelectDevice
 
     Public Sub New()
-        Dim dir As String = Path.Combine(Path.GetTempPath(), "PeltaLio.Tests")
+        ' A folder of this test process's own, so that test runs side by side keep their sensors apart.
+        Dim dir As String = Path.Combine(Path.GetTempPath(), "PeltaLio.Tests", Diagnostics.Process.GetCurrentProcess().Id.ToString())
         If Directory.Exists(dir) Then Directory.Delete(dir, True)
         Directory.CreateDirectory(dir)
         File.WriteAllText(Path.Combine(dir, "sensors.txt"), "sn=111111 model=LB480A addr=3" & vbLf &
