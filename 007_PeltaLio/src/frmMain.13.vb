@@ -141,11 +141,11 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Whether a reading is to be shown: not in the first ticks after a units change (a reading
-    ''' taken before it is in the old units) nor while a measurement is set up. A failed reading
-    ''' checks that the sensor is still there.
+    ''' taken before it is in the old units; in single triggering none is taken before it is asked
+    ''' for) nor while a measurement is set up. A failed reading checks that the sensor is still there.
     ''' </summary>
     Private Function NewReading(ByVal changed As Boolean, ByVal success As Boolean) As Boolean
-        If unitsChangedCntr > 0 Then
+        If unitsChangedCntr > 0 AndAlso Not SingleTrigger() Then
             unitsChangedCntr -= 1
             Return False
         End If

@@ -15,7 +15,7 @@ Public Class WindowsTests
     ''' Runs job while a timer hands each modal window it opens to answer, which clicks one of its
     ''' buttons; returns the texts of the message boxes seen.
     ''' </summary>
-    Friend Shared Function Answering(ByVal answer As Action(Of Form, String), ByVal job As Action) As List(Of String)
+    Private Shared Function Answering(ByVal answer As Action(Of Form, String), ByVal job As Action) As List(Of String)
         Dim seen As New List(Of String), busy As Boolean
         Using t As New System.Windows.Forms.Timer With {.Interval = 50}
             AddHandler t.Tick, Sub()
@@ -41,7 +41,7 @@ Public Class WindowsTests
         All(f).OfType(Of Button).First(Function(b) b.Text.Replace("&", "") = text).PerformClick()
     End Sub
 
-    Friend Shared Function All(ByVal c As Control) As IEnumerable(Of Control)
+    Private Shared Function All(ByVal c As Control) As IEnumerable(Of Control)
         Return {c}.Concat(c.Controls.Cast(Of Control).SelectMany(Function(x) All(x)))
     End Function
 
@@ -52,7 +52,7 @@ Public Class WindowsTests
         Return Path.Combine(Path.GetDirectoryName(Environment.GetEnvironmentVariable("SENSOR_SIM_FILE")), name)
     End Function
 
-    Friend Shared Sub Pump(ByVal ms As Integer)
+    Private Shared Sub Pump(ByVal ms As Integer)
         Dim until As Date = Now.AddMilliseconds(ms)
         While Now < until
             Application.DoEvents()
@@ -311,7 +311,7 @@ Public Class WindowsTests
     ''' Opens Scalar Measurements from the meter and sets it up: on the reflection tab (through =
     ''' Nothing) or the through tab (0 gain, 1 loss), with the reference meter or none.
     ''' </summary>
-    Friend Function Scalar(ByVal meas As frmMain, ByVal ref As frmMain, ByVal through As Integer?) As frmMeasurementLogger
+    Private Shared Function Scalar(ByVal meas As frmMain, ByVal ref As frmMain, ByVal through As Integer?) As frmMeasurementLogger
         ' In single triggering first, so that no reading of the continuous one arrives late.
         For Each m As frmMain In {meas, ref}.Where(Function(x) x IsNot Nothing)
             m.tsmiTrgInternalSingle.PerformClick()
@@ -423,5 +423,124 @@ Public Class WindowsTests
     Private Shared Function Cells(ByVal lv As ListView) As String()()
         Return lv.Items.Cast(Of ListViewItem).Select(Function(r) r.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(c) c.Text).ToArray()).ToArray()
     End Function
+
+    <Fact>
+    Public Sub ScalarReflection_WithAReferenceSensor_VswrReturnLossAndRhoOfTheTwoLevels()
+        program.OnUi(Sub()
+                         Dim ref As frmMain = program.Meter(0), meas As frmMain = program.Meter(1), lg As frmMeasurementLogger = Nothing
+                         Dim was As String = Signals(-10, -30)
+                         Try
+                             lg = Scalar(meas, ref, Nothing)
+                             lg.tabScalarMeasurements.SelectedIndex = 1
+                             Answering(Agree(New Queue(Of String)({"1", "0.5"})), Sub() lg.cmdCalibrationListInsert.PerformClick())
+                             lg.tabScalarMeasurements.SelectedIndex = 0
+                             lg.udFreqGHz.Value = 1.5D
+                             Answering(Agree(), Sub()
+                                                    lg.cmdMeas.PerformClick()
+                                                    Until(Function() lg.lvMeas.Items.Count > 0)
+                                                End Sub)
+                             Assert.Equal({1500000000.0, 1500000000.0}, {ref.GetFrequency(), meas.GetFrequency()})
+                             ' -30 - -10 dBm less the 0.5 dB point: -20.5 dB, whose rho is 0.094.
+                             Assert.Equal({"000001", "1.500000", "1.208", "20.500", "0.094", "222222", "-30.000", "111111", "-10.000", "0.500"}, Cells(lg.lvMeas).Single().Take(10))
+                         Finally
+                             IO.File.WriteAllText(Environment.GetEnvironmentVariable("SENSOR_SIM_FILE"), was)
+                             lg?.Close()
+                             For Each m As frmMain In {ref, meas}
+                                 m.SetFrequency(1000000000.0)
+                                 m.tsmiTrgInternalContinuous.PerformClick()
+                             Next
+                         End Try
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ScalarThrough_OneSensor_CalibratedAllAndOnePoint_AutoMeasuredAndRemeasured()
+        program.OnUi(Sub()
+                         Dim meas As frmMain = program.Meter(0), lg As frmMeasurementLogger = Nothing
+                         Dim was As String = Signals(-10, 0)
+                         Try
+                             lg = Scalar(meas, Nothing, 0)
+                             lg.tabScalarMeasurements.SelectedIndex = 1
+                             lg.udCorrStepFreq.Value = 0.5D
+                             lg.cmdAddCalibration.PerformClick()
+                             Dim cal As Func(Of String) = Function() String.Join(" ", lg.lvCal.Items.Cast(Of ListViewItem).Select(Function(r) r.SubItems(1).Text))
+                             Dim seen As List(Of String) = Answering(Agree(), Sub()
+                                                                                   lg.cmdCalAll.PerformClick()
+                                                                                   Until(Function() Not lg.tmrCalibrationMeasurements.Enabled And cal() = "-10.0000 -10.0000 -10.0000")
+                                                                               End Sub)
+                             Assert.Equal({"Setup for calibration", "Set source frequency to 1.000000 GHz", "Set source frequency to 1.500000 GHz",
+                                           "Set source frequency to 2.000000 GHz", "Calibration complete", "Calibration enabled"}, seen)
+                             Signals(-13, 0)
+                             lg.lvCal.Items(1).Selected = True
+                             Answering(Agree(), Sub()
+                                                    lg.cmdCalSelected.PerformClick()
+                                                    Until(Function() cal() = "-10.0000 -13.0000 -10.0000")
+                                                End Sub)
+                             Assert.Equal("-10.0000 -13.0000 -10.0000", cal())
+                             lg.tabScalarMeasurements.SelectedIndex = 0
+                             Answering(Agree(), Sub()
+                                                    lg.cmdAutoMeas.PerformClick()
+                                                    Until(Function() lg.lvMeas.Items.Count = 3)
+                                                End Sub)
+                             Assert.Equal({"1.000000 -3.000 111111 -13.000 -10.000", "1.500000 0.000 111111 -13.000 -13.000", "2.000000 -3.000 111111 -13.000 -10.000"},
+                                          Cells(lg.lvMeas).Select(Function(r) String.Join(" ", r(1), r(2), r(5), r(6), r(9))))
+                             Signals(-14, 0)
+                             lg.lvMeas.Items(2).Selected = True
+                             Answering(Agree(), Sub()
+                                                    lg.cmdRemeasPt.PerformClick()
+                                                    Until(Function() Cells(lg.lvMeas).Any(Function(r) r(2) = "-4.000"))
+                                                End Sub)
+                             Assert.Equal({"000001 -3.000", "000002 0.000", "000003 -4.000"}, Cells(lg.lvMeas).Select(Function(r) r(0) & " " & r(2)).OrderBy(Function(r) r))
+                         Finally
+                             IO.File.WriteAllText(Environment.GetEnvironmentVariable("SENSOR_SIM_FILE"), was)
+                             lg?.Close()
+                             meas.tsmiTrgInternalContinuous.PerformClick()
+                         End Try
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ScalarLogger_CalibrationOff_PauseSaveCopyColumns_MeasFollowsTheTrigger()
+        program.OnUi(Sub()
+                         Dim meas As frmMain = program.Meter(0), lg As frmMeasurementLogger = Nothing
+                         Dim was As String = Signals(-10, 0)
+                         Try
+                             lg = Scalar(meas, Nothing, Nothing)
+                             Assert.True(lg.cmdMeas.Enabled)
+                             meas.mnuInternalContinuous.PerformClick()
+                             Assert.False(lg.cmdMeas.Enabled)
+                             meas.mnuInternalSingle.PerformClick()
+                             lg.tabScalarMeasurements.SelectedIndex = 1
+                             lg.cmdAddCalibration.PerformClick()
+                             lg.tabScalarMeasurements.SelectedIndex = 0
+                             Answering(Agree(), Sub()
+                                                    lg.cmdMeas.PerformClick()
+                                                    Until(Function() lg.lvMeas.Items.Count = 1)
+                                                End Sub)
+                             lg.cmdPause.PerformClick()
+                             meas.btnMeasure.PerformClick()
+                             Pump(1500)
+                             lg.cmdPause.PerformClick()
+                             meas.btnMeasure.PerformClick()
+                             Until(Function() lg.lvMeas.Items.Count = 2)
+                             Dim rows()() As String = Cells(lg.lvMeas)
+                             Assert.Equal({"000001", "1.000000", "", "", "", "111111", "-10.000", "-", "-", "0.000"}, rows(0).Take(10))
+                             Assert.Equal("000002", rows(1)(0))
+                             Assert.Equal(lg.lvMeas.Items(1).Bounds.Y, lg.lvMeas.Items(1).SubItems(6).Bounds.Y)
+                             Dim file As String = Temp("scalar.csv")
+                             Answering(Sub(f, text) SaveAs(f, file), Sub() lg.SaveToolStripButton.PerformClick())
+                             Dim header As String = "Idx,Freq (GHz),VSWR,Return Loss,Rho,Meas Sensor,Meas Value,Ref Sensor,Ref Value,Corr (dB),Date,Time,"
+                             Assert.Equal({header}.Concat(rows.Select(Function(r) String.Join(",", r) & ",")), IO.File.ReadAllLines(file))
+                             lg.CopyToolStripButton.PerformClick()
+                             Assert.Equal(rows.Select(Function(r) String.Join(vbTab, r) & vbTab), Clipboard.GetText().Split({vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries).Skip(1))
+                             lg.mnuMeasValue.PerformClick()
+                             Assert.Equal(0, lg.lvMeas.Columns(CInt(lg.mnuMeasValue.Tag)).Width)
+                         Finally
+                             IO.File.WriteAllText(Environment.GetEnvironmentVariable("SENSOR_SIM_FILE"), was)
+                             lg?.Close()
+                             meas.tsmiTrgInternalContinuous.PerformClick()
+                         End Try
+                     End Sub)
+    End Sub
 
 End Class
