@@ -1,6 +1,6 @@
 /* Stand-in for the profile-string functions of kernel32.dll (Windows), for 004_Setup under Mono:
    the program's App.config maps kernel32.dll to this library, which Setup.vbproj builds with gcc.
-   It reads and writes the INI file itself, by Windows' rules: '\' separates folders, section and
+   It reads the INI file itself, by Windows' rules: '\' separates folders, section and
    key names match in any case, spaces around names and values are dropped, and lines starting
    with ';' are comments. Strings come as UTF-8 (CharSet.Auto under Mono), so sizes count bytes.
    It holds the two functions of modWin32API that the program calls (through IniFile). */
@@ -11,17 +11,17 @@
 #include <strings.h>
 
 #define LINE 4096
-typedef struct { int n; char **line; char path[LINE]; } ini_t;
+typedef struct { int n; char **line; } ini_t;
 typedef struct { char *buf; unsigned size, len; } out_t;
 
 static void load(ini_t *f, const char *file) {
-  char buf[LINE], *s;
+  char buf[LINE], path[LINE], *s;
   FILE *fp;
   f->n = 0;
   f->line = NULL;
-  snprintf(f->path, LINE, "%s", file);
-  for (s = f->path; *s; s++) if (*s == '\\') *s = '/';
-  if (!(fp = fopen(f->path, "r"))) return;
+  snprintf(path, LINE, "%s", file);
+  for (s = path; *s; s++) if (*s == '\\') *s = '/';
+  if (!(fp = fopen(path, "r"))) return;
   while (fgets(buf, LINE, fp)) {
     buf[strcspn(buf, "\r\n")] = 0;
     f->line = realloc(f->line, (f->n + 1) * sizeof(char *));
@@ -76,14 +76,13 @@ static int section(ini_t *f, const char *app, int *end) {
   return at;
 }
 
-/* The line of key in section app (its value in val), or -1. */
-static int find(ini_t *f, const char *app, const char *key, char *val, int *at, int *end) {
+/* 1 if section app holds key (its value in val), else 0. */
+static int find(ini_t *f, const char *app, const char *key, char *val) {
   char k[LINE];
-  int i;
-  *at = section(f, app, end);
-  for (i = *at + 1; *at >= 0 && i < *end; i++)
-    if (entry(f, i, k, val) && !strcasecmp(k, key)) return i;
-  return -1;
+  int i, end, at = section(f, app, &end);
+  for (i = at + 1; at >= 0 && i < end; i++)
+    if (entry(f, i, k, val) && !strcasecmp(k, key)) return 1;
+  return 0;
 }
 
 /* Adds s with its null to a list that ends with a second null; the first string that does not
@@ -102,9 +101,9 @@ static int done(out_t *o) {
 int GetPrivateProfileInt(const char *app, const char *key, int def, const char *file) {
   ini_t f;
   char v[LINE];
-  int at, end, found;
+  int found;
   load(&f, file);
-  found = find(&f, app, key, v, &at, &end) >= 0;
+  found = find(&f, app, key, v);
   unload(&f);
   return found ? (int)strtol(v, NULL, 10) : def;
 }
