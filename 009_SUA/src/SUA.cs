@@ -146,7 +146,7 @@ namespace SUA
         private static bool AutoStartIsSetup()
         {
             // create a File Info record to the link
-            FileInfo lnk = new FileInfo(Path.Combine(StartupFolder(), DALLAREN_AUTOSTART_LINK));
+            FileInfo lnk = new FileInfo(StartupFolder() + "\\" + DALLAREN_AUTOSTART_LINK);
 
             // if it exists then return true
             return lnk.Exists;
@@ -335,13 +335,13 @@ namespace SUA
 
                 WshShell shell = new WshShell();
                 // Same Startup folder and file name that AutoStartIsSetup looks for.
-                IWshRuntimeLibrary.WshShortcut sc = (IWshRuntimeLibrary.WshShortcut) shell.CreateShortcut(Path.Combine(userStartupPath, DALLAREN_AUTOSTART_LINK));
+                IWshRuntimeLibrary.WshShortcut sc = (IWshRuntimeLibrary.WshShortcut) shell.CreateShortcut(userStartupPath + "\\" + DALLAREN_AUTOSTART_LINK);
 
                 // the dallaren_48x48.ico is placed in the directory of the executable
-                string iconFullPathName = Path.Combine(executableStartPath, DALLAREN_ICON_RESOURCE_NAME);
+                string iconFullPathName = executableStartPath + "\\" + DALLAREN_ICON_RESOURCE_NAME;
 
                 sc.WindowStyle = 1;
-                sc.IconLocation = iconFullPathName;
+                sc.IconLocation = executableStartPath + "\\" + DALLAREN_ICON_RESOURCE_NAME;
 
                 // create the icon file if it does not exists
                 FileInfo icoFileInfo = new FileInfo(iconFullPathName);
@@ -377,7 +377,7 @@ namespace SUA
                 if (AutoStartIsSetup())
                 {
                     // remove the link from the Startup folder
-                    FileSystem.Kill(Path.Combine(StartupFolder(), DALLAREN_AUTOSTART_LINK));
+                    FileSystem.Kill(StartupFolder() + "\\" + DALLAREN_AUTOSTART_LINK);
                 }
             }
         }
