@@ -100,7 +100,6 @@ public abstract class LB_API2_Declarations
         static string Str(object v) => v is double x ? x.ToString("G17", CultureInfo.InvariantCulture)
             : v is ResponsePoints[] r ? string.Join(",", r.Select(p => Str(p.Frequency) + ":" + Str(p.Amplitude)))
             : Convert.ToInt32(v).ToString(CultureInfo.InvariantCulture);
-        static double Num(string s) => double.Parse(s, CultureInfo.InvariantCulture);
         public string Save() => string.Concat(Fields.Select(f => f.Name + "=" + Str(f.GetValue(this)) + "\n"));
         public static Cfg Load(string text)
         {
@@ -227,6 +226,7 @@ public abstract class LB_API2_Declarations
     static int R(object found) => found == null ? -1 : 1;
     static bool Ok(object e) => Enum.IsDefined(e.GetType(), e);
     static int Set(int addr, bool valid, Action<Cfg> set) { lock (G) { var c = C(addr); if (c == null || !valid) return -1; set(c); return 1; } }
+    static int Get<T>(int addr, ref T v, Func<Cfg, T> get) { lock (G) { var c = C(addr); if (c != null) v = get(c); return R(c); } }
     static unsafe void Ascii(string s, byte* p, int len) { for (int i = 0; i < Math.Min(len, s.Length); i++) p[i] = (byte)s[i]; }
 
     // ---- Discovery, addressing, identity ----
@@ -324,11 +324,11 @@ public abstract class LB_API2_Declarations
     // ---- Basic setup ----
 
     public static int LB_SetFrequency(int addr, double hz) => Set(addr, hz > 0, c => c.Freq = hz);
-    public static int LB_GetFrequency(int addr, ref double hz) { lock (G) { var c = C(addr); if (c != null) hz = c.Freq; return R(c); } }
+    public static int LB_GetFrequency(int addr, ref double hz) => Get(addr, ref hz, c => c.Freq);
     public static int LB_SetMeasurementPowerUnits(int addr, PWR_UNITS u) => Set(addr, Ok(u), c => c.Units = u);
-    public static int LB_GetMeasurementPowerUnits(int addr, ref PWR_UNITS u) { lock (G) { var c = C(addr); if (c != null) u = c.Units; return R(c); } }
+    public static int LB_GetMeasurementPowerUnits(int addr, ref PWR_UNITS u) => Get(addr, ref u, c => c.Units);
     public static int LB_SetAverages(int addr, int n) => Set(addr, n >= 1, c => c.Avgs = n);
-    public static int LB_GetAverages(int addr, ref int n) { lock (G) { var c = C(addr); if (c != null) n = c.Avgs; return R(c); } }
+    public static int LB_GetAverages(int addr, ref int n) => Get(addr, ref n, c => c.Avgs);
 
     // ---- Measurements ----
 
@@ -488,9 +488,9 @@ public abstract class LB_API2_Declarations
     // ---- Corrections and references ----
 
     public static int LB_SetOffset(int addr, double dB) => Set(addr, true, c => c.Offset = dB);
-    public static int LB_GetOffset(int addr, ref double dB) { lock (G) { var c = C(addr); if (c != null) dB = c.Offset; return R(c); } }
+    public static int LB_GetOffset(int addr, ref double dB) => Get(addr, ref dB, c => c.Offset);
     public static int LB_SetOffsetEnabled(int addr, FEATURE_STATE st) => Set(addr, Ok(st), c => c.OffsetOn = st);
-    public static int LB_GetOffsetEnabled(int addr, ref FEATURE_STATE st) { lock (G) { var c = C(addr); if (c != null) st = c.OffsetOn; return R(c); } }
+    public static int LB_GetOffsetEnabled(int addr, ref FEATURE_STATE st) => Get(addr, ref st, c => c.OffsetOn);
     public static unsafe int LB_SetResponse(int addr, ref ResponsePoints first, int n)
     {
         lock (G)
@@ -512,11 +512,11 @@ public abstract class LB_API2_Declarations
         }
     }
     public static int LB_SetResponseEnabled(int addr, FEATURE_STATE st) => Set(addr, Ok(st), c => c.RespOn = st);
-    public static int LB_GetResponseEnabled(int addr, ref FEATURE_STATE st) { lock (G) { var c = C(addr); if (c != null) st = c.RespOn; return R(c); } }
+    public static int LB_GetResponseEnabled(int addr, ref FEATURE_STATE st) => Get(addr, ref st, c => c.RespOn);
     public static int LB_SetDutyCycleEnabled(int addr, FEATURE_STATE st) => Set(addr, Ok(st), c => c.DcOn = st);
-    public static int LB_GetDutyCycleEnabled(int addr, ref FEATURE_STATE st) { lock (G) { var c = C(addr); if (c != null) st = c.DcOn; return R(c); } }
+    public static int LB_GetDutyCycleEnabled(int addr, ref FEATURE_STATE st) => Get(addr, ref st, c => c.DcOn);
     public static int LB_SetDutyCyclePerCent(int addr, double pct) => Set(addr, pct > 0 && pct <= 100, c => c.DcPct = pct);
-    public static int LB_GetDutyCyclePerCent(int addr, ref double pct) { lock (G) { var c = C(addr); if (c != null) pct = c.DcPct; return R(c); } }
+    public static int LB_GetDutyCyclePerCent(int addr, ref double pct) => Get(addr, ref pct, c => c.DcPct);
     public static int LB_SetCWReference(int addr, double v, PWR_UNITS u) => Set(addr, Ok(u), c => { c.CwRef = v; c.CwRefU = u; });
     public static int LB_GetCWReference(int addr, ref double v, ref PWR_UNITS u) { lock (G) { var c = C(addr); if (c != null) { v = c.CwRef; u = c.CwRefU; } return R(c); } }
     public static int LB_SetPulseReference(int addr, double pulse, double peak, double avg, double dc, PWR_UNITS u)
@@ -529,7 +529,7 @@ public abstract class LB_API2_Declarations
     // ---- Limits ----
 
     public static int LB_SetLimitEnabled(int addr, LIMIT_STYLE ls) => Set(addr, Ok(ls), c => c.Lim = ls);
-    public static int LB_GetLimitEnabled(int addr, ref LIMIT_STYLE ls) { lock (G) { var c = C(addr); if (c != null) ls = c.Lim; return R(c); } }
+    public static int LB_GetLimitEnabled(int addr, ref LIMIT_STYLE ls) => Get(addr, ref ls, c => c.Lim);
     public static int LB_SetSingleSidedLimit(int addr, double limit, PWR_UNITS u, SS_RULE rule)
         => Set(addr, Ok(u) && Ok(rule), c => { c.SsLim = limit; c.SsU = u; c.SsRule = rule; });
     public static int LB_GetSingleSidedLimit(int addr, ref double limit, ref PWR_UNITS u, ref SS_RULE rule)
@@ -546,24 +546,24 @@ public abstract class LB_API2_Declarations
     // ---- Pulse detection and filter ----
 
     public static int LB_SetAntiAliasingEnabled(int addr, FEATURE_STATE st) => Set(addr, Ok(st), c => c.AntiAlias = st);
-    public static int LB_GetAntiAliasingEnabled(int addr, ref FEATURE_STATE st) { lock (G) { var c = C(addr); if (c != null) st = c.AntiAlias; return R(c); } }
+    public static int LB_GetAntiAliasingEnabled(int addr, ref FEATURE_STATE st) => Get(addr, ref st, c => c.AntiAlias);
     public static int LB_SetAutoPulseEnabled(int addr, FEATURE_STATE st) => Set(addr, Ok(st), c => c.AutoPulse = st);
-    public static int LB_GetAutoPulseEnabled(int addr, ref FEATURE_STATE st) { lock (G) { var c = C(addr); if (c != null) st = c.AutoPulse; return R(c); } }
+    public static int LB_GetAutoPulseEnabled(int addr, ref FEATURE_STATE st) => Get(addr, ref st, c => c.AutoPulse);
     public static int LB_SetPulseCriteria(int addr, double dB) => Set(addr, dB > 0, c => c.PulseCrit = dB);
-    public static int LB_GetPulseCriteria(int addr, ref double dB) { lock (G) { var c = C(addr); if (c != null) dB = c.PulseCrit; return R(c); } }
+    public static int LB_GetPulseCriteria(int addr, ref double dB) => Get(addr, ref dB, c => c.PulseCrit);
 
     // ---- Trigger and recorder I/O ----
 
     public static int LB_SetTTLTriggerInEnabled(int addr, FEATURE_STATE st) => Set(addr, Ok(st), c => c.TtlIn = st);
-    public static int LB_GetTTLTriggerInEnabled(int addr, ref FEATURE_STATE st) { lock (G) { var c = C(addr); if (c != null) st = c.TtlIn; return R(c); } }
+    public static int LB_GetTTLTriggerInEnabled(int addr, ref FEATURE_STATE st) => Get(addr, ref st, c => c.TtlIn);
     public static int LB_SetTTLTriggerInInverted(int addr, FEATURE_STATE st) => Set(addr, Ok(st), c => c.TtlInInv = st);
-    public static int LB_GetTTLTriggerInInverted(int addr, ref FEATURE_STATE st) { lock (G) { var c = C(addr); if (c != null) st = c.TtlInInv; return R(c); } }
+    public static int LB_GetTTLTriggerInInverted(int addr, ref FEATURE_STATE st) => Get(addr, ref st, c => c.TtlInInv);
     public static int LB_SetTTLTriggerOutEnabled(int addr, FEATURE_STATE st) => Set(addr, Ok(st), c => c.TtlOut = st);
-    public static int LB_GetTTLTriggerOutEnabled(int addr, ref FEATURE_STATE st) { lock (G) { var c = C(addr); if (c != null) st = c.TtlOut; return R(c); } }
+    public static int LB_GetTTLTriggerOutEnabled(int addr, ref FEATURE_STATE st) => Get(addr, ref st, c => c.TtlOut);
     public static int LB_SetTTLTriggerOutInverted(int addr, FEATURE_STATE st) => Set(addr, Ok(st), c => c.TtlOutInv = st);
-    public static int LB_GetTTLTriggerOutInverted(int addr, ref FEATURE_STATE st) { lock (G) { var c = C(addr); if (c != null) st = c.TtlOutInv; return R(c); } }
+    public static int LB_GetTTLTriggerOutInverted(int addr, ref FEATURE_STATE st) => Get(addr, ref st, c => c.TtlOutInv);
     public static int LB_SetTTLTriggerInTimeOut(int addr, int ms) => Set(addr, ms >= 0, c => c.TtlTimeOut = ms);
-    public static int LB_GetTTLTriggerInTimeOut(int addr, ref int ms) { lock (G) { var c = C(addr); if (c != null) ms = c.TtlTimeOut; return R(c); } }
+    public static int LB_GetTTLTriggerInTimeOut(int addr, ref int ms) => Get(addr, ref ms, c => c.TtlTimeOut);
     public static int LB_SetRecorderOutSetup(int addr, double zeroLevel, double oneLevel, PWR_UNITS u)
         => Set(addr, Ok(u), c => { c.RecZero = zeroLevel; c.RecOne = oneLevel; c.RecU = u; });
     public static int LB_GetRecorderOutSetup(int addr, ref double zeroLevel, ref double oneLevel, ref PWR_UNITS u)
@@ -571,7 +571,7 @@ public abstract class LB_API2_Declarations
         lock (G) { var c = C(addr); if (c != null) { zeroLevel = c.RecZero; oneLevel = c.RecOne; u = c.RecU; } return R(c); }
     }
     public static int LB_SetRecorderOutEnabled(int addr, FEATURE_STATE st) => Set(addr, Ok(st), c => c.RecOn = st);
-    public static int LB_GetRecorderOutEnabled(int addr, ref FEATURE_STATE st) { lock (G) { var c = C(addr); if (c != null) st = c.RecOn; return R(c); } }
+    public static int LB_GetRecorderOutEnabled(int addr, ref FEATURE_STATE st) => Get(addr, ref st, c => c.RecOn);
 
     // ---- Extended averaging, max hold, 75 ohms ----
 
@@ -585,9 +585,9 @@ public abstract class LB_API2_Declarations
         }
     }
     public static int LB_SetExtendedAveraging(int addr, int count) => Set(addr, count >= 1, c => c.ExtAvg = count);
-    public static int LB_GetExtendedAveraging(int addr, ref int count) { lock (G) { var c = C(addr); if (c != null) count = c.ExtAvg; return R(c); } }
+    public static int LB_GetExtendedAveraging(int addr, ref int count) => Get(addr, ref count, c => c.ExtAvg);
     public static int LB_SetExtendedAveragingEnabled(int addr, FEATURE_STATE st) { int r = Set(addr, Ok(st), c => c.ExtAvgOn = st); return r > 0 ? Reset(addr, true) : r; }
-    public static int LB_GetExtendedAveragingEnabled(int addr, ref FEATURE_STATE st) { lock (G) { var c = C(addr); if (c != null) st = c.ExtAvgOn; return R(c); } }
+    public static int LB_GetExtendedAveragingEnabled(int addr, ref FEATURE_STATE st) => Get(addr, ref st, c => c.ExtAvgOn);
     public static int LB_ResetExtendedAveraging(int addr) => Reset(addr, true);
     public static int LB_SetMaxHoldEnabled(int addr, FEATURE_STATE st) { int r = Set(addr, Ok(st), c => c.MaxHoldOn = st); return r > 0 ? Reset(addr, false) : r; }
     public static int LB_ResetMaxHold(int addr) => Reset(addr, false);
@@ -658,26 +658,26 @@ public abstract class LB_API2_Declarations
     // ---- PP_: peak power, traces, markers ----
 
     public static int PP_SetTraceAvgs(int addr, int n) => Set(addr, n >= 1, c => c.TrAvgs = n);
-    public static int PP_GetTraceAvgs(int addr, ref int n) { lock (G) { var c = C(addr); if (c != null) n = c.TrAvgs; return R(c); } }
+    public static int PP_GetTraceAvgs(int addr, ref int n) => Get(addr, ref n, c => c.TrAvgs);
     public static int PP_SetAvgMode(int addr, AVG_MODE m) => Set(addr, Ok(m), c => c.AvgMode = m);
-    public static int PP_GetAvgMode(int addr, ref AVG_MODE m) { lock (G) { var c = C(addr); if (c != null) m = c.AvgMode; return R(c); } }
+    public static int PP_GetAvgMode(int addr, ref AVG_MODE m) => Get(addr, ref m, c => c.AvgMode);
     public static int PP_SetTriggerLevel(int addr, double dbm) => Set(addr, true, c => c.TrigLevel = dbm);
-    public static int PP_GetTriggerLevel(int addr, ref double dbm) { lock (G) { var c = C(addr); if (c != null) dbm = c.TrigLevel; return R(c); } }
+    public static int PP_GetTriggerLevel(int addr, ref double dbm) => Get(addr, ref dbm, c => c.TrigLevel);
     public static int PP_SetTriggerSoure(int addr, TRIGGER_SOURCE t) => Set(addr, Ok(t), c => c.TrigSrc = t);
-    public static int PP_GetTriggerSoure(int addr, ref TRIGGER_SOURCE t) { lock (G) { var c = C(addr); if (c != null) t = c.TrigSrc; return R(c); } }
+    public static int PP_GetTriggerSoure(int addr, ref TRIGGER_SOURCE t) => Get(addr, ref t, c => c.TrigSrc);
     public static int PP_SetFilter(int addr, FLT_CO_FREQ f) => Set(addr, Ok(f) && f != FLT_CO_FREQ.FLT_UNK, c => c.Filter = f);
-    public static int PP_GetFilter(int addr, ref FLT_CO_FREQ f) { lock (G) { var c = C(addr); if (c != null) f = c.Filter; return R(c); } }
+    public static int PP_GetFilter(int addr, ref FLT_CO_FREQ f) => Get(addr, ref f, c => c.Filter);
     public static int PP_SetPoles(int addr, FLT_POLES p) => Set(addr, Ok(p), c => c.Poles = p);
-    public static int PP_GetPoles(int addr, ref FLT_POLES p) { lock (G) { var c = C(addr); if (c != null) p = c.Poles; return R(c); } }
+    public static int PP_GetPoles(int addr, ref FLT_POLES p) => Get(addr, ref p, c => c.Poles);
     public static int PP_SetSweepDelay(int addr, int us) => Set(addr, true, c => c.SweepDelay = us);
-    public static int PP_GetSweepDelay(int addr, ref int us) { lock (G) { var c = C(addr); if (c != null) us = c.SweepDelay; return R(c); } }
+    public static int PP_GetSweepDelay(int addr, ref int us) => Get(addr, ref us, c => c.SweepDelay);
     public static int PP_SetSweepDelayMode(int addr, int mode) => Set(addr, mode >= 0, c => c.DelayMode = mode);
-    public static int PP_GetSweepDelayMode(int addr, ref int mode) { lock (G) { var c = C(addr); if (c != null) mode = c.DelayMode; return R(c); } }
+    public static int PP_GetSweepDelayMode(int addr, ref int mode) => Get(addr, ref mode, c => c.DelayMode);
     public static int PP_SetSweepTime(int addr, int us) => Set(addr, us > 0, c => c.SweepTime = us);
-    public static int PP_GetSweepTime(int addr, ref int us) { lock (G) { var c = C(addr); if (c != null) us = c.SweepTime; return R(c); } }
-    public static int PP_GetTimeOut(int addr, ref int ms) { lock (G) { var c = C(addr); if (c != null) ms = c.PpTimeOut; return R(c); } }
+    public static int PP_GetSweepTime(int addr, ref int us) => Get(addr, ref us, c => c.SweepTime);
+    public static int PP_GetTimeOut(int addr, ref int ms) => Get(addr, ref ms, c => c.PpTimeOut);
     public static int PP_SetMeasurementThreshold(int addr, double dbm) => Set(addr, true, c => c.MeasThr = dbm);
-    public static int PP_GetMeasurementThreshold(int addr, ref double dbm) { lock (G) { var c = C(addr); if (c != null) dbm = c.MeasThr; return R(c); } }
+    public static int PP_GetMeasurementThreshold(int addr, ref double dbm) => Get(addr, ref dbm, c => c.MeasThr);
 
     const int TraceLen = 1000;
     static readonly double[] CutOff = { 0, 1e5, 3e5, 1e6, 3e6, 1e7 };   // Hz, by FLT_CO_FREQ
