@@ -37,43 +37,22 @@ Public Class MeterTests
     End Function
 
     ''' <summary>
-    ''' Lets the program run until done holds, for at most the given time; whether it holds.
-    ''' </summary>
-    Private Shared Function Until(ByVal done As Func(Of Boolean), Optional ByVal seconds As Double = 10) As Boolean
-        Dim limit As Date = Now.AddSeconds(seconds)
-        While Not done() And Now < limit
-            Application.DoEvents()
-            Threading.Thread.Sleep(20)
-        End While
-        Return done()
-    End Function
-
-    ''' <summary>
     ''' Runs click while a timer hands the modal dialog of type T that it opens to answer, then
     ''' clicks its OK, and hands each message box's caption to box, then clicks its default button;
     ''' the captions.
     ''' </summary>
     Private Shared Function Answering(Of T As dlgSetupBase)(ByVal answer As Action(Of T), ByVal click As Action, Optional ByVal box As Action(Of String) = Nothing) As List(Of String)
-        Dim boxes As New List(Of String), busy As Boolean
-        Using tmr As New System.Windows.Forms.Timer With {.Interval = 50}
-            AddHandler tmr.Tick, Sub()
-                                     If busy Then Return
-                                     busy = True
-                                     For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal And x.Visible).ToArray()
-                                         If TypeOf f Is T Then
-                                             answer(f)
-                                             CType(f, T).OK_Button.PerformClick()
-                                         Else
-                                             boxes.Add(f.Text)
-                                             box?.Invoke(f.Text)
-                                             f.AcceptButton.PerformClick()
-                                         End If
-                                     Next
-                                     busy = False
-                                 End Sub
-            tmr.Start()
-            click()
-        End Using
+        Dim boxes As New List(Of String)
+        UiSteps.Answering(Sub(f, text)
+                              If TypeOf f Is T Then
+                                  answer(f)
+                                  CType(f, T).OK_Button.PerformClick()
+                              Else
+                                  boxes.Add(f.Text)
+                                  box?.Invoke(f.Text)
+                                  f.AcceptButton.PerformClick()
+                              End If
+                          End Sub, click)
         Return boxes
     End Function
 

@@ -67,12 +67,7 @@ Public Class ProgramFixture
         Assert.Equal(count + 1, pmForms.Length)
         Dim meter As frmMain = pmForms(count)
         ' The start-up worker ends when its "reading sensor" window closes itself.
-        Dim until As Date = Now.AddSeconds(20)
-        While meter.bwStartup.IsBusy And Now < until
-            Application.DoEvents()
-            Thread.Sleep(50)
-        End While
-        Assert.False(meter.bwStartup.IsBusy, "the reading-sensor window did not close")
+        Assert.True(Until(Function() Not meter.bwStartup.IsBusy, 20), "the reading-sensor window did not close")
         Return meter
     End Function
 
@@ -94,6 +89,59 @@ Public Class ProgramFixture
         Assert.True(ui.Join(60000), "the program did not end when its last meter closed")
     End Sub
 End Class
+
+''' <summary>
+''' What the tests do on the program's UI thread: let it run, and answer the modal windows a job
+''' opens.
+''' </summary>
+Friend Module UiSteps
+
+    ''' <summary>
+    ''' Lets the program run for the given time.
+    ''' </summary>
+    Friend Sub Pump(ByVal ms As Integer)
+        Dim limit As Date = Now.AddMilliseconds(ms)
+        While Now < limit
+            Application.DoEvents()
+            Thread.Sleep(20)
+        End While
+    End Sub
+
+    ''' <summary>
+    ''' Lets the program run until done holds, for at most the given time; whether it holds.
+    ''' </summary>
+    Friend Function Until(ByVal done As Func(Of Boolean), Optional ByVal seconds As Double = 10) As Boolean
+        Dim limit As Date = Now.AddSeconds(seconds)
+        While Not done() And Now < limit
+            Pump(20)
+        End While
+        Return done()
+    End Function
+
+    ''' <summary>
+    ''' Runs job while a timer hands each modal window it opens to answer, with a message box's
+    ''' text (Nothing for other windows), which clicks one of its buttons; returns the texts of the
+    ''' message boxes seen.
+    ''' </summary>
+    Friend Function Answering(ByVal answer As Action(Of Form, String), ByVal job As Action) As List(Of String)
+        Dim seen As New List(Of String), busy As Boolean
+        Using t As New System.Windows.Forms.Timer With {.Interval = 50}
+            AddHandler t.Tick, Sub()
+                                   If busy Then Return
+                                   busy = True
+                                   For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible).ToArray()
+                                       Dim text As String = TryCast(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f), String)
+                                       If text IsNot Nothing Then seen.Add(text)
+                                       answer(f, text)
+                                   Next
+                                   busy = False
+                               End Sub
+            t.Start()
+            job()
+        End Using
+        Return seen
+    End Function
+End Module
 
 ''' <summary>
 ''' Every test class of the program shares one fixture: one UI thread per test process.

@@ -12,29 +12,6 @@ Public Class WindowsTests
     End Sub
 
     ''' <summary>
-    ''' Runs job while a timer hands each modal window it opens to answer, which clicks one of its
-    ''' buttons; returns the texts of the message boxes seen.
-    ''' </summary>
-    Private Shared Function Answering(ByVal answer As Action(Of Form, String), ByVal job As Action) As List(Of String)
-        Dim seen As New List(Of String), busy As Boolean
-        Using t As New System.Windows.Forms.Timer With {.Interval = 50}
-            AddHandler t.Tick, Sub()
-                                   If busy Then Return
-                                   busy = True
-                                   For Each f As Form In Application.OpenForms.Cast(Of Form).Where(Function(x) x.Modal AndAlso x.Visible).ToArray()
-                                       Dim text As String = TryCast(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)?.GetValue(f), String)
-                                       If text IsNot Nothing Then seen.Add(text)
-                                       answer(f, text)
-                                   Next
-                                   busy = False
-                               End Sub
-            t.Start()
-            job()
-        End Using
-        Return seen
-    End Function
-
-    ''' <summary>
     ''' Clicks the button of f whose text (without its access key) is text.
     ''' </summary>
     Private Shared Sub Click(ByVal f As Control, ByVal text As String)
@@ -51,14 +28,6 @@ Public Class WindowsTests
     Private Shared Function Temp(ByVal name As String) As String
         Return Path.Combine(Path.GetDirectoryName(Environment.GetEnvironmentVariable("SENSOR_SIM_FILE")), name)
     End Function
-
-    Private Shared Sub Pump(ByVal ms As Integer)
-        Dim until As Date = Now.AddMilliseconds(ms)
-        While Now < until
-            Application.DoEvents()
-            Thread.Sleep(20)
-        End While
-    End Sub
 
     ''' <summary>
     ''' Whether another thread can take the meter's measurement mutex.
@@ -409,16 +378,6 @@ Public Class WindowsTests
                    Click(f, If(All(f).Any(Function(c) c.Text = "Yes"), "Yes", "OK"))
                End Sub
     End Function
-
-    ''' <summary>
-    ''' Lets the program run until done holds, for at most 10 s.
-    ''' </summary>
-    Private Shared Sub Until(ByVal done As Func(Of Boolean))
-        Dim limit As Date = Now.AddSeconds(10)
-        While Not done() And Now < limit
-            Pump(20)
-        End While
-    End Sub
 
     Private Shared Function Cells(ByVal lv As ListView) As String()()
         Return lv.Items.Cast(Of ListViewItem).Select(Function(r) r.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(c) c.Text).ToArray()).ToArray()
