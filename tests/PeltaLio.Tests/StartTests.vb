@@ -177,22 +177,18 @@ Public Class StartTests
         program.OnUi(Sub()
                          Dim m As frmMain = program.Meter(0)
                          Dim opened As New List(Of String)
-                         Using closer As New System.Windows.Forms.Timer With {.Interval = 50}
-                             ' Each modal dialog is noted and cancelled from inside its own ShowDialog.
-                             AddHandler closer.Tick, Sub()
-                                                         For Each f As dlgSetupBase In Application.OpenForms.OfType(Of dlgSetupBase).Where(Function(d) d.Visible).ToArray()
-                                                             opened.Add(f.GetType().Name)
-                                                             f.Cancel_Button.PerformClick()
-                                                         Next
-                                                     End Sub
-                             closer.Start()
-                             For Each item As ToolStripItem In {m.mnuMeasAvg, m.btnAvg, m.mnuLimitsSetup, m.mnuDCSetup, m.mnuSetupLogger,
-                                     m.mnuTriggerTimeout, m.tsmiSetupRecorder, m.tsmiRecall, m.mnuExtAvgSetup, m.tsmiExtAvgSetup,
-                                     m.SaveNamedStateToolStripMenuItem, m.RecallNamedStateToolStripMenuItem, m.SetReferenceToolStripMenuItem,
-                                     m.mnuModePeakPwr, m.mnuPulseSetup, m.SetReferenceToolStripMenuItem}
-                                 item.PerformClick()
-                             Next
-                         End Using
+                         ' Each modal dialog is noted and cancelled from inside its own ShowDialog.
+                         Answering(Sub(f, text)
+                                       opened.Add(f.GetType().Name)
+                                       CType(f, dlgSetupBase).Cancel_Button.PerformClick()
+                                   End Sub, Sub()
+                                                For Each item As ToolStripItem In {m.mnuMeasAvg, m.btnAvg, m.mnuLimitsSetup, m.mnuDCSetup, m.mnuSetupLogger,
+                                                        m.mnuTriggerTimeout, m.tsmiSetupRecorder, m.tsmiRecall, m.mnuExtAvgSetup, m.tsmiExtAvgSetup,
+                                                        m.SaveNamedStateToolStripMenuItem, m.RecallNamedStateToolStripMenuItem, m.SetReferenceToolStripMenuItem,
+                                                        m.mnuModePeakPwr, m.mnuPulseSetup, m.SetReferenceToolStripMenuItem}
+                                                    item.PerformClick()
+                                                Next
+                                            End Sub)
                          Assert.Equal({"dlgAveraging", "dlgAveraging", "dlgLimitsSetup", "dlgDutyCycle", "dlgLogger",
                                       "dlgTriggerTimeout", "dlgRecorder", "dlgRecall", "dlgExtAvg", "dlgExtAvg",
                                       "dlgSaveNamedState", "dlgRecallNamedState", "dlgSetCWRef", "dlgPulse", "dlgSetPulseRef"}, opened)
