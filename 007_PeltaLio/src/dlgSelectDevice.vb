@@ -20,7 +20,7 @@ Public Class dlgSelectDevice
 
     ReadOnly Property DeviceIndex As Long
         Get
-            For Each dev As SensorDescription_NET In collDev
+            For Each dev As SensorDescription_Struct In collDev
                 If dev.SerialNumber.Trim.ToUpper = cboSerNo.SelectedItem.ToString.Trim.ToUpper Then
                     Return dev.DeviceIndex
                 End If
@@ -130,8 +130,8 @@ Public Class dlgSelectDevice
         ' only if it is numeric, lies in 1 to 255 and is free. If it fails, the code takes the
         ' first free address from 1 to 255.
         If LB_AddressConflictExists() <> 0 Then
-            For Each dev As SensorDescription_NET In collDev
-                For Each testDev As SensorDescription_NET In collDev
+            For Each dev As SensorDescription_Struct In collDev
+                For Each testDev As SensorDescription_Struct In collDev
                     If (testDev.SerialNumber <> dev.SerialNumber) And (dev.DeviceAddress = testDev.DeviceAddress) Then
                         ' Try and set device address to match the last three digits in the serial number
                         Dim loNewAddress As Integer

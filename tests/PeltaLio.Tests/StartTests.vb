@@ -173,6 +173,24 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub PickerLoad_MovesASensorOffASharedAddress_ToItsLastSerialDigits()
+        Dim simFile As String = Environment.GetEnvironmentVariable("SENSOR_SIM_FILE")
+        Dim signals As String = File.ReadAllText(simFile)
+        File.WriteAllText(simFile, signals & "sn=100045 model=LB480A addr=5" & vbLf & "sn=200077 model=LB480A addr=5" & vbLf)
+        Try
+            program.OnUi(Sub()
+                             Using picker As New dlgSelectDevice
+                                 picker.Show()
+                                 Assert.Equal({"100045    45     3", "200077     5     4"},
+                                              picker.cboSerNo.Items.Cast(Of String).Skip(2).Select(Function(s) s.TrimEnd()))
+                             End Using
+                         End Sub)
+        Finally
+            File.WriteAllText(simFile, signals)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub MeterMenus_OpenTheirDialogs()
         program.OnUi(Sub()
                          Dim m As frmMain = program.Meter(0)
