@@ -23,8 +23,8 @@ Public Class RgrTst_SetGetResponse
                 For x As Integer = 0 To lstResponse.Items.Count - 1
                     ' Each item is fixed width: 10 characters of frequency, then 15 of correction,
                     ' from "{0,10:F3}{1,15:F3}". For example, 100 MHz and -2.5 dB become "
-                    ' 100.000" followed by "         -2.500".
-                    ResponsePoints(x).Frequency = CDbl(lstResponse.Items(x).ToString.Substring(0, 10))
+                    ' 100.000" followed by "         -2.500". The rows are in MHz, the points in Hz.
+                    ResponsePoints(x).Frequency = CDbl(lstResponse.Items(x).ToString.Substring(0, 10)) * 1000000.0
                     ResponsePoints(x).Amplitude = CDbl(lstResponse.Items(x).ToString.Substring(10, 15))
                 Next
             End If
@@ -40,16 +40,16 @@ Public Class RgrTst_SetGetResponse
                         ' A match is a frequency equal to three decimals, so 100.0004 counts as a
                         ' duplicate of 100.000. Setting add to True means a match was found, and
                         ' that point is skipped without any message.
-                        If lstResponse.Items(x).ToString.Substring(0, 10).Trim = String.Format("{0,10:F3}", value(insertx).Frequency).Trim Then
+                        If lstResponse.Items(x).ToString.Substring(0, 10).Trim = String.Format("{0,10:F3}", value(insertx).Frequency / 1000000.0).Trim Then
                             add = True
                             Exit For
                         End If
                     Next
                     If Not add Then
-                        lstResponse.Items.Add(String.Format("{0,10:F3}{1,15:F3}", value(insertx).Frequency, value(insertx).Amplitude))
+                        lstResponse.Items.Add(String.Format("{0,10:F3}{1,15:F3}", value(insertx).Frequency / 1000000.0, value(insertx).Amplitude))
                     End If
                 Else
-                    lstResponse.Items.Add(String.Format("{0,10:F3}{1,15:F3}", value(insertx).Frequency, value(insertx).Amplitude))
+                    lstResponse.Items.Add(String.Format("{0,10:F3}{1,15:F3}", value(insertx).Frequency / 1000000.0, value(insertx).Amplitude))
                 End If
             Next
         End Set

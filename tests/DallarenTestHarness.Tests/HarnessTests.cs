@@ -228,6 +228,9 @@ public class HarnessTests : IDisposable
         string[] listed = null;
         WhenShown(f =>
         {
+            // The dialog opens on the harness's zero-filled buffer: its one 0 MHz row goes first.
+            ((ListBox)f.Controls.Find("lstResponse", true)[0]).SelectedIndex = 0;
+            ((Button)f.Controls.Find("btnDelete", true)[0]).PerformClick();
             ((NumericUpDown)f.Controls.Find("udFreq", true)[0]).Value = 8000;
             ((NumericUpDown)f.Controls.Find("udCorr", true)[0]).Value = 3;
             ((Button)f.Controls.Find("btnAdd", true)[0]).PerformClick();
@@ -236,7 +239,7 @@ public class HarnessTests : IDisposable
         Click("btnLB_SetResponse");
         Assert.Equal("Success", Text("lblLB_SetResponse"));
         Click("btnLB_MeasureCW");
-        Assert.Equal("-7.00 dBm", Text("lblLB_MeasureCW"));      // the table's correction at the frequency
+        Assert.Equal("-7.00 dBm", Text("lblLB_MeasureCW"));      // the table's one correction, at 1 GHz below its 8000 MHz point
         WhenShown(f =>
         {
             listed = ((ListBox)f.Controls.Find("lstResponse", true)[0]).Items.Cast<object>().Select(o => o.ToString().Trim()).ToArray();

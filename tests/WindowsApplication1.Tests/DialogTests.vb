@@ -26,17 +26,18 @@ Public Class DialogTests
     End Function
 
     <Fact>
-    Public Sub Response_AfterAddAndDelete_ComesBackWithNumPts()
+    Public Sub Response_InHz_ListedInMHz_AfterAddAndDelete_ComesBackInHzWithNumPts()
         Using dlg As New RgrTst_SetGetResponse
             dlg.Show()
-            dlg.Response = {Pt(100, -1.5), Pt(200, 2)}
+            dlg.Response = {Pt(100000000.0, -1.5), Pt(200000000.0, 2)}
             Ctl(Of NumericUpDown)(dlg, "udFreq").Value = 300
             Ctl(Of NumericUpDown)(dlg, "udCorr").Value = 0.5D
             Ctl(Of Button)(dlg, "btnAdd").PerformClick()
             Ctl(Of ListBox)(dlg, "lstResponse").SelectedIndex = 0
             Ctl(Of Button)(dlg, "btnDelete").PerformClick()
             Assert.Equal(2, dlg.numPts)
-            Assert.Equal({200.0, 300.0}, dlg.Response.Select(Function(p) p.Frequency))
+            Assert.Equal({"   200.000          2.000", "   300.000          0.500"}, Ctl(Of ListBox)(dlg, "lstResponse").Items.Cast(Of String))
+            Assert.Equal({200000000.0, 300000000.0}, dlg.Response.Select(Function(p) p.Frequency))
             Assert.Equal({2.0, 0.5}, dlg.Response.Select(Function(p) p.Amplitude))
         End Using
     End Sub
@@ -46,7 +47,7 @@ Public Class DialogTests
         Using dlg As New RgrTst_SetGetResponse
             dlg.Show()
             ' Set skips a point whose frequency is already listed; Add refuses it with a message.
-            dlg.Response = {Pt(100, -1.5), Pt(100, 3)}
+            dlg.Response = {Pt(100000000.0, -1.5), Pt(100000000.0, 3)}
             Ctl(Of NumericUpDown)(dlg, "udFreq").Value = 100
             Dim shown As Boolean
             WhenShown("Respose", Sub(box)
