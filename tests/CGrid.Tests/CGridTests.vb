@@ -78,4 +78,26 @@ Public Class GPCartGridTests
         Dim centre = g.Device2WorldCoordinates(New PointF(200, 150))
         Assert.Equal({50.0, -10.0}, {Math.Round(centre.X, 3), Math.Round(centre.Y, 3)})
     End Sub
+
+    <Fact>
+    Public Sub ClickOnAClickableLabelIsANotationClick_InTheGridAGridClickInChartUnits()
+        Dim g = NewGrid()
+        g.NotationText(0, 2) = "title"
+        g.NotationVisibility(0, 2) = True
+        Dim label = Pixels(Render(g), Function(c) c.B > 150 And c.G > 150 And c.R < 100)(0)
+        Dim seen As New List(Of String)
+        AddHandler g.NotationClick, Sub(s, e) seen.Add(String.Format("notation {0},{1}", e.Row, e.Col))
+        AddHandler g.GridClick, Sub(s, e) seen.Add(String.Format("grid {0:F1},{1:F1}", e.ScaledPt.X, e.ScaledPt.Y))
+        Dim click = Sub(p As Point) GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+                        Invoke(g, {New MouseEventArgs(MouseButtons.Left, 1, p.X, p.Y, 0)})
+        click(label)
+        g.NotationClickEnabled(0, 2) = True
+        click(label)
+        ' The title row widens the top border: the point is found through the grid's own scaling.
+        Dim inGrid = Point.Round(g.World2DeviceCoordinates(New PointF(50, -10)))
+        click(inGrid)
+        Dim at = g.Device2WorldCoordinates(inGrid)
+        Assert.Equal({"notation 0,2", String.Format("grid {0:F1},{1:F1}", at.X, at.Y)}, seen)
+        Assert.Equal({50.0, -10.0}, {Math.Round(at.X), Math.Round(at.Y)})
+    End Sub
 End Class
