@@ -309,6 +309,7 @@ namespace High_Speed_Logger
                 }
                 else
                 {
+                    sensDesc = null;
                     lstLB_SensorList.Items.Add(MSG_ERROR_START + retVal.ToString());
                 }
             }
@@ -429,7 +430,7 @@ namespace High_Speed_Logger
             {
                 // The timer fires 1000 ms after startup, when Logger_Load has already filled the
                 // list and selected row 0.
-                if (lstLB_SensorList.SelectedIndex >= 0)
+                if (sensDesc != null && lstLB_SensorList.SelectedIndex >= 0)
                 {
                     string msg = "Would you like to initialize the sensor listed below?\n\n" +
                                  "Address: " + sensDesc[lstLB_SensorList.SelectedIndex].DeviceAddress.ToString() +
@@ -680,9 +681,9 @@ namespace High_Speed_Logger
 
         private void btnHelp_Click(object sender, EventArgs e)
         {
-            // This path is relative, so it resolves against the current working directory rather
-            // than the executable's folder.
-            System.Diagnostics.Process.Start("HighSpeedLogger.pdf");
+            // Built from the executable's folder, like button1_Click, so it does not depend on the
+            // current directory.
+            System.Diagnostics.Process.Start(Path.GetDirectoryName(Application.ExecutablePath) + HIGH_SPEED_LOGGER_HELP_FILE);
         }
     }
     

@@ -1,4 +1,6 @@
+using System;
 using System.Globalization;
+using System.Reflection;
 using System.Windows.Forms;
 using Xunit;
 
@@ -40,6 +42,16 @@ public class HighSpeedLoggerTests
                 Assert.Equal(3, D(l[2]), 2);       // pulse
                 Assert.Equal(25, D(l[4]), 2);      // duty cycle %
             });
+        }
+    }
+
+    [Fact]
+    public void StartupWithNoSensorConnectedAsksNothing()
+    {
+        using (FormRun r = new FormRun(() => new High_Speed_Logger.Logger(), ""))
+        {
+            typeof(High_Speed_Logger.Logger).GetMethod("tmrStartup_Tick", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(r.form, new object[] { null, EventArgs.Empty });
+            Assert.Equal("No sensor connected", r.Get<ListBox>("lstLB_SensorList").SelectedItem);
         }
     }
 }
