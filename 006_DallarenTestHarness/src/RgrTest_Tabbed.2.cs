@@ -1020,6 +1020,10 @@ namespace Dallaren_TestHarness
 				}
 
 			}
+			else
+			{
+				this.lblLB_MeasureCW.Text = MSG_FAILED;
+			}
 		}
 
 		private void MeasPulse (){

@@ -156,8 +156,12 @@ public class HarnessTests : IDisposable
         Set("cbLB_MeasureCW", true);
         Signal(10);
         Pump(1200);
-        Set("cbLB_MeasureCW", false);
         Assert.Equal(1e-3, Num("lblLB_MeasureCW"), 8);
+        // the sensor unplugged: the next reading fails rather than keeping the last one
+        File.WriteAllText(Path.Combine(dir, "sensors.txt"), "");
+        Pump(1200);
+        Set("cbLB_MeasureCW", false);
+        Assert.Equal("Failed", Text("lblLB_MeasureCW"));
     }
 
     [Fact]
