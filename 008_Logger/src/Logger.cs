@@ -401,6 +401,7 @@ namespace Logger
                 }
                 else
                 {
+                    sensDesc = null;
                     lstLB_SensorList.Items.Add(MSG_ERROR_START + iRet.ToString());
                 }
             }
@@ -541,7 +542,7 @@ namespace Logger
 
                     Close();
                 }
-                else
+                else if (sensDesc != null)
                 {
                     // ask if the user wants to initialize the sensor
                     if (MessageBox.Show(
@@ -895,9 +896,9 @@ namespace Logger
 
         private void btnHelp_Click(object sender, EventArgs e)
         {
-            // The bare file name is resolved against the current directory, unlike button1_Click,
-            // which uses the executable's folder.
-            Process.Start("HighSpeedLogger.pdf");
+            // Built from the executable's folder, like button1_Click, so it does not depend on the
+            // current directory.
+            Process.Start(System.IO.Path.GetDirectoryName(Application.ExecutablePath) + HIGH_SPEED_LOGGER_HELP_FILE);
         }
     }
 }
