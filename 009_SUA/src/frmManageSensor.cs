@@ -52,11 +52,13 @@ namespace SUA
                 }
                 else
                 {
+                    sensDesc = null;
                     lstLB_SensorList.Items.Add(MSG_ERROR_START + sdNumToRead.ToString());
                 }
             }
             else
             {
+                sensDesc = null;
                 lstLB_SensorList.Items.Add(MSG_NO_SENSOR_CONNECTED);
             }
 

@@ -76,6 +76,12 @@ namespace SUA.Tests
             {
                 Assert.Equal(new[] { "  1     5   300301", "  2     9   300302" }, Rows(f));
                 Assert.Equal("5", Get<Label>(f, "lblFromAddress").Text);
+                // all sensors unplugged: the refresh leaves no sensor selected
+                Environment.SetEnvironmentVariable("SENSOR_SIM_FILE", Path.Combine(dir, "none.txt"));
+                try { Get<Button>(f, "btnRefreshList").PerformClick(); }
+                finally { Environment.SetEnvironmentVariable("SENSOR_SIM_FILE", sensorsFile); }
+                Assert.Equal(-1, Get<ListBox>(f, "lstLB_SensorList").SelectedIndex);
+                Assert.Equal("", Get<Label>(f, "lblFromAddress").Text);
             });
         }
 
