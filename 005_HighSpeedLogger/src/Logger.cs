@@ -64,10 +64,9 @@ namespace High_Speed_Logger
         private void SetMeasurementFrequency(int addr)
         {
             int retVal = 0;
-            // Despite its name, this value is in hertz. For example, 1.5 GHz in the box becomes
-            // 1.5e9.
-            double freqGHz = System.Convert.ToDouble(udFreq.Value) * 1e9;
-            retVal = LB_API2_Declarations.LB_SetFrequency(addr, freqGHz);
+            // The box is in GHz and the API takes Hz: 1.5 in the box becomes 1.5e9.
+            double freqHz = System.Convert.ToDouble(udFreq.Value) * 1e9;
+            retVal = LB_API2_Declarations.LB_SetFrequency(addr, freqHz);
         }
 
         private void SetAverages(int addr)
@@ -544,8 +543,8 @@ namespace High_Speed_Logger
             // must pass a string.
             if (statusStrip.InvokeRequired)
             {
-                delSetStatusMessage i = new delSetStatusMessage(SetStatusMessage);
-                this.Invoke(i, new object[] { msg });
+                delSetStatusMessage del = new delSetStatusMessage(SetStatusMessage);
+                this.Invoke(del, new object[] { msg });
                 return;
             }
 
