@@ -14,7 +14,7 @@ namespace Dallaren_TestHarness
 			InitializeComponent();
 		}
 
-		private void button1_Click(object sender, System.EventArgs e)
+		private void btnCloseAll_Click(object sender, System.EventArgs e)
 		{
 			this.Close (); 
 		}
@@ -863,13 +863,13 @@ namespace Dallaren_TestHarness
 			int iAddr = currAddr; 
             // The combo box position is cast straight to the enum, so the item order must match
             // the PWR_UNITS values. With nothing selected, SelectedIndex is -1.
-            LB_API2_Declarations.PWR_UNITS unON = (LB_API2_Declarations.PWR_UNITS)this.cboLB_SetMeasurementPowerUnits.SelectedIndex;
-			if (LB_API2_Declarations.LB_SetMeasurementPowerUnits (iAddr, unON) > 0)
+            LB_API2_Declarations.PWR_UNITS units = (LB_API2_Declarations.PWR_UNITS)this.cboLB_SetMeasurementPowerUnits.SelectedIndex;
+			if (LB_API2_Declarations.LB_SetMeasurementPowerUnits (iAddr, units) > 0)
 			{
 				// CURR_UNITS changes only when the sensor accepts the new units. The measurement
 				// labels format by this cached value and do not read the units back from the
 				// sensor.
-				CURR_UNITS = unON;
+				CURR_UNITS = units;
 				this.lblLB_SetMeasurementPowerUnits.Text = MSG_SUCCESS;
 			}
 			else
@@ -881,11 +881,11 @@ namespace Dallaren_TestHarness
 		private void btnLB_GetMeasurementPowerUnits_Click(object sender, System.EventArgs e)
 		{
 			int iAddr = currAddr; 
-            LB_API2_Declarations.PWR_UNITS unON = LB_API2_Declarations.PWR_UNITS.DBM;
-			if (LB_API2_Declarations.LB_GetMeasurementPowerUnits (iAddr, ref unON) > 0)
+            LB_API2_Declarations.PWR_UNITS units = LB_API2_Declarations.PWR_UNITS.DBM;
+			if (LB_API2_Declarations.LB_GetMeasurementPowerUnits (iAddr, ref units) > 0)
 			{
-				this.lblLB_GetMeasurementPowerUnits.Text = "Units = " + unON.ToString ();
-				CURR_UNITS = unON;
+				this.lblLB_GetMeasurementPowerUnits.Text = "Units = " + units.ToString ();
+				CURR_UNITS = units;
 			}
 			else
 			{

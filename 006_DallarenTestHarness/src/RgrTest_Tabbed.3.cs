@@ -287,9 +287,8 @@ namespace Dallaren_TestHarness
         private void btnSetDutyCyclePerCent_Click(object sender, EventArgs e)
         {
             int address = currAddr;
-            // The value is a duty cycle in percent, despite the local name.
-            double duration = (double)udSetDutyCyclePerCent.Value;
-            if (LB_API2_Declarations.LB_SetDutyCyclePerCent(address, duration) > 0)
+            double dutyCycle = (double)udSetDutyCyclePerCent.Value;
+            if (LB_API2_Declarations.LB_SetDutyCyclePerCent(address, dutyCycle) > 0)
             {
                 lblSetDutyCyclePerCent.Text = MSG_SUCCESS;
             }
@@ -302,12 +301,12 @@ namespace Dallaren_TestHarness
         private void btnGetDutyCyclePerCent_Click(object sender, EventArgs e)
         {
             int address = currAddr;
-            double duration = 0.0;
-            if (LB_API2_Declarations.LB_GetDutyCyclePerCent(address, ref duration) > 0)
+            double dutyCycle = 0.0;
+            if (LB_API2_Declarations.LB_GetDutyCyclePerCent(address, ref dutyCycle) > 0)
             {
                 // F3 with a percent suffix, so 12.5 displays as "12.500% :" followed by the
                 // success text.
-                lblGetDutyCyclePerCent.Text = duration.ToString("F3") + "% :" + MSG_SUCCESS;
+                lblGetDutyCyclePerCent.Text = dutyCycle.ToString("F3") + "% :" + MSG_SUCCESS;
             }
             else
             {
@@ -804,18 +803,18 @@ namespace Dallaren_TestHarness
         private void btnPP_GetTraceAvgs_Click(object sender, EventArgs e)
         {
             int address = currAddr;
-            int trace_length = 0;
+            int avgs = 0;
 
             // The result is a status code and the count comes back through the ref argument. Only
             // results of 1 and above are success.
-            int rslt = LB_API2_Declarations.PP_GetTraceAvgs(address, ref trace_length);
+            int rslt = LB_API2_Declarations.PP_GetTraceAvgs(address, ref avgs);
             if (rslt < 1)
             {
                 lblPP_GetTraceAvgs.Text = MSG_FAILED;
                 return;
             }
 
-            lblPP_GetTraceAvgs.Text = trace_length.ToString() + " : Success";
+            lblPP_GetTraceAvgs.Text = avgs.ToString() + " : Success";
 
         }
 
@@ -937,18 +936,17 @@ namespace Dallaren_TestHarness
         private void btnGetSweepTime_Click(object sender, EventArgs e)
         {
             int address = currAddr;
-            int delay = 0;
+            int sweepTime = 0;
 
-            // The value read here is the sweep time, labelled in microseconds, despite the local
-            // name.
-            int rslt = LB_API2_Declarations.PP_GetSweepTime(address, ref delay);
+            // The value read here is the sweep time, labelled in microseconds.
+            int rslt = LB_API2_Declarations.PP_GetSweepTime(address, ref sweepTime);
             if (rslt < 1)
             {
                 lblGetSweepTime.Text = MSG_FAILED;
                 return;
             }
 
-            lblGetSweepTime.Text = delay.ToString() + " usec : Success";
+            lblGetSweepTime.Text = sweepTime.ToString() + " usec : Success";
         }
 
         private void btnPP_SetTraceAvgs_Click(object sender, EventArgs e)

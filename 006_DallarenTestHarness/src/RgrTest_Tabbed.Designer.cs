@@ -76,7 +76,7 @@ namespace Dallaren_TestHarness
 			Put(this, btnLB_SensorList = new Button(), 12, 77, 141, 23, "LB_SensorList( )").Click += btnLB_SensorList_Click;
 			Rslt(this, lblLB_SensorCount = new Label(), 159, 22, 72, 23);
 			Put(this, btnLB_SensorCount = new Button(), 12, 22, 141, 23, "LB_SensorCnt( )").Click += btnSensorCount_Click;
-			Put(this, btnCloseAll = new Button(), 884, 670, 75, 23, "Close").Click += button1_Click;
+			Put(this, btnCloseAll = new Button(), 884, 670, 75, 23, "Close").Click += btnCloseAll_Click;
 			Put(this, chkAddCode = new CheckBox(), 16, 129, 106, 17, "Add code");
 			Put(grpCurrentDevice, btnClear = new Button(), 94, 137, 75, 23, "Clear").Click += btnClear_Click;
 			Put(grpCurrentDevice, label21 = new Label(), 14, 29, 66, 17, "Model No.").TextAlign = ContentAlignment.MiddleRight;
@@ -348,7 +348,7 @@ namespace Dallaren_TestHarness
 			Put(tabGetTrace, checkBox1 = new CheckBox(), 112, 56, 160, 23, "Continuous sweep");
 			Put(tabGetTrace, btnPP_GetTraceLength_Tr = new Button(), 6, 81, 160, 23, "PP_GetTraceLength( )").Click += btnPP_GetTraceLength_Click;
 			Rslt(tabGetTrace, lblPP_GetTraceLength_Tr = new Label(), 172, 81, 258, 23);
-			Put(tabGetTrace, btnPP_GetTraceAvgPower = new Button(), 6, 106, 160, 23, "PP_GetTraceAvgPower( )").Click += button2_Click;
+			Put(tabGetTrace, btnPP_GetTraceAvgPower = new Button(), 6, 106, 160, 23, "PP_GetTraceAvgPower( )").Click += btnPP_GetTraceAvgPower_Click;
 			Rslt(tabGetTrace, lblPP_GetTraceAvgPower = new Label(), 172, 106, 258, 23);
 			Put(tabGetTrace, btnPP_GetTracePulsePower = new Button(), 6, 131, 160, 23, "PP_GetTracePulsePower( )").Click += btnPP_GetTracePulsePower_Click;
 			Rslt(tabGetTrace, lblPP_GetTracePulsePower = new Label(), 172, 131, 258, 23);

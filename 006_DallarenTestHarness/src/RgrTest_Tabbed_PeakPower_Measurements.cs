@@ -24,10 +24,10 @@ namespace Dallaren_TestHarness
 				return;
 			}
 
-            int holdValue = (Convert.ToInt32(this.cboSetSweepTime.Items[this.cboSetSweepTime.SelectedIndex]));
+            int sweepTime = (Convert.ToInt32(this.cboSetSweepTime.Items[this.cboSetSweepTime.SelectedIndex]));
 			// The API reports success with a value of 1 or more; zero and negatives are both
 			// treated as failure here.
-			if (LB_API2_Declarations.PP_SetSweepTime(connectionNumber, holdValue) < 1)
+			if (LB_API2_Declarations.PP_SetSweepTime(connectionNumber, sweepTime) < 1)
             {
 				lblSetSweepTime.Text = MSG_FAILED;
 				return;
@@ -724,8 +724,8 @@ namespace Dallaren_TestHarness
 			// outside that range the sensor fails or throws, per the summary above.
 			if (LB_API2_Declarations.PP_SetMarkerPositionTime(connectionNumber, index, setTo) > 0)
 			{
-				double timeToSet = 0;
-				if (LB_API2_Declarations.PP_GetMarkerPositionTime(connectionNumber, index, ref timeToSet) <= 0)
+				double timeGet = 0;
+				if (LB_API2_Declarations.PP_GetMarkerPositionTime(connectionNumber, index, ref timeGet) <= 0)
 				{
 					lblSetGetMarkerTime.Text = MSG_FAILED;
 					return;
@@ -908,7 +908,7 @@ namespace Dallaren_TestHarness
 			}
 		}
 
-		void button2_Click(object sender, EventArgs e)
+		void btnPP_GetTraceAvgPower_Click(object sender, EventArgs e)
 		{
 			int connectionNumber = currAddr;
 			double pwr = 0.0;
