@@ -181,7 +181,7 @@ namespace Dallaren_TestHarness
 				PointF[] pts = new PointF[(trAry.GetLength(0))];
 				for (int x = 0; x < trAry.GetLength(0); x++)
 				{
-					pts[x].X = (float)x;
+					pts[x].X = x;
 					pts[x].Y = (float)trAry[x];
 				}
 				
@@ -867,7 +867,7 @@ namespace Dallaren_TestHarness
 				PointF[] pntAry = new PointF[(trAry.GetLength(0))];
 				for (int x = 0; x < trAry.GetLength(0); x++)
 				{
-					pntAry[x].X = (float)x;
+					pntAry[x].X = x;
 					pntAry[x].Y = (float)trAry[x];
 				}
 				// DrawLines needs at least two points; a one-point trace also ends in the catch.

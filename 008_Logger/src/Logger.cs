@@ -814,7 +814,7 @@ namespace Logger
                 if (startTOD.CompareTo(stopTOD) < 0)
                     totSec = stopTOD.Subtract(startTOD).TotalSeconds;
                 else
-                    totSec = (double)(60*60*24) - startTOD.Subtract(stopTOD).TotalSeconds;
+                    totSec = 60*60*24 - startTOD.Subtract(stopTOD).TotalSeconds;
 
                 double fileSize_GB;
 
@@ -850,7 +850,7 @@ namespace Logger
                     if (startTOD.CompareTo(stopTOD) < 0)
                         totSec = stopTOD.Subtract(startTOD).TotalSeconds;
                     else
-                        totSec = (double)(60 * 60 * 24) - startTOD.Subtract(stopTOD).TotalSeconds;
+                        totSec = 60 * 60 * 24 - startTOD.Subtract(stopTOD).TotalSeconds;
 
                     double fileSize_GB;
 

@@ -353,7 +353,7 @@ namespace SUA
                     {
                         // write the icon to the directory of the executable
                         Icon ico = global::SUA.Properties.Resources.dallaren_48x48;
-                        FileStream fs = System.IO.File.Create((string)iconFullPathName);
+                        FileStream fs = System.IO.File.Create(iconFullPathName);
                         ico.Save(fs);
                         fs.Close();
                     }

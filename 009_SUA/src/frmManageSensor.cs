@@ -106,7 +106,7 @@ namespace SUA
                 // The list rows are in the same order as sensDesc, so SelectedIndex indexes it
                 // directly. An index of -1 throws and ends in the catch below. A return code of
                 // zero or below counts as failure.
-                int rc = LB_API2_Declarations.LB_BlinkLED_Addr((int)sensDesc[lstLB_SensorList.SelectedIndex].DeviceAddress);
+                int rc = LB_API2_Declarations.LB_BlinkLED_Addr(sensDesc[lstLB_SensorList.SelectedIndex].DeviceAddress);
                 if (rc <= 0)
                 {
                     MessageBox.Show("Error in trying access the sensor", "Sensor Manager", MessageBoxButtons.OK, MessageBoxIcon.Hand);
