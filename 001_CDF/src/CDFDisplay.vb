@@ -35,10 +35,10 @@ Partial Public Class CDFDisplay
     Private Sub FixSizing()
         ' The widest label, "100.0000%", sets the side margins. The grid is placed 1.5 text lines
         ' from the top and is 4 text lines shorter than the control.
-        Dim m_FontSize As SizeF = Me.CreateGraphics.MeasureString("100.0000%", Font)
+        Dim labelSize As SizeF = Me.CreateGraphics.MeasureString("100.0000%", Font)
         With Me.CDFGrid
-            .Location = New Point(m_FontSize.Width, m_FontSize.Height * 1.5)
-            .Size = New Point(Me.ClientRectangle.Width - (m_FontSize.Width * 2), Me.ClientRectangle.Height - (m_FontSize.Height * 4))
+            .Location = New Point(labelSize.Width, labelSize.Height * 1.5)
+            .Size = New Point(Me.ClientRectangle.Width - (labelSize.Width * 2), Me.ClientRectangle.Height - (labelSize.Height * 4))
         End With
         Me.Refresh()
         Return

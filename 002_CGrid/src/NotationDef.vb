@@ -178,7 +178,7 @@ Public Class NotationDef
     ''' borders. With dynamic borders on, each border grows to fit the visible text in it.
     ''' </summary>
     Public Sub SetUpNotation(ByVal g As Graphics, ByVal rect As RectangleF, ByVal border As BorderDefinition)
-        Dim need(3) As Single
+        Dim need(SIDES.LAST_SIDE) As Single
         ClientRect = rect
         CalcTextSize(g, Nothing, m_ClientRect)
         For i As Integer = 0 To NUM_ROWS - 1

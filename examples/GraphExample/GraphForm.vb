@@ -35,8 +35,8 @@ Public Class GraphForm
         SetNotation(grid, 4, 1, "0")
         SetNotation(grid, 4, 3, (N - 1).ToString())
 
-        Dim tr(99) As PointF, trCdf(99) As PointF, trPdf(60) As PointF, avg As Single
-        CDF.TraceCreator.CCDF(tr, samples, 0, 20, avg)
+        Dim trCcdf(99) As PointF, trCdf(99) As PointF, trPdf(60) As PointF, avg As Single
+        CDF.TraceCreator.CCDF(trCcdf, samples, 0, 20, avg)
         CDF.TraceCreator.CDF(trCdf, samples, -20, 10, avg)
         CDF.TraceCreator.PDF(trPdf, samples, -20, 20, 0.5F, avg)
 
@@ -45,7 +45,7 @@ Public Class GraphForm
             views.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 50))
             views.RowStyles.Add(New RowStyle(SizeType.Percent, 50))
         Next
-        views.Controls.AddRange({grid, Display(CDF.CDFDisplay.DISPLAY_MODE.CCDF, 0, 20, avg, tr),
+        views.Controls.AddRange({grid, Display(CDF.CDFDisplay.DISPLAY_MODE.CCDF, 0, 20, avg, trCcdf),
                                  Display(CDF.CDFDisplay.DISPLAY_MODE.CDF, -20, 10, avg, trCdf),
                                  Display(CDF.CDFDisplay.DISPLAY_MODE.POWER_DENSITY, -20, 20, avg, trPdf)})
         Text = "Graph example"
