@@ -148,12 +148,12 @@ public abstract class LB_API2_Declarations
         }
     }
 
-    static readonly object G = new object();
+    static readonly object Sync = new object();
     static readonly string[] Defaults = { "sn=100101 model=LB480A addr=1 power=-10", "sn=200102 model=LB589A addr=2 power=0 period=100 width=10" };
     static readonly Dictionary<string, Dev> known = new Dictionary<string, Dev>();   // by serial, kept while the file changes
     static List<Dev> devs;
     static Dictionary<string, Dictionary<string, string>> over;                        // addresses.txt, by serial
-    static string key; static DateTime fileTime, addrTime;
+    static string sourcesKey; static DateTime fileTime, addrTime;
 
     static string Env(string n) { var v = Environment.GetEnvironmentVariable(n); return string.IsNullOrEmpty(v) ? null : v; }
     static string StateFile(string name) => Path.Combine(Env("SENSOR_SIM_DIR")
@@ -179,7 +179,7 @@ public abstract class LB_API2_Declarations
     static void Refresh()
     {
         string file = Env("SENSOR_SIM_FILE"), addrs = StateFile("addresses.txt"), k = file + "|" + addrs;
-        if (k != key) { key = k; known.Clear(); devs = null; }
+        if (k != sourcesKey) { sourcesKey = k; known.Clear(); devs = null; }
         DateTime ft = file == null ? DateTime.MinValue : Stamp(file), at = Stamp(addrs);
         // A file changed within the last second is read again on every call: two changes may share a time stamp.
         if (devs != null && ft == fileTime && at == addrTime && (DateTime.UtcNow - (ft > at ? ft : at)).TotalSeconds > 1) return;
@@ -219,22 +219,22 @@ public abstract class LB_API2_Declarations
         addrTime = Stamp(path);
     }
 
-    static Dev A(int addr) { Refresh(); return devs.FirstOrDefault(d => d.Addr == addr); }
-    static Dev I(int idx) { Refresh(); return idx >= 1 && idx <= devs.Count ? devs[idx - 1] : null; }
-    static Dev S(string sn) { Refresh(); return sn == null ? null : devs.FirstOrDefault(d => Key(d.SN) == Key(sn)); }
-    static Cfg C(int addr) => A(addr)?.C;
-    static int R(object found) => found == null ? -1 : 1;
+    static Dev ByAddr(int addr) { Refresh(); return devs.FirstOrDefault(d => d.Addr == addr); }
+    static Dev ByIndex(int idx) { Refresh(); return idx >= 1 && idx <= devs.Count ? devs[idx - 1] : null; }
+    static Dev BySerial(string sn) { Refresh(); return sn == null ? null : devs.FirstOrDefault(d => Key(d.SN) == Key(sn)); }
+    static Cfg CfgAt(int addr) => ByAddr(addr)?.C;
+    static int ResultOf(object found) => found == null ? -1 : 1;
     static bool Ok(object e) => Enum.IsDefined(e.GetType(), e);
-    static int Set(int addr, bool valid, Action<Cfg> set) { lock (G) { var c = C(addr); if (c == null || !valid) return -1; set(c); return 1; } }
-    static int Get<T>(int addr, ref T v, Func<Cfg, T> get) { lock (G) { var c = C(addr); if (c != null) v = get(c); return R(c); } }
+    static int Set(int addr, bool valid, Action<Cfg> set) { lock (Sync) { var c = CfgAt(addr); if (c == null || !valid) return -1; set(c); return 1; } }
+    static int Get<T>(int addr, ref T v, Func<Cfg, T> get) { lock (Sync) { var c = CfgAt(addr); if (c != null) v = get(c); return ResultOf(c); } }
     static unsafe void Ascii(string s, byte* p, int len) { for (int i = 0; i < Math.Min(len, s.Length); i++) p[i] = (byte)s[i]; }
 
     // ---- Discovery, addressing, identity ----
 
-    public static int LB_SensorCnt() { lock (G) { Refresh(); return devs.Count; } }
+    public static int LB_SensorCnt() { lock (Sync) { Refresh(); return devs.Count; } }
     public static unsafe int LB_SensorList(ref SDByte first, int count)
     {
-        lock (G)
+        lock (Sync)
         {
             Refresh();
             int n = Math.Min(count, devs.Count);
@@ -249,27 +249,27 @@ public abstract class LB_API2_Declarations
             return n;
         }
     }
-    public static int LB_GetAddress_SN(string sn) { lock (G) return S(sn)?.Addr ?? -1; }
-    public static int LB_GetAddress_Idx(int idx) { lock (G) return I(idx)?.Addr ?? -1; }
+    public static int LB_GetAddress_SN(string sn) { lock (Sync) return BySerial(sn)?.Addr ?? -1; }
+    public static int LB_GetAddress_Idx(int idx) { lock (Sync) return ByIndex(idx)?.Addr ?? -1; }
     static int SetAddress(Dev d, int addr)
     {
         // An address that another sensor holds is refused (LB_AddressConflictExists reports conflicts from the file).
         if (d == null || addr < 1 || addr > 255 || devs.Any(o => o != d && o.Addr == addr)) return -1;
         d.Addr = addr; Keep(d, "addr", addr.ToString()); return 1;
     }
-    public static int LB_SetAddress_Idx(int idx, int newAddr) { lock (G) return SetAddress(I(idx), newAddr); }
-    public static int LB_SetAddress_SN(string sn, int newAddr) { lock (G) return SetAddress(S(sn), newAddr); }
-    public static int LB_ChangeAddress(int oldAddr, int newAddr) { lock (G) return SetAddress(A(oldAddr), newAddr); }
-    public static int LB_GetIndex_Addr(int addr) { lock (G) return A(addr)?.Index ?? -1; }
-    public static int LB_GetIndex_SN(string sn) { lock (G) return S(sn)?.Index ?? -1; }
-    public static int LB_AddressConflictExists() { lock (G) { Refresh(); return devs.GroupBy(d => d.Addr).Any(g => g.Count() > 1) ? 1 : 0; } }
-    public static int LB_WillAddressConflict(int addr) { lock (G) { Refresh(); return addr < 1 || addr > 255 ? -1 : devs.Any(d => d.Addr == addr) ? 1 : 0; } }
-    public static int LB_BlinkLED_Idx(int idx) { lock (G) return R(I(idx)); }
-    public static int LB_BlinkLED_Addr(int addr) { lock (G) return R(A(addr)); }
-    public static int LB_BlinkLED_SN(string sn) { lock (G) return R(S(sn)); }
+    public static int LB_SetAddress_Idx(int idx, int newAddr) { lock (Sync) return SetAddress(ByIndex(idx), newAddr); }
+    public static int LB_SetAddress_SN(string sn, int newAddr) { lock (Sync) return SetAddress(BySerial(sn), newAddr); }
+    public static int LB_ChangeAddress(int oldAddr, int newAddr) { lock (Sync) return SetAddress(ByAddr(oldAddr), newAddr); }
+    public static int LB_GetIndex_Addr(int addr) { lock (Sync) return ByAddr(addr)?.Index ?? -1; }
+    public static int LB_GetIndex_SN(string sn) { lock (Sync) return BySerial(sn)?.Index ?? -1; }
+    public static int LB_AddressConflictExists() { lock (Sync) { Refresh(); return devs.GroupBy(d => d.Addr).Any(g => g.Count() > 1) ? 1 : 0; } }
+    public static int LB_WillAddressConflict(int addr) { lock (Sync) { Refresh(); return addr < 1 || addr > 255 ? -1 : devs.Any(d => d.Addr == addr) ? 1 : 0; } }
+    public static int LB_BlinkLED_Idx(int idx) { lock (Sync) return ResultOf(ByIndex(idx)); }
+    public static int LB_BlinkLED_Addr(int addr) { lock (Sync) return ResultOf(ByAddr(addr)); }
+    public static int LB_BlinkLED_SN(string sn) { lock (Sync) return ResultOf(BySerial(sn)); }
     public static unsafe int LB_GetFirmwareVersion(int addr, ref byte buf0, int len)
     {
-        lock (G) { var d = A(addr); if (d == null || len < 1) return -1; fixed (byte* p = &buf0) Ascii(d.Fw, p, len); return 1; }
+        lock (Sync) { var d = ByAddr(addr); if (d == null || len < 1) return -1; fixed (byte* p = &buf0) Ascii(d.Fw, p, len); return 1; }
     }
     public static unsafe int LB_DriverVersion(ref byte buf0, int len)   // the driver's own version, ASCII in len bytes
     {
@@ -277,34 +277,34 @@ public abstract class LB_API2_Declarations
         fixed (byte* p = &buf0) Ascii("SIM-DRV 1.00", p, len);
         return 1;
     }
-    public static int LB_GetModelNumber_SN(string sn, ref MODEL_NUMBER mn) { lock (G) { var d = S(sn); if (d != null) mn = d.Model; return R(d); } }
-    public static int LB_GetModelNumber_Idx(int idx, ref MODEL_NUMBER mn) { lock (G) { var d = I(idx); if (d != null) mn = d.Model; return R(d); } }
-    public static int LB_GetModelNumber_Addr(int addr, ref MODEL_NUMBER mn) { lock (G) { var d = A(addr); if (d != null) mn = d.Model; return R(d); } }
-    public static unsafe int LB_GetSerNo_Idx(int idx, ref byte buf0) { lock (G) { var d = I(idx); if (d != null) fixed (byte* p = &buf0) Ascii(d.SN, p, 6); return R(d); } }
-    public static unsafe int LB_GetSerNo_Addr(int addr, ref byte buf0) { lock (G) { var d = A(addr); if (d != null) fixed (byte* p = &buf0) Ascii(d.SN, p, 6); return R(d); } }
-    public static int LB_IsSensorConnected_SN(string sn) { lock (G) return S(sn) == null ? 0 : 1; }
-    public static int LB_IsSensorConnected_Addr(int addr) { lock (G) return A(addr) == null ? 0 : 1; }
-    static int Use(Dev d, bool inUse) { if (d != null) d.InUse = inUse; return R(d); }
-    public static int LB_InitializeSensor_Idx(int idx) { lock (G) return Use(I(idx), true); }
-    public static int LB_InitializeSensor_Addr(int addr) { lock (G) return Use(A(addr), true); }
-    public static int LB_InitializeSensor_SN(string sn) { lock (G) return Use(S(sn), true); }
-    public static int LB_UninitializeSensor_SN(string sn) { lock (G) return Use(S(sn), false); }
-    public static int LB_IsDeviceInUse_Idx(int idx) { lock (G) { var d = I(idx); return d == null ? -1 : (int)(d.InUse ? LB_IN_USE_STATUS.LB_IN_USE : LB_IN_USE_STATUS.LB_NOT_IN_USE); } }
+    public static int LB_GetModelNumber_SN(string sn, ref MODEL_NUMBER mn) { lock (Sync) { var d = BySerial(sn); if (d != null) mn = d.Model; return ResultOf(d); } }
+    public static int LB_GetModelNumber_Idx(int idx, ref MODEL_NUMBER mn) { lock (Sync) { var d = ByIndex(idx); if (d != null) mn = d.Model; return ResultOf(d); } }
+    public static int LB_GetModelNumber_Addr(int addr, ref MODEL_NUMBER mn) { lock (Sync) { var d = ByAddr(addr); if (d != null) mn = d.Model; return ResultOf(d); } }
+    public static unsafe int LB_GetSerNo_Idx(int idx, ref byte buf0) { lock (Sync) { var d = ByIndex(idx); if (d != null) fixed (byte* p = &buf0) Ascii(d.SN, p, 6); return ResultOf(d); } }
+    public static unsafe int LB_GetSerNo_Addr(int addr, ref byte buf0) { lock (Sync) { var d = ByAddr(addr); if (d != null) fixed (byte* p = &buf0) Ascii(d.SN, p, 6); return ResultOf(d); } }
+    public static int LB_IsSensorConnected_SN(string sn) { lock (Sync) return BySerial(sn) == null ? 0 : 1; }
+    public static int LB_IsSensorConnected_Addr(int addr) { lock (Sync) return ByAddr(addr) == null ? 0 : 1; }
+    static int Use(Dev d, bool inUse) { if (d != null) d.InUse = inUse; return ResultOf(d); }
+    public static int LB_InitializeSensor_Idx(int idx) { lock (Sync) return Use(ByIndex(idx), true); }
+    public static int LB_InitializeSensor_Addr(int addr) { lock (Sync) return Use(ByAddr(addr), true); }
+    public static int LB_InitializeSensor_SN(string sn) { lock (Sync) return Use(BySerial(sn), true); }
+    public static int LB_UninitializeSensor_SN(string sn) { lock (Sync) return Use(BySerial(sn), false); }
+    public static int LB_IsDeviceInUse_Idx(int idx) { lock (Sync) { var d = ByIndex(idx); return d == null ? -1 : (int)(d.InUse ? LB_IN_USE_STATUS.LB_IN_USE : LB_IN_USE_STATUS.LB_NOT_IN_USE); } }
 
     // ---- Options and calibration information ----
 
-    static int Option(string sn, int i, ref FEATURE_STATE fs) { lock (G) { var d = S(sn); if (d != null) fs = d.Opt[i]; return R(d); } }
+    static int Option(string sn, int i, ref FEATURE_STATE fs) { lock (Sync) { var d = BySerial(sn); if (d != null) fs = d.Opt[i]; return ResultOf(d); } }
     public static int LB_GetFilterOpt(string sn, ref FEATURE_STATE fs) => Option(sn, 0, ref fs);
     public static int LB_GetTriggerOpt(string sn, ref FEATURE_STATE fs) => Option(sn, 1, ref fs);
     public static int LB_GetRecorderOutOption(string sn, ref FEATURE_STATE fs) => Option(sn, 2, ref fs);
     public static int LB_GetCalAndWtyOption(string sn, ref FEATURE_STATE fs) => Option(sn, 3, ref fs);
     public static int LB_GetBestMatchOpt(string sn, ref FEATURE_STATE fs) => Option(sn, 4, ref fs);
-    public static int LB_GetConnectorOption(string sn, ref CONN_TYPES ct) { lock (G) { var d = S(sn); if (d != null) ct = d.Conn; return R(d); } }
+    public static int LB_GetConnectorOption(string sn, ref CONN_TYPES ct) { lock (Sync) { var d = BySerial(sn); if (d != null) ct = d.Conn; return ResultOf(d); } }
     static int Day(string sn, int which, ref int yy, ref int mm, ref int dd)
     {
-        lock (G)
+        lock (Sync)
         {
-            var d = S(sn); if (d == null) return -1;
+            var d = BySerial(sn); if (d == null) return -1;
             var v = which == 0 ? d.Wty : which == 1 ? d.CalOpt : d.CalDue;
             yy = v[0]; mm = v[1]; dd = v[2]; return 1;
         }
@@ -314,9 +314,9 @@ public abstract class LB_API2_Declarations
     public static int LB_GetCalDueDate(string sn, ref int yy, ref int mm, ref int dd) => Day(sn, 2, ref yy, ref mm, ref dd);
     public static int LB_SetCalDueDate(string sn, int yy, int mm, int dd)
     {
-        lock (G)
+        lock (Sync)
         {
-            var d = S(sn); if (d == null || yy < 0 || yy > 99 || mm < 1 || mm > 12 || dd < 1 || dd > 31) return -1;
+            var d = BySerial(sn); if (d == null || yy < 0 || yy > 99 || mm < 1 || mm > 12 || dd < 1 || dd > 31) return -1;
             d.CalDue = new[] { yy, mm, dd }; Keep(d, "caldue", $"{yy:D2}/{mm:D2}/{dd:D2}"); return 1;
         }
     }
@@ -415,9 +415,9 @@ public abstract class LB_API2_Declarations
         for (;;)
         {
             int limit;
-            lock (G)
+            lock (Sync)
             {
-                var d = A(addr); if (d == null) return -1;
+                var d = ByAddr(addr); if (d == null) return -1;
                 var c = d.C;
                 bool ext = kind == 2 || kind == 1 && c.TtlIn == ST_ON || kind == 3 && c.TrigSrc == TRIGGER_SOURCE.EXT_TTL;
                 bool level = kind == 3 && c.TrigSrc == TRIGGER_SOURCE.INT_MANUAL_LEVEL;
@@ -431,9 +431,9 @@ public abstract class LB_API2_Declarations
     static int CW(int addr, ref double v, ref PASS_FAIL_RESULT pf)
     {
         int w = Wait(addr, 1); if (w <= 0) return w;
-        lock (G)
+        lock (Sync)
         {
-            var d = A(addr); if (d == null) return -1;
+            var d = ByAddr(addr); if (d == null) return -1;
             var c = d.C; double duty = Duty(d);
             double r = Db(duty * Mw(d.Power) + (1 - duty) * Mw(d.Floor)) + Noise(d, c.Avgs) + Corr(d);
             if (c.DcOn == ST_ON) r += Math.Abs(10 * Math.Log10(c.DcPct / 100));
@@ -445,9 +445,9 @@ public abstract class LB_API2_Declarations
     static int Pulse(int addr, ref double pulse, ref double peak, ref double avg, ref double dc, ref PASS_FAIL_RESULT pf)
     {
         int w = Wait(addr, 1); if (w <= 0) return w;
-        lock (G)
+        lock (Sync)
         {
-            var d = A(addr); if (d == null) return -1;
+            var d = ByAddr(addr); if (d == null) return -1;
             var c = d.C; double duty = Duty(d), k = Corr(d);
             double level = c.AutoPulse == ST_ON ? (d.Power + d.Floor) / 2 : d.Power - c.PulseCrit;   // in pulse above this
             bool flat = duty >= 1 || level <= d.Floor;
@@ -474,9 +474,9 @@ public abstract class LB_API2_Declarations
     public static int LB_MeasureBurst_DBM(int addr, int delayUs, int timeUs, int trigExt, ref double pk, ref double avg, ref double min)
     {
         int w = Wait(addr, trigExt == 1 ? 2 : 0); if (w <= 0) return w;
-        lock (G)
+        lock (Sync)
         {
-            var d = A(addr); if (d == null || delayUs < 0 || timeUs <= 0) return -1;
+            var d = ByAddr(addr); if (d == null || delayUs < 0 || timeUs <= 0) return -1;
             double on = (On(d, delayUs + (double)timeUs) - On(d, delayUs)) / timeUs, k = Corr(d);
             pk = (on > 1e-9 ? d.Power : d.Floor) + Math.Abs(Noise(d, d.C.Avgs)) + k;
             min = (on < 1 - 1e-9 ? d.Floor : d.Power) - Math.Abs(Noise(d, d.C.Avgs)) + k;
@@ -493,9 +493,9 @@ public abstract class LB_API2_Declarations
     public static int LB_GetOffsetEnabled(int addr, ref FEATURE_STATE st) => Get(addr, ref st, c => c.OffsetOn);
     public static unsafe int LB_SetResponse(int addr, ref ResponsePoints first, int n)
     {
-        lock (G)
+        lock (Sync)
         {
-            var c = C(addr); if (c == null || n < 0 || n > 201) return -1;
+            var c = CfgAt(addr); if (c == null || n < 0 || n > 201) return -1;
             var t = new ResponsePoints[n];
             fixed (ResponsePoints* p = &first) for (int i = 0; i < n; i++) t[i] = p[i];
             c.Resp = t; return 1;
@@ -503,9 +503,9 @@ public abstract class LB_API2_Declarations
     }
     public static unsafe int LB_GetResponse(int addr, ref ResponsePoints first, ref int n)
     {
-        lock (G)
+        lock (Sync)
         {
-            var c = C(addr); if (c == null) return -1;
+            var c = CfgAt(addr); if (c == null) return -1;
             int m = Math.Max(0, Math.Min(n, c.Resp.Length));
             fixed (ResponsePoints* p = &first) for (int i = 0; i < m; i++) p[i] = c.Resp[i];
             n = m; return 1;
@@ -518,12 +518,12 @@ public abstract class LB_API2_Declarations
     public static int LB_SetDutyCyclePerCent(int addr, double pct) => Set(addr, pct > 0 && pct <= 100, c => c.DcPct = pct);
     public static int LB_GetDutyCyclePerCent(int addr, ref double pct) => Get(addr, ref pct, c => c.DcPct);
     public static int LB_SetCWReference(int addr, double v, PWR_UNITS u) => Set(addr, Ok(u), c => { c.CwRef = v; c.CwRefU = u; });
-    public static int LB_GetCWReference(int addr, ref double v, ref PWR_UNITS u) { lock (G) { var c = C(addr); if (c != null) { v = c.CwRef; u = c.CwRefU; } return R(c); } }
+    public static int LB_GetCWReference(int addr, ref double v, ref PWR_UNITS u) { lock (Sync) { var c = CfgAt(addr); if (c != null) { v = c.CwRef; u = c.CwRefU; } return ResultOf(c); } }
     public static int LB_SetPulseReference(int addr, double pulse, double peak, double avg, double dc, PWR_UNITS u)
         => Set(addr, Ok(u), c => { c.PRefPulse = pulse; c.PRefPeak = peak; c.PRefAvg = avg; c.PRefDc = dc; c.PRefU = u; });
     public static int LB_GetPulseReference(int addr, ref double pulse, ref double peak, ref double avg, ref double dc, ref PWR_UNITS u)
     {
-        lock (G) { var c = C(addr); if (c != null) { pulse = c.PRefPulse; peak = c.PRefPeak; avg = c.PRefAvg; dc = c.PRefDc; u = c.PRefU; } return R(c); }
+        lock (Sync) { var c = CfgAt(addr); if (c != null) { pulse = c.PRefPulse; peak = c.PRefPeak; avg = c.PRefAvg; dc = c.PRefDc; u = c.PRefU; } return ResultOf(c); }
     }
 
     // ---- Limits ----
@@ -534,13 +534,13 @@ public abstract class LB_API2_Declarations
         => Set(addr, Ok(u) && Ok(rule), c => { c.SsLim = limit; c.SsU = u; c.SsRule = rule; });
     public static int LB_GetSingleSidedLimit(int addr, ref double limit, ref PWR_UNITS u, ref SS_RULE rule)
     {
-        lock (G) { var c = C(addr); if (c != null) { limit = c.SsLim; u = c.SsU; rule = c.SsRule; } return R(c); }
+        lock (Sync) { var c = CfgAt(addr); if (c != null) { limit = c.SsLim; u = c.SsU; rule = c.SsRule; } return ResultOf(c); }
     }
     public static int LB_SetDoubleSidedLimit(int addr, double lower, double upper, PWR_UNITS u, DS_RULE rule)
         => Set(addr, Ok(u) && Ok(rule), c => { c.DsLo = lower; c.DsHi = upper; c.DsU = u; c.DsRule = rule; });
     public static int LB_GetDoubleSidedLimit(int addr, ref double lower, ref double upper, ref PWR_UNITS u, ref DS_RULE rule)
     {
-        lock (G) { var c = C(addr); if (c != null) { lower = c.DsLo; upper = c.DsHi; u = c.DsU; rule = c.DsRule; } return R(c); }
+        lock (Sync) { var c = CfgAt(addr); if (c != null) { lower = c.DsLo; upper = c.DsHi; u = c.DsU; rule = c.DsRule; } return ResultOf(c); }
     }
 
     // ---- Pulse detection and filter ----
@@ -568,7 +568,7 @@ public abstract class LB_API2_Declarations
         => Set(addr, Ok(u), c => { c.RecZero = zeroLevel; c.RecOne = oneLevel; c.RecU = u; });
     public static int LB_GetRecorderOutSetup(int addr, ref double zeroLevel, ref double oneLevel, ref PWR_UNITS u)
     {
-        lock (G) { var c = C(addr); if (c != null) { zeroLevel = c.RecZero; oneLevel = c.RecOne; u = c.RecU; } return R(c); }
+        lock (Sync) { var c = CfgAt(addr); if (c != null) { zeroLevel = c.RecZero; oneLevel = c.RecOne; u = c.RecU; } return ResultOf(c); }
     }
     public static int LB_SetRecorderOutEnabled(int addr, FEATURE_STATE st) => Set(addr, Ok(st), c => c.RecOn = st);
     public static int LB_GetRecorderOutEnabled(int addr, ref FEATURE_STATE st) => Get(addr, ref st, c => c.RecOn);
@@ -577,9 +577,9 @@ public abstract class LB_API2_Declarations
 
     static int Reset(int addr, bool ext)
     {
-        lock (G)
+        lock (Sync)
         {
-            var d = A(addr); if (d == null) return -1;
+            var d = ByAddr(addr); if (d == null) return -1;
             if (ext) foreach (var q in d.Ext) q.Clear(); else d.ResetMax();
             return 1;
         }
@@ -612,18 +612,18 @@ public abstract class LB_API2_Declarations
     static string StateOf(Dev d, string ext) => StateFile(d.SN.Trim() + ext);
     static int Save(int addr, string ext, string name)
     {
-        lock (G)
+        lock (Sync)
         {
-            var d = A(addr); if (d == null || string.IsNullOrEmpty(name)) return -1;
+            var d = ByAddr(addr); if (d == null || string.IsNullOrEmpty(name)) return -1;
             var s = Sections(StateOf(d, ext)); s[name] = d.C.Save(); Write(StateOf(d, ext), s); return 1;
         }
     }
     // Loads a saved state and returns its mode code (1 = CW, 3 = pulse); missing: the defaults, or notFound.
     static int Load(int addr, string ext, string name, int notFound)
     {
-        lock (G)
+        lock (Sync)
         {
-            var d = A(addr); if (d == null || name == null) return -1;
+            var d = ByAddr(addr); if (d == null || name == null) return -1;
             if (!Sections(StateOf(d, ext)).TryGetValue(name, out var text)) { if (notFound != 1) return notFound; text = ""; }
             d.C = Cfg.Load(text); return d.C.Mode;
         }
@@ -636,20 +636,20 @@ public abstract class LB_API2_Declarations
     public static int LB_RestoreCurrStateFrom(int addr, string name) => Load(addr, ".states", name, -1);
     public static int LB_DeleteNamedState(int addr, string name)
     {
-        lock (G)
+        lock (Sync)
         {
-            var d = A(addr); if (d == null || name == null) return -1;
+            var d = ByAddr(addr); if (d == null || name == null) return -1;
             var s = Sections(StateOf(d, ".states")); if (!s.Remove(name)) return -1;
             Write(StateOf(d, ".states"), s); return 1;
         }
     }
-    public static int LB_GetNamedStateCount(int addr) { lock (G) { var d = A(addr); return d == null ? -1 : Sections(StateOf(d, ".states")).Count; } }
+    public static int LB_GetNamedStateCount(int addr) { lock (Sync) { var d = ByAddr(addr); return d == null ? -1 : Sections(StateOf(d, ".states")).Count; } }
     // buf gets the names, each followed by a tab, cut at size; size gets the characters used.
     public static int LB_GetNamedStateNames(int addr, ref string buf, ref int size)
     {
-        lock (G)
+        lock (Sync)
         {
-            var d = A(addr); if (d == null) return -1;
+            var d = ByAddr(addr); if (d == null) return -1;
             string s = string.Concat(Sections(StateOf(d, ".states")).Keys.Select(k => k + "\t"));
             buf = s.Substring(0, Math.Max(0, Math.Min(size, s.Length))); size = buf.Length; return 1;
         }
@@ -681,26 +681,26 @@ public abstract class LB_API2_Declarations
 
     const int TraceLen = 1000;
     static readonly double[] CutOff = { 0, 1e5, 3e5, 1e6, 3e6, 1e7 };   // Hz, by FLT_CO_FREQ
-    static double Env(Dev d, double t) => Duty(d) >= 1 || t - Math.Floor(t / d.Period) * d.Period < d.Width ? d.Power : d.Floor;
+    static double PowerAt(Dev d, double t) => Duty(d) >= 1 || t - Math.Floor(t / d.Period) * d.Period < d.Width ? d.Power : d.Floor;
     // Takes a sweep: the signal from the trigger on, over [delay, delay + sweep time], through the filter, with noise.
     static void Sweep(Dev d)
     {
         var c = d.C; var y = new double[TraceLen];
         d.T0 = c.DelayMode != 0 ? c.SweepDelay : 0; d.Dt = (double)c.SweepTime / TraceLen;
-        for (int i = 0; i < y.Length; i++) y[i] = Mw(Env(d, d.T0 + i * d.Dt));
+        for (int i = 0; i < y.Length; i++) y[i] = Mw(PowerAt(d, d.T0 + i * d.Dt));
         double a = 1 - Math.Exp(-2 * Math.PI * CutOff[(int)c.Filter] * d.Dt * 1e-6), k = Corr(d);
         for (int pole = 0; pole <= (int)c.Poles; pole++) { double s = y[0]; for (int i = 0; i < y.Length; i++) y[i] = s += a * (y[i] - s); }
         int avgs = c.AvgMode == AVG_MODE.AVG_OFF ? 1 : c.TrAvgs;
         d.Trace = y.Select(x => Db(x) + Noise(d, avgs) + k).ToArray();
         d.Ana = (double[])d.Trace.Clone(); d.AnaAt = 0;
     }
-    public static int PP_GetTraceLength(int addr) { lock (G) return A(addr) == null ? -1 : TraceLen; }
+    public static int PP_GetTraceLength(int addr) { lock (Sync) return ByAddr(addr) == null ? -1 : TraceLen; }
     public static unsafe int PP_GetTrace(int addr, ref double first, int len, ref int actual)
     {
         int w = Wait(addr, 3); if (w <= 0) return w;
-        lock (G)
+        lock (Sync)
         {
-            var d = A(addr); if (d == null || len < 1) return -1;
+            var d = ByAddr(addr); if (d == null || len < 1) return -1;
             Sweep(d);
             int n = Math.Min(len, TraceLen);
             fixed (double* p = &first) for (int i = 0; i < n; i++) p[i] = d.Trace[i];
@@ -711,9 +711,9 @@ public abstract class LB_API2_Declarations
     // markers 0 and 1 do, and buf (one variable) gets their count.
     public static unsafe int PP_CurrTrace2AnalysisTrace(int addr, ref double buf, int len)
     {
-        lock (G)
+        lock (Sync)
         {
-            var d = A(addr); if (d?.Trace == null || len == 0 || len < -1) return -1;
+            var d = ByAddr(addr); if (d?.Trace == null || len == 0 || len < -1) return -1;
             fixed (double* p = &buf)
                 if (len == -1)
                 {
@@ -731,7 +731,7 @@ public abstract class LB_API2_Declarations
             return 1;
         }
     }
-    public static int PP_GetAnalysisTraceLength(int addr) { lock (G) { var d = A(addr); return d == null ? -1 : d.Ana?.Length ?? 0; } }
+    public static int PP_GetAnalysisTraceLength(int addr) { lock (Sync) { var d = ByAddr(addr); return d == null ? -1 : d.Ana?.Length ?? 0; } }
 
     // Peaks of the analysis trace, by index: local maxima above the measurement threshold; of two that are not parted
     // by a dip of at least the pulse criterion (dB), the higher stays.
@@ -749,9 +749,9 @@ public abstract class LB_API2_Declarations
     }
     static unsafe int GetPeaks(int addr, ref Peak first, int len, ref int count, bool byValue)
     {
-        lock (G)
+        lock (Sync)
         {
-            var d = A(addr); if (d?.Ana == null || len < 1) return -1;
+            var d = ByAddr(addr); if (d?.Ana == null || len < 1) return -1;
             var pk = Peaks(d); if (byValue) pk = pk.OrderByDescending(i => d.Ana[i]).ToList();
             int n = Math.Min(len, pk.Count);
             fixed (Peak* p = &first) for (int i = 0; i < n; i++) p[i] = new Peak { trIdx = pk[i], value = d.Ana[pk[i]] };
@@ -762,16 +762,16 @@ public abstract class LB_API2_Declarations
     public static int PP_GetPeaks_Val(int addr, ref Peak first, int len, ref int count) => GetPeaks(addr, ref first, len, ref count, true);
 
     // Markers 0-3, on the analysis trace; a delta marker is measured from marker 0 (marker 0 from marker 1).
-    static Dev Mk(int addr, int m) { var d = A(addr); return d != null && m >= 0 && m < d.MIdx.Length ? d : null; }
+    static Dev Mk(int addr, int m) { var d = ByAddr(addr); return d != null && m >= 0 && m < d.MIdx.Length ? d : null; }
     static bool In(Dev d, int i) => d.Ana != null && i >= 0 && i < d.Ana.Length;
     static bool Valid(Dev d, int m) => d.MMode[m] != MARKER_MODE.MKR_OFF && In(d, d.MIdx[m]);
     static int RefOf(int m) => m == 0 ? 1 : 0;
     static double Time(Dev d, int i) => (d.T0 + (d.AnaAt + i) * d.Dt) * 1e-6;
-    public static int PP_SetMarkerMode(int addr, int mkr, MARKER_MODE mode) { lock (G) { var d = Mk(addr, mkr); if (d == null || !Ok(mode)) return -1; d.MMode[mkr] = mode; return 1; } }
-    public static int PP_GetMarkerMode(int addr, int mkr, ref MARKER_MODE mode) { lock (G) { var d = Mk(addr, mkr); if (d != null) mode = d.MMode[mkr]; return R(d); } }
+    public static int PP_SetMarkerMode(int addr, int mkr, MARKER_MODE mode) { lock (Sync) { var d = Mk(addr, mkr); if (d == null || !Ok(mode)) return -1; d.MMode[mkr] = mode; return 1; } }
+    public static int PP_GetMarkerMode(int addr, int mkr, ref MARKER_MODE mode) { lock (Sync) { var d = Mk(addr, mkr); if (d != null) mode = d.MMode[mkr]; return ResultOf(d); } }
     static int Move(int addr, int mkr, Func<double[], List<int>, int, int> pick)
     {
-        lock (G)
+        lock (Sync)
         {
             var d = Mk(addr, mkr); if (d?.Ana == null) return -1;
             var pk = Peaks(d); int at = Math.Max(0, Math.Min(d.MIdx[mkr], d.Ana.Length - 1));
@@ -788,16 +788,16 @@ public abstract class LB_API2_Declarations
     public static int PP_MarkerToLastPk(int addr, int mkr) => Move(addr, mkr, (a, pk, at) => pk[pk.Count - 1]);
     public static int PP_MarkerPrevPk(int addr, int mkr) => Move(addr, mkr, (a, pk, at) => pk.Where(i => i < at).DefaultIfEmpty(-1).Last());
     public static int PP_MarkerNextPk(int addr, int mkr) => Move(addr, mkr, (a, pk, at) => pk.Where(i => i > at).DefaultIfEmpty(-1).First());
-    public static int PP_GetMarkerAmp(int addr, int mkr, ref double dbm) { lock (G) { var d = Mk(addr, mkr); if (d == null || !Valid(d, mkr)) return -1; dbm = d.Ana[d.MIdx[mkr]]; return 1; } }
+    public static int PP_GetMarkerAmp(int addr, int mkr, ref double dbm) { lock (Sync) { var d = Mk(addr, mkr); if (d == null || !Valid(d, mkr)) return -1; dbm = d.Ana[d.MIdx[mkr]]; return 1; } }
     public static int PP_GetMarkerDeltaAmp(int addr, int mkr, ref double dB)
     {
-        lock (G) { var d = Mk(addr, mkr); if (d == null || !Valid(d, mkr) || !Valid(d, RefOf(mkr))) return -1; dB = d.Ana[d.MIdx[mkr]] - d.Ana[d.MIdx[RefOf(mkr)]]; return 1; }
+        lock (Sync) { var d = Mk(addr, mkr); if (d == null || !Valid(d, mkr) || !Valid(d, RefOf(mkr))) return -1; dB = d.Ana[d.MIdx[mkr]] - d.Ana[d.MIdx[RefOf(mkr)]]; return 1; }
     }
-    public static int PP_SetMarkerPosition(int addr, int mkr, int idx) { lock (G) { var d = Mk(addr, mkr); if (d == null || !In(d, idx)) return -1; d.MIdx[mkr] = idx; return 1; } }
-    public static int PP_GetMarkerPosition(int addr, int mkr, ref int idx) { lock (G) { var d = Mk(addr, mkr); if (d == null || !Valid(d, mkr)) return -1; idx = d.MIdx[mkr]; return 1; } }
+    public static int PP_SetMarkerPosition(int addr, int mkr, int idx) { lock (Sync) { var d = Mk(addr, mkr); if (d == null || !In(d, idx)) return -1; d.MIdx[mkr] = idx; return 1; } }
+    public static int PP_GetMarkerPosition(int addr, int mkr, ref int idx) { lock (Sync) { var d = Mk(addr, mkr); if (d == null || !Valid(d, mkr)) return -1; idx = d.MIdx[mkr]; return 1; } }
     public static int PP_SetMarkerPositionTime(int addr, int mkr, double s)
     {
-        lock (G)
+        lock (Sync)
         {
             var d = Mk(addr, mkr); if (d?.Ana == null) return -1;
             double i = Math.Round((s * 1e6 - d.T0) / d.Dt) - d.AnaAt;
@@ -805,10 +805,10 @@ public abstract class LB_API2_Declarations
             d.MIdx[mkr] = (int)i; return 1;
         }
     }
-    public static int PP_GetMarkerPositionTime(int addr, int mkr, ref double s) { lock (G) { var d = Mk(addr, mkr); if (d == null || !Valid(d, mkr)) return -1; s = Time(d, d.MIdx[mkr]); return 1; } }
+    public static int PP_GetMarkerPositionTime(int addr, int mkr, ref double s) { lock (Sync) { var d = Mk(addr, mkr); if (d == null || !Valid(d, mkr)) return -1; s = Time(d, d.MIdx[mkr]); return 1; } }
     public static int PP_SetMarkerDeltaTime(int addr, int mkr, double s)
     {
-        lock (G)
+        lock (Sync)
         {
             var d = Mk(addr, mkr); if (d == null || d.MMode[mkr] != MARKER_MODE.DELTA_MKR || !Valid(d, RefOf(mkr))) return -1;
             double i = d.MIdx[RefOf(mkr)] + Math.Round(s * 1e6 / d.Dt);
@@ -818,20 +818,20 @@ public abstract class LB_API2_Declarations
     }
     public static int PP_GetMarkerDeltaTime(int addr, int mkr, ref double s)
     {
-        lock (G)
+        lock (Sync)
         {
             var d = Mk(addr, mkr); if (d == null || d.MMode[mkr] != MARKER_MODE.DELTA_MKR || !Valid(d, mkr) || !Valid(d, RefOf(mkr))) return -1;
             s = (d.MIdx[mkr] - d.MIdx[RefOf(mkr)]) * d.Dt * 1e-6; return 1;
         }
     }
-    public static int PP_MarkerPosIsValid(int addr, int mkr, ref int status) { lock (G) { var d = Mk(addr, mkr); if (d != null) status = Valid(d, mkr) ? 1 : 0; return R(d); } }
+    public static int PP_MarkerPosIsValid(int addr, int mkr, ref int status) { lock (Sync) { var d = Mk(addr, mkr); if (d != null) status = Valid(d, mkr) ? 1 : 0; return ResultOf(d); } }
 
     // Statistics of the current trace; 0 = failure. In the pulse = above the measurement threshold.
     static int Stat(int addr, ref double v, int what)
     {
-        lock (G)
+        lock (Sync)
         {
-            var d = A(addr); var t = d?.Trace; if (t == null) return 0;
+            var d = ByAddr(addr); var t = d?.Trace; if (t == null) return 0;
             var on = t.Where(x => x > d.C.MeasThr).ToArray();
             double avg = Db(t.Average(Mw)), pk = t.Max();
             if (what == 1 && on.Length == 0) return 0;
