@@ -678,7 +678,7 @@ Partial Public Class frmMain
         slFreq.Max = 10.05
         slFreq.MajorTick = 1
         slFreq.Value = 1
-        Call SetNeedleColor()
+        Call StartFreqChangeTimer()
     End Sub
 
     ''' <summary>
@@ -740,7 +740,7 @@ Partial Public Class frmMain
                 blnSupressNumUP = True
                 If slFreq.Value <> dblFrequency / 1000000000 Then
                     slFreq.Value = dblFrequency / 1000000000
-                    Call SetNeedleColor()
+                    Call StartFreqChangeTimer()
                 End If
                 blnSupressNumUP = False
             Else
@@ -749,7 +749,7 @@ Partial Public Class frmMain
                 ' The slider is always in GHz, whatever unit the display uses.
                 If slFreq.Value <> (dblFrequency / 1000000000) Then
                     slFreq.Value = (dblFrequency / 1000000000)
-                    Call SetNeedleColor()
+                    Call StartFreqChangeTimer()
                 End If
                 blnSupressNumUP = False
             End If

@@ -368,9 +368,8 @@ Partial Public Class frmMain
         Dim dblOneVoltLevel As Double = -10
         Dim dblZeroVoltLevel As Double = -20
 
-        ' Checked and Indeterminate both count as present. Only Unchecked skips the recorder
-        ' setup.
-        If ModelAndOption.Opt1 <> System.Windows.Forms.CheckState.Unchecked Then
+        ' Any option state other than ST_OFF counts as present.
+        If ModelAndOption.Opt1 <> FEATURE_STATE.ST_OFF Then
             LB_SetRecorderOutSetup(currDevNet.DeviceAddress, dblZeroVoltLevel, dblOneVoltLevel, PWR_UNITS.DBM)
             RecorderToolStripMenuItem.Enabled = True
             tsmiEnableRecorder.Enabled = True
@@ -393,10 +392,10 @@ Partial Public Class frmMain
 
         gblSysMeasMtx.WaitOne()
         mnuMediumUpdateRate.Checked = True
-        ' The medium item is checked together with interval entry 2 for both CW and pulse, while
+        ' The medium item is checked together with the medium interval for both CW and pulse, while
         ' holding the lock.
-        m_CWMeas.Latency = TIMER_INTERVALS(2)
-        m_PulseMeas.Latency = TIMER_INTERVALS(2)
+        m_CWMeas.Latency = TIMER_INTERVALS(TMR_INTERVALS.MEDIUM)
+        m_PulseMeas.Latency = TIMER_INTERVALS(TMR_INTERVALS.MEDIUM)
         gblSysMeasMtx.ReleaseMutex()
     End Sub
 
@@ -473,8 +472,8 @@ Partial Public Class frmMain
 
     Private Sub SetupTriggerInInvertButtons(ByVal triggerInInverted As FEATURE_STATE)
         LB_SetTTLTriggerInInverted(currDevNet.DeviceAddress, triggerInInverted)
-        ' Any non-zero state counts as inverted.
-        If triggerInInverted = 0 Then
+        ' Any state other than ST_OFF counts as inverted.
+        If triggerInInverted = FEATURE_STATE.ST_OFF Then
             mnuTriggerInInverted.Checked = False
         Else
             mnuTriggerInInverted.Checked = True
@@ -483,7 +482,7 @@ Partial Public Class frmMain
 
     Private Sub SetupTriggerOutInvertButtons(ByVal triggerOutInverted As FEATURE_STATE)
         LB_SetTTLTriggerOutInverted(currDevNet.DeviceAddress, triggerOutInverted)
-        If triggerOutInverted = 0 Then
+        If triggerOutInverted = FEATURE_STATE.ST_OFF Then
             mnuTriggerOutInverted.Checked = False
         Else
             mnuTriggerOutInverted.Checked = True

@@ -124,7 +124,7 @@ Partial Public Class frmMain
                 OffsetEnableChanged(blnOffsetEnabled)
                 ResponseEnableChanged(blnResponseEnabled)
 
-                If m_LLStyle <> 0 Then
+                If m_LLStyle <> LIMIT_STYLE.LIMITS_OFF Then
                     SetupLimitBtnMnus(True)
                 Else
                     SetupLimitBtnMnus(False)
@@ -137,7 +137,7 @@ Partial Public Class frmMain
                 ' This division turns the Hz value read from the device into the slider's GHz
                 ' units.
                 slFreq.Value = dblFrequency / 1000000000
-                SetNeedleColor()
+                StartFreqChangeTimer()
                 SetPwrUnits(displayPwrUnits)
 
                 ' Restored modes 1 and 2 select CW with the recorder enabled. Modes 3 and 4 select
@@ -268,7 +268,7 @@ Partial Public Class frmMain
         cac.PauseMeasurements()
         ' Only the CW and pulse branches do anything. In any other mode no dialog opens, and
         ' measurements are resumed immediately.
-        If MeasMode = 0 Then
+        If MeasMode = MEAS_MODE.CW Then
             Dim dlg As New dlgSetCWRef
 
             Dim dblNewRef As Double
@@ -487,7 +487,7 @@ Partial Public Class frmMain
 
         ' Centres the new form over this window. Example: this window at (100,100) sized 800x600
         ' and a 400x300 form gives (300,250).
-        newRatioMeasWinForm.Location = New Point(Location.X + (CDbl(Me.Width / 2)) - (CDbl(newRatioMeasWinForm.Width / 2)), Location.Y + (CDbl(Me.Height / 2)) - (CDbl(newRatioMeasWinForm.Height / 2)))
+        newRatioMeasWinForm.Location = New Point(Location.X + (Me.Width / 2) - (newRatioMeasWinForm.Width / 2), Location.Y + (Me.Height / 2) - (newRatioMeasWinForm.Height / 2))
         newRatioMeasWinForm.Show()
     End Sub
 
@@ -498,7 +498,7 @@ Partial Public Class frmMain
 
     Private Sub mnuCopy_Click(sender As Object, e As EventArgs) Handles mnuCopy.Click
 
-        If MeasMode = 0 Then
+        If MeasMode = MEAS_MODE.CW Then
             My.Computer.Clipboard.Clear()
             ' The CW branch clears the clipboard first; the pulse branch replaces its text
             ' directly.

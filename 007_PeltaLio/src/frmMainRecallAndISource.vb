@@ -94,7 +94,7 @@ Partial Public Class frmMain
                     ' shows as 2.4.
                     slFreq.Value = dblFrequency / 1000000000
 
-                    SetNeedleColor()
+                    StartFreqChangeTimer()
                     SetPwrUnits(displayPwrUnits)
 
                     ' The recall result selects the mode: 1 or 2 switch to CW and enable the
@@ -203,7 +203,7 @@ Partial Public Class frmMain
         ' Hz to GHz for the slider. For example, 26500000000 Hz becomes 26.5.
         slFreq.Value = dblFrequency / 1000000000
 
-        SetNeedleColor()
+        StartFreqChangeTimer()
         SetPwrUnits(displayPwrUnits)
 
         ' Same mapping as recall: 1 or 2 give CW with the recorder available, 3 or 4 give pulse
@@ -297,7 +297,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Starts tmrChangeFreq only while blnSupressNumUP is False.
     ''' </summary>
-    Private Sub SetNeedleColor()
+    Private Sub StartFreqChangeTimer()
         If blnSupressNumUP = False Then
 
             tmrChangeFreq.Enabled = True
