@@ -268,7 +268,7 @@ Partial Public Class frmMain
     REM <=================================================================>
     Private Sub mnuDCEnabled_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDCEnabled.Click
         If MeasMode <> MEAS_MODE.DC Then
-            'modified to match checkbox state DR 51104
+            'modified to match checkbox state
             blnDutyCycleEnabled = mnuDCEnabled.Checked
             mnuMeasDC.Checked = mnuDCEnabled.Checked
             DutyCycleCorrection(mnuDCEnabled.Checked)
@@ -276,7 +276,7 @@ Partial Public Class frmMain
             ' In DC measurement mode the check mark is forced off, so a click here always disables
             ' correction.
             mnuDCEnabled.Checked = False
-            ' used for correct toggling of checkbox DR 51104
+            ' used for correct toggling of checkbox
             blnDutyCycleEnabled = False
             mnuMeasDC.Checked = False
             DutyCycleCorrection(mnuDCEnabled.Checked)
@@ -426,14 +426,14 @@ Partial Public Class frmMain
         ' offered to the library through tmpSize.
         ReDim responseCorrection(201)
 
-        'DR 49934 - Make sure to pass system mutex and mainform to CChangeAttibuteController
+        'Make sure to pass system mutex and mainform to CChangeAttibuteController
         CAC.lclSystemMtx = gblSysMeasMtx
         CAC.myFrmMain = Me
         ' Measurements stay paused until ResumeMeasurements below. The response library calls in
         ' this method run without taking gblSysMeasMtx.
         CAC.PauseMeasurements()
 
-        'DR 54507 - Max and Min in dlgResponse come from decimal places, 
+        'Max and Min in dlgResponse come from decimal places, 
         ' so it's possible to set a range of 1000Ghz up to 1005
         ' dlgResponse is constrained by the constraints in this Alias to 1000, so
         ' no need to put in logic to deal with it
@@ -442,8 +442,7 @@ Partial Public Class frmMain
         ' The dialog works in GHz and the limits are divided by 1e9 to match, so for example 6e9
         ' becomes 6.
         dlgCorrectData.MinFreqGHz = MIN_FREQ / 1000000000
-        'DR 49693 - Removed unnecessary logic from this GetResponse Call
-        'DR51258
+        'Removed unnecessary logic from this GetResponse Call
 
         LB_GetResponse(Me.currDevNet.DeviceAddress, responseCorrection(0), tmpSize)
 
@@ -470,13 +469,11 @@ Partial Public Class frmMain
         End If
 
         If Not IsNothing(responseCorrection) Then
-            'DR51258
             LB_SetResponse(Me.currDevNet.DeviceAddress, responseCorrection(0), responseCorrection.Length)
         Else
             ' An empty table still needs one element so responseCorrection(0) can be passed by
             ' reference. The count of 0 is what empties the table on the sensor.
             ReDim responseCorrection(0)
-            'DR51258
             LB_SetResponse(Me.currDevNet.DeviceAddress, responseCorrection(0), 0)
         End If
 
@@ -517,7 +514,7 @@ Partial Public Class frmMain
             If (freq < responseCorrection(0).Frequency) Or (freq > responseCorrection(responseCorrection.Length - 1).Frequency) Then
                 tmpReturn = 0
             Else
-                'DR51258 - Need to find two sensors to draw an interpolation line between
+                'Need to find two sensors to draw an interpolation line between
                 For indx = 0 To responseCorrection.GetUpperBound(0) - 1
                     x1 = responseCorrection(indx).Frequency
                     x2 = responseCorrection(indx + 1).Frequency
@@ -599,7 +596,6 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub DutyCycleEnableChaned()
-        'COMMENT: DE 13809
         'moved from display and offset button setting state to function
         If Me.mnuModePeakPwr.Checked = True Then
             ' In peak power mode the flag is forced off rather than toggled.
@@ -610,7 +606,6 @@ Partial Public Class frmMain
             drpMnuMeasOffsets.Checked = mnuOffsetEnabled.Checked
             Me.mnuMeasOffset.Checked = blnDutyCycleEnabled
         Else
-            'COMMENT: CR DE 14200 
             'Toggle's enabling back on and off
             blnDutyCycleEnabled = Not blnDutyCycleEnabled
             btnDutyCycle.Image = imgIcons.Images(IIf(blnDutyCycleEnabled, 8, 7))
@@ -638,7 +633,6 @@ Partial Public Class frmMain
     REM <                    Offset Enable Changed                        >
     REM <=================================================================>
     Private Sub OffsetEnableChanged()
-        'COMMENT: DE 13809
         'moved from display and offset button setting state to function
         blnOffsetEnabled = Not blnOffsetEnabled
         btnOffset.Image = imgIcons.Images(IIf(blnOffsetEnabled, 4, 3))
@@ -756,14 +750,14 @@ Partial Public Class frmMain
             End If
             Me.WindowState = FormWindowState.Normal
             ' Both panels are shown again before the splitter is placed.
-            Me.spcMain.Panel1Collapsed = False : Me.spcMain.Panel2Collapsed = False 'Turn Back ON the Panels GDR 43146
+            Me.spcMain.Panel1Collapsed = False : Me.spcMain.Panel2Collapsed = False 'Turn Back ON the Panels
             Me.spcMain.SplitterDistance = 235
             winSz.Width = 904 : winSz.Height = 418
             Me.Size = winSz
             ' Resizing the form can move the splitter, so its distance is set again after each
             ' Size assignment.
             Me.spcMain.SplitterDistance = 257
-            'DE 13607 - Fixed the default size to compensate for windows 7
+            'Fixed the default size to compensate for windows 7
             Me.Refresh()
             Me.Size = winSz
             Me.spcMain.SplitterDistance = 257
