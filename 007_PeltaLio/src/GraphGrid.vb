@@ -112,8 +112,8 @@ Public Class GraphGrid
 	End Property
 
 	Public Function GetRectangle() As RectangleF
-		GetRectangle.X = CSng(m_Origin.X)
-		GetRectangle.Y = CSng(m_Origin.Y)
+		GetRectangle.X = m_Origin.X
+		GetRectangle.Y = m_Origin.Y
 		GetRectangle.Width = CSng(Width)
 		GetRectangle.Height = CSng(Height)
 	End Function
@@ -510,8 +510,8 @@ Public Class GraphGrid
 
 		' Draw vertical division lines of the grid.
 		xDiv = (m_UpperRight.X - m_Origin.X) / m_HorizontalDivisions
-		tmparray(0).Y = CSng(m_Origin.Y)
-		tmparray(1).Y = CSng(m_UpperRight.Y)
+		tmparray(0).Y = m_Origin.Y
+		tmparray(1).Y = m_UpperRight.Y
 		' This always draws 11 lines. HorizontalDivisions sets only the spacing, so with the
 		' default of 10 the lines run exactly from the origin to the upper right.
 		For i = 0 To 10
@@ -530,11 +530,11 @@ Public Class GraphGrid
 		lineWidth = (m_UpperRight.Y - m_Origin.Y) * (10.0 / 9.0) / deviceSize.Height
 		p.Width = CSng(lineWidth)
 
-		tmparray(0).X = CSng(m_Origin.X)
-		tmparray(1).X = CSng(m_UpperRight.X)
+		tmparray(0).X = m_Origin.X
+		tmparray(1).X = m_UpperRight.X
 		For i = 0 To 10
 			tmparray(0).Y = CSng(m_Origin.Y + yDiv * i)
-			tmparray(1).Y = CSng(tmparray(0).Y)
+			tmparray(1).Y = tmparray(0).Y
 			pth.AddLine(tmparray(0), tmparray(1))
 			pth.CloseFigure()
 		Next i

@@ -65,8 +65,8 @@ Public Class LBNumEntry
         Dim i As Integer
         Dim stTemp As String
 
-        Dim eil1 As New ArrayList   'Valid Start of String
-        Dim eil2 As New ArrayList  'Exponent
+        Dim validPartialEntries As New ArrayList   'Valid Start of String
+        Dim validExponentTails As New ArrayList  'Exponent
         Dim msgErr1 As String = ""
         Dim msgErr2 As String = "Value must be in the range of:" + vbCrLf + vbCrLf + "Lower Limit = " + m_LowerLimit.ToString + vbCrLf + "Upper Limit = " + m_UpperLimit.ToString
 
@@ -80,7 +80,7 @@ Public Class LBNumEntry
                 Select Case m_SignType
                     Case SIGN_TYPE.NEG_TYPE
                         msgErr1 = "Value must be a negative whole number or integer - examples" + vbCrLf + "      -3, -4"
-                        eil1.Add("-")
+                        validPartialEntries.Add("-")
                         n_styles = Globalization.NumberStyles.Integer
                     Case SIGN_TYPE.POS_TYPE
                         msgErr1 = "Value must be a positive whole number or integer - examples" + vbCrLf + "      3, 4"
@@ -89,7 +89,7 @@ Public Class LBNumEntry
                         n_styles = Globalization.NumberStyles.AllowLeadingWhite Or Globalization.NumberStyles.AllowTrailingWhite
                     Case SIGN_TYPE.BOTH_TYPE
                         msgErr1 = "Value must be a whole number or integer - examples" + vbCrLf + "      -3, -4, 3, 4"
-                        eil1.Add("-")
+                        validPartialEntries.Add("-")
                         n_styles = Globalization.NumberStyles.Integer
                 End Select
 
@@ -99,29 +99,29 @@ Public Class LBNumEntry
                         msgErr1 = "Value must be a negative number - examples" + vbCrLf + "      -3, -3.4, -3.4e-5, -0.0345 or -3.4E5"
                         ' These are incomplete entries that are accepted as valid while typing,
                         ' such as "-" or "0.".
-                        eil1.Add(".")
-                        eil1.Add("-")
-                        eil1.Add("-.")
-                        eil1.Add("0")
-                        eil1.Add("0.")
-                        eil1.Add("-0")
-                        eil1.Add("-0.")
+                        validPartialEntries.Add(".")
+                        validPartialEntries.Add("-")
+                        validPartialEntries.Add("-.")
+                        validPartialEntries.Add("0")
+                        validPartialEntries.Add("0.")
+                        validPartialEntries.Add("-0")
+                        validPartialEntries.Add("-0.")
                         ' These exponent tails may follow a parsable prefix while the exponent is
                         ' still being typed.
-                        eil2.Add("e-")
-                        eil2.Add("E-")
-                        eil2.Add("e")
-                        eil2.Add("E")
+                        validExponentTails.Add("e-")
+                        validExponentTails.Add("E-")
+                        validExponentTails.Add("e")
+                        validExponentTails.Add("E")
                         n_styles = Globalization.NumberStyles.Float
                     Case SIGN_TYPE.POS_TYPE
                         msgErr1 = "Value must be a positive number - examples" + vbCrLf + "      3, 3.4, 3.4e-5, 0.0345 or 3.4E5"
-                        eil1.Add(".")
-                        eil1.Add("0")
-                        eil1.Add("0.")
-                        eil2.Add("e-")
-                        eil2.Add("E-")
-                        eil2.Add("e")
-                        eil2.Add("E")
+                        validPartialEntries.Add(".")
+                        validPartialEntries.Add("0")
+                        validPartialEntries.Add("0.")
+                        validExponentTails.Add("e-")
+                        validExponentTails.Add("E-")
+                        validExponentTails.Add("e")
+                        validExponentTails.Add("E")
                         n_styles = Globalization.NumberStyles.AllowLeadingWhite Or _
                             Globalization.NumberStyles.AllowTrailingWhite Or _
                             Globalization.NumberStyles.AllowDecimalPoint Or _
@@ -130,17 +130,17 @@ Public Class LBNumEntry
                         msgErr1 = "Value must be a number - examples" + vbCrLf + _
                                   "      -3, -3.4, -3.4e-5, -0.0345 or -3.4E5" + vbCrLf + _
                                   "      3, 3.4, 3.4e-5, 0.0345 or 3.4E5"
-                        eil1.Add(".")
-                        eil1.Add("-")
-                        eil1.Add("-.")
-                        eil1.Add("0")
-                        eil1.Add("0.")
-                        eil1.Add("-0")
-                        eil1.Add("-0.")
-                        eil2.Add("e-")
-                        eil2.Add("E-")
-                        eil2.Add("e")
-                        eil2.Add("E")
+                        validPartialEntries.Add(".")
+                        validPartialEntries.Add("-")
+                        validPartialEntries.Add("-.")
+                        validPartialEntries.Add("0")
+                        validPartialEntries.Add("0.")
+                        validPartialEntries.Add("-0")
+                        validPartialEntries.Add("-0.")
+                        validExponentTails.Add("e-")
+                        validExponentTails.Add("E-")
+                        validExponentTails.Add("e")
+                        validExponentTails.Add("E")
                         n_styles = Globalization.NumberStyles.Float
                 End Select
 
@@ -185,7 +185,7 @@ Public Class LBNumEntry
                     End If
                 Catch p1 As Exception
                     'Alerts order to allow negative sign to be used WITHOUT ITS NUMERIC VALUE
-                    If eil1.Contains(tb.Text) Then
+                    If validPartialEntries.Contains(tb.Text) Then
                         errProv.Clear()
                         tb.ForeColor = Color.Black
                         m_InputErr = False
@@ -239,9 +239,9 @@ Public Class LBNumEntry
                     Exit For
                 Else
                     ' For example, "2.5E-" fails and "2.5E" fails, then "2.5" parses and leaves
-                    ' the tail "E-". That tail is in eil2, so no error is shown.
+                    ' the tail "E-". That tail is in validExponentTails, so no error is shown.
                     Dim es As String = tb.Text.Substring(stTemp.Length, tb.Text.Length - stTemp.Length)
-                    If eil2.Contains(es) Then
+                    If validExponentTails.Contains(es) Then
                         errProv.Clear()
                         tb.ForeColor = Color.Black
                         m_InputErr = False
@@ -251,7 +251,7 @@ Public Class LBNumEntry
                 End If
             Catch p1 As Exception
                 ' The whole text is an accepted incomplete entry such as "-0.".
-                If eil1.Contains(tb.Text) Then
+                If validPartialEntries.Contains(tb.Text) Then
                     errProv.Clear()
                     tb.ForeColor = Color.Black
                     m_InputErr = False

@@ -538,12 +538,12 @@ Public Class LBSlider
             End If
         End If
 
-        Dim NeedleColor As SolidBrush
+        Dim needleBrush As SolidBrush
         ' Warning colour applies only when the value is strictly outside the warning limits.
         If (m_Value < m_LowerNeedleWaringValue) Or (m_Value > m_UpperNeedleWaringValue) Then
-            NeedleColor = New SolidBrush(m_NeedleWarningColor)
+            needleBrush = New SolidBrush(m_NeedleWarningColor)
         Else
-            NeedleColor = New SolidBrush(m_NeedleColor)
+            needleBrush = New SolidBrush(m_NeedleColor)
         End If
 
         Dim indexRect As Rectangle
@@ -551,13 +551,13 @@ Public Class LBSlider
         ' px stem below it stops short of the baseline. For a 69 px height the head covers rows 0
         ' to 40, the stem rows 41 to 63, and the baseline sits at row 67.
         indexRect = New Rectangle(Value2Position(m_Value) - 1, Me.ClientRectangle.Top, 3, Me.ClientRectangle.Height * 3 / 5)
-        g.FillRectangle(NeedleColor, indexRect)
+        g.FillRectangle(needleBrush, indexRect)
 
         Dim valueIndicatorLine As Rectangle
         valueIndicatorLine = New Rectangle(Value2Position(m_Value), Me.ClientRectangle.Top + Me.ClientRectangle.Height * 3 / 5, 1, (Me.ClientRectangle.Height * 2 / 5) - 1 - 3 - 1)
 
-        g.FillRectangle(NeedleColor, valueIndicatorLine)
-        NeedleColor.Dispose()
+        g.FillRectangle(needleBrush, valueIndicatorLine)
+        needleBrush.Dispose()
     End Sub
 
     Private Sub LBSlider_SizeChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.SizeChanged

@@ -806,7 +806,7 @@ Public Class LinGauge
         If mMajorTickInterval > 0 Then
             ' This is the pixel width of one major interval. With defaults and a width of 420,
             ' floor(10 * 420 / 105) = 40.
-            Dim limMajorTextHeight As Integer = CInt(Math.Floor(mMajorTickInterval * (Me.ClientRectangle.Width / ScaleRangeWithGutter())))
+            Dim limMajorIntervalWidth As Integer = CInt(Math.Floor(mMajorTickInterval * (Me.ClientRectangle.Width / ScaleRangeWithGutter())))
             Dim sizMaxValue As SizeF = e.Graphics.MeasureString(CSng(mMaxValue).ToString, mNumericFont)
             Dim sizMinValue As SizeF = e.Graphics.MeasureString(CSng(mMinValue).ToString, Me.Font)
 
@@ -843,7 +843,7 @@ Public Class LinGauge
                         ' Tick labels are drawn only when the wider of the min and max labels fits
                         ' in 1.2 times the major-interval width, e.g. under 48 pixels for a
                         ' 40-pixel interval. Otherwise neighbouring labels would overlap.
-                        If maxTextWidth < (TEXT_GUTTER_FUDGE * limMajorTextHeight) And _
+                        If maxTextWidth < (TEXT_GUTTER_FUDGE * limMajorIntervalWidth) And _
                         mMajorTickTextVisible = True Then
 
                             ' The label is centred on the tick and starts mTickTextGutter pixels
@@ -858,7 +858,7 @@ Public Class LinGauge
                     ' per minor interval. With defaults, 40 / 4 = 10 > 3. j runs 1 to count-1, so
                     ' 3 intervals give 2 minor ticks, at i + 3.33 and i + 6.67. CInt rounds a
                     ' fractional count half to even, so 2.5 gives 2.
-                    If (mMinTicksOn = True) AndAlso (limMajorTextHeight / 4) > (mMinorTickIntervals) Then
+                    If (mMinTicksOn = True) AndAlso (limMajorIntervalWidth / 4) > (mMinorTickIntervals) Then
                         For j As Integer = 1 To CInt(mMinorTickIntervals - 1)
                             ' Minor ticks are limited to mMinValue..mMaxValue, not to the outer
                             ' major ticks, so the extra outer loop passes draw only the ticks that

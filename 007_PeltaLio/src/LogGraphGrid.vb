@@ -579,8 +579,7 @@ Public Class LogGraphGrid
     Private Sub BuildTransform(ByVal deviceSize As SizeF)
         'Do the transform.
         'Things Needed.  Device units, Grid units, and maybe a reference size to measure changes in size.
-        Dim days As Double
-        Dim px_s As Double
+        Dim dx As Double
         Dim scaleX As Double
         Dim offsetX As Double
         Dim dy As Double
@@ -599,13 +598,11 @@ Public Class LogGraphGrid
             m_TransformReferenceSize = deviceSize
             m_GridTransform.Reset()
             'SCALE
-            'PX/day.
-            days = (m_UpperRight.X - Origin.X) / fract
-            px_s = deviceSize.Width / days
-            scaleX = px_s
+            dx = (m_UpperRight.X - Origin.X) / fract
+            scaleX = deviceSize.Width / dx
 
             'Signal device units to the origin of the device space.
-            offsetX = -(Origin.X - m_BorderGap * days)
+            offsetX = -(Origin.X - m_BorderGap * dx)
             ' Negative so that the Y axis flips: grid Y grows upward while device Y grows
             ' downward. Example: -80 to 20 gives -100 / 0.85, about -117.6.
             dy = -(m_UpperRight.Y - Origin.Y) / fract

@@ -54,7 +54,7 @@ Partial Public Class frmMeasurementLogger
     ''' measurement. Nothing in this method re-enables the timer.
     ''' </summary>
     Private Sub tmrAutoMeasurements_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrAutoMeasurements.Tick
-        Dim fFreqMeas_GHz As Double
+        Dim fFreqMeas_Hz As Double
         ' Stopped first so no further tick fires while the modal prompts below are pumping
         ' messages.
         tmrAutoMeasurements.Enabled = False
@@ -72,12 +72,11 @@ Partial Public Class frmMeasurementLogger
                     _blnAutoMeas = False
                     Exit Sub
                 End If
-                ' Calibration keys are in Hz and the SortedList keeps them ascending, so
-                ' fFreqMeas_GHz holds Hz here and in the branches below. It is divided by DBL_GIGA
-                ' for the GHz check and the prompt.
-                fFreqMeas_GHz = singleSensorCal.Keys(idxMeasFreqList) 'Use calibration point for auto-measure
+                ' Calibration keys are in Hz and the SortedList keeps them ascending. fFreqMeas_Hz is
+                ' divided by DBL_GIGA for the GHz check and the prompt.
+                fFreqMeas_Hz = singleSensorCal.Keys(idxMeasFreqList) 'Use calibration point for auto-measure
 
-                If FreqGHzIsOk(fFreqMeas_GHz / DBL_GIGA) = False Then
+                If FreqGHzIsOk(fFreqMeas_Hz / DBL_GIGA) = False Then
                     MessageBox.Show("Frequency appears to be outside the range of one or both sensors", _
                                     "Auto-Measure", _
                                     MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -85,7 +84,7 @@ Partial Public Class frmMeasurementLogger
                     _blnAutoMeas = False
                     Exit Sub
                 Else
-                    If MessageBox.Show("Set source frequency to " & (fFreqMeas_GHz / DBL_GIGA).ToString(FREQ_FORMAT) & " GHz", _
+                    If MessageBox.Show("Set source frequency to " & (fFreqMeas_Hz / DBL_GIGA).ToString(FREQ_FORMAT) & " GHz", _
                                        "Auto-Measure", _
                                        MessageBoxButtons.OKCancel, _
                                        MessageBoxIcon.Information) = Windows.Forms.DialogResult.Cancel Then
@@ -117,25 +116,25 @@ Partial Public Class frmMeasurementLogger
 
                 ' Example: start 1.0 GHz, step 0.25 GHz and idxMeasFreqList 2 give 1.5 GHz, which
                 ' is 1.5e9 Hz.
-                fFreqMeas_GHz = (CDbl(udStartFreq.Value) + idxMeasFreqList * udStepFreq.Value) * DBL_GIGA
+                fFreqMeas_Hz = (CDbl(udStartFreq.Value) + idxMeasFreqList * udStepFreq.Value) * DBL_GIGA
 
-                If fFreqMeas_GHz > udStopFreq.Value * (DBL_GIGA * 10) Then fFreqMeas_GHz = udStopFreq.Value * (DBL_GIGA * 10)
+                If fFreqMeas_Hz > udStopFreq.Value * (DBL_GIGA * 10) Then fFreqMeas_Hz = udStopFreq.Value * (DBL_GIGA * 10)
 
                 ' The sensor range check runs before the past-stop check. An overshoot point that
                 ' lies outside a sensor's range therefore ends with the range error instead of
                 ' "Measurement complete".
-                If FreqGHzIsOk(fFreqMeas_GHz / DBL_GIGA) = False Then
+                If FreqGHzIsOk(fFreqMeas_Hz / DBL_GIGA) = False Then
                     MessageBox.Show("Frequency is beyond the range of one or both sensors", "Auto-Measure", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     idxMeasFreqList = 0
                     _blnAutoMeas = False
                     Exit Sub
-                ElseIf fFreqMeas_GHz > udStopFreq.Value * DBL_GIGA Then
+                ElseIf fFreqMeas_Hz > udStopFreq.Value * DBL_GIGA Then
                     MessageBox.Show("Measurement complete", "Auto-Measure", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                     idxMeasFreqList = 0
                     _blnAutoMeas = False
                     Exit Sub
                 Else
-                    If MessageBox.Show("Set source frequency to " & (fFreqMeas_GHz / DBL_GIGA).ToString(FREQ_FORMAT) & " GHz", _
+                    If MessageBox.Show("Set source frequency to " & (fFreqMeas_Hz / DBL_GIGA).ToString(FREQ_FORMAT) & " GHz", _
                                        "Auto-Measure", _
                                        MessageBoxButtons.OKCancel, _
                                        MessageBoxIcon.Information) = Windows.Forms.DialogResult.Cancel Then
@@ -163,9 +162,9 @@ Partial Public Class frmMeasurementLogger
                     Exit Sub
                 End If
 
-                fFreqMeas_GHz = CDbl(lstFreqList.Items(idxMeasFreqList)) * DBL_GIGA
+                fFreqMeas_Hz = CDbl(lstFreqList.Items(idxMeasFreqList)) * DBL_GIGA
 
-                If FreqGHzIsOk(fFreqMeas_GHz / DBL_GIGA) = False Then
+                If FreqGHzIsOk(fFreqMeas_Hz / DBL_GIGA) = False Then
                     MessageBox.Show("Frequency is beyond the range of one or both sensors", _
                                     "Auto-Measure", _
                                     MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -173,7 +172,7 @@ Partial Public Class frmMeasurementLogger
                     _blnAutoMeas = False
                     Exit Sub
                 End If
-                If MessageBox.Show("Set source frequency to " & (fFreqMeas_GHz / DBL_GIGA).ToString(FREQ_FORMAT) & " GHz", _
+                If MessageBox.Show("Set source frequency to " & (fFreqMeas_Hz / DBL_GIGA).ToString(FREQ_FORMAT) & " GHz", _
                                        "Auto-Measure", _
                                        MessageBoxButtons.OKCancel, _
                                        MessageBoxIcon.Information) = Windows.Forms.DialogResult.Cancel Then
@@ -189,11 +188,11 @@ Partial Public Class frmMeasurementLogger
             If IsNothing(_refSnsr) = False Then
                 ' SetFrequency receives Hz. A sensor that does not implement ISource is skipped
                 ' without notice.
-                If TypeOf _refSnsr Is ISource Then DirectCast(_refSnsr, ISource).SetFrequency(fFreqMeas_GHz)
+                If TypeOf _refSnsr Is ISource Then DirectCast(_refSnsr, ISource).SetFrequency(fFreqMeas_Hz)
             End If
 
             If IsNothing(_measSnsr) = False Then
-                If TypeOf _measSnsr Is ISource Then DirectCast(_measSnsr, ISource).SetFrequency(fFreqMeas_GHz)
+                If TypeOf _measSnsr Is ISource Then DirectCast(_measSnsr, ISource).SetFrequency(fFreqMeas_Hz)
             End If
 
             'Request the measurement.
@@ -303,7 +302,7 @@ Partial Public Class frmMeasurementLogger
         End If
 
         Dim strFreqMeas_GHz As String
-        Dim fFreqMeas_GHz As Double
+        Dim fFreqMeas_Hz As Double
         ' Exactly one selected row is required; zero or several rows end at the error below.
         If lvMeas.SelectedIndices.Count = 1 Then
 
@@ -318,14 +317,14 @@ Partial Public Class frmMeasurementLogger
             Else
                 ' The row's second column is read as GHz text, so "2.500000" becomes 2.5e9 Hz.
                 ' CDbl parses using the current culture.
-                fFreqMeas_GHz = CDbl(strFreqMeas_GHz) * DBL_GIGA 'convert to Hz for sensors
+                fFreqMeas_Hz = CDbl(strFreqMeas_GHz) * DBL_GIGA 'convert to Hz for sensors
 
                 If IsNothing(_refSnsr) = False Then
-                    If TypeOf _refSnsr Is ISource Then DirectCast(_refSnsr, ISource).SetFrequency(fFreqMeas_GHz)
+                    If TypeOf _refSnsr Is ISource Then DirectCast(_refSnsr, ISource).SetFrequency(fFreqMeas_Hz)
                 End If
 
                 If IsNothing(_measSnsr) = False Then
-                    If TypeOf _measSnsr Is ISource Then DirectCast(_measSnsr, ISource).SetFrequency(fFreqMeas_GHz)
+                    If TypeOf _measSnsr Is ISource Then DirectCast(_measSnsr, ISource).SetFrequency(fFreqMeas_Hz)
                 End If
 
                 'Initiate single point remeasure

@@ -42,20 +42,20 @@ Public Class dlgBurst
     ''' total of 500000 or more, up to 1000000, gives 100.
     ''' </summary>
     Private Function Resolution() As Decimal
-        Dim ndx As Decimal
+        Dim stepUSEC As Decimal
 
         Dim totTime As Decimal = udOffsetTime.Value + udSweepTime.Value
         If totTime < 20000 Then
-            ndx = 2
+            stepUSEC = 2
         ElseIf totTime < 100000 Then
-            ndx = 10
+            stepUSEC = 10
         ElseIf totTime < 500000 Then
-            ndx = 50
+            stepUSEC = 50
         Else
-            ndx = 100
+            stepUSEC = 100
         End If
 
-        Return ndx
+        Return stepUSEC
     End Function
 
     Private Function MeasurementTextHeader() As String
@@ -192,8 +192,7 @@ Public Class dlgBurst
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
-        Dim str As String = MeasurementTextHeader() & vbNewLine & MeasurementText()
-        My.Computer.Clipboard.SetText(str)
+        My.Computer.Clipboard.SetText(MeasurementTextHeader() & vbNewLine & MeasurementText())
     End Sub
 
     ''' <summary>

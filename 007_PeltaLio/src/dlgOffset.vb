@@ -26,12 +26,12 @@ Public Class dlgOffset
 
     Friend Property Offset() As Double
         Get
-            Return CDbl(NumEntry1.DecimalValue)
+            Return NumEntry1.DecimalValue
         End Get
         Set(ByVal value As Double)
             ' Values outside the limits are ignored and the previous value stays.
-            If value >= CDbl(NumEntry1.LowerLimit) And _
-                value <= CDbl(NumEntry1.UpperLimit) Then
+            If value >= NumEntry1.LowerLimit And _
+                value <= NumEntry1.UpperLimit Then
                 NumEntry1.DecimalValue = CDec(value)
             End If
         End Set

@@ -86,22 +86,21 @@ Public Class dlgResponse
 
         ' Splitting on CR leaves the LF of a CRLF pair on the next line. The Trim below removes
         ' it.
-        Dim ia() As String = strClip.Split(ControlChars.Cr)
+        Dim clipLines() As String = strClip.Split(ControlChars.Cr)
 
-        If ia.Length > 0 Then
-            Dim strDelim As String = Delim.ToString
+        If clipLines.Length > 0 Then
             Dim mult As Double = 1.0
             Dim Found As Boolean = False
-            For i As Long = 0 To ia.GetUpperBound(0)
-                Dim asp() As String = ia(i).Trim.Split(CChar(strDelim))
+            For i As Long = 0 To clipLines.GetUpperBound(0)
+                Dim fields() As String = clipLines(i).Trim.Split(Delim)
                 ' Rows without exactly two numeric fields are skipped without a message.
-                If asp.Length = 2 Then
-                    If IsNumeric(asp(0)) And IsNumeric(asp(1)) Then
+                If fields.Length = 2 Then
+                    If IsNumeric(fields(0)) And IsNumeric(fields(1)) Then
                         If Not Found Then
                             'setup the multiplier
-                            If CDbl(asp(0)) >= 1000000 Then
+                            If CDbl(fields(0)) >= 1000000 Then
                                 mult = 1.0
-                            ElseIf CDbl(asp(0)) >= 10 Then
+                            ElseIf CDbl(fields(0)) >= 10 Then
                                 mult = 1000000.0
                             Else
                                 mult = 1000000000.0
@@ -110,8 +109,8 @@ Public Class dlgResponse
                             Found = True
                         End If
                         ReDim Preserve CorrectDataTemp(CorrectDataTemp.GetUpperBound(0) + 1)
-                        CorrectDataTemp(CorrectDataTemp.GetUpperBound(0)).Frequency = CDbl(asp(0)) * mult
-                        CorrectDataTemp(CorrectDataTemp.GetUpperBound(0)).Amplitude = CDbl(asp(1))
+                        CorrectDataTemp(CorrectDataTemp.GetUpperBound(0)).Frequency = CDbl(fields(0)) * mult
+                        CorrectDataTemp(CorrectDataTemp.GetUpperBound(0)).Amplitude = CDbl(fields(1))
                     End If
                 End If
             Next

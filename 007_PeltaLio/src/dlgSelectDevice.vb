@@ -117,8 +117,7 @@ Public Class dlgSelectDevice
     Private Sub dlgSelectDevice_Load(ByVal sender As Object, _
                                         ByVal e As System.EventArgs) Handles MyBase.Load
 
-        ' MNToLoad only resets DialogResult to None.
-        MNToLoad()
+        ResetDialogResult()
 
         ' Load the instrument. This may cause a conflicting addresses. If this
         ' happens then within the loaded insruments find conflicts and rectify
@@ -180,7 +179,7 @@ Public Class dlgSelectDevice
     End Sub
 
 
-    Private Function MNToLoad() As Long
+    Private Function ResetDialogResult() As Long
         Me.DialogResult = Windows.Forms.DialogResult.None
     End Function
 
@@ -240,7 +239,7 @@ Public Class dlgSelectDevice
 
     Private Sub rbLB4xx_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If CType(sender, RadioButton).Checked = True Then
-            MNToLoad()
+            ResetDialogResult()
             LoadFilteredDevicesInList()
         End If
     End Sub

@@ -60,16 +60,16 @@ Public Class dlgSetFrequency
         ' On a rejected value DialogResult stays unset, so the dialog remains open for another
         ' try.
         If ((neFreq.DecimalValue < (mMinFreq_GHz * iScale)) Or (neFreq.DecimalValue > (mMaxFreq_GHz * iScale))) Then
-            Dim dropdownString As String = ""
+            Dim msgText As String = ""
             Dim tempFreq As Double = 0.0#
             Select Case freqUnits
                 Case GblThreadDecls.FRQ_UNITS.MHZ
-                    dropdownString = "Set to a valid frequency and retry: " & ControlChars.CrLf & ControlChars.CrLf & (mMinFreq_GHz * 1000.0#).ToString("######0.0###") & " MHz" & " <= Frequency <= " & (mMaxFreq_GHz * 1000.0#).ToString("######0.0###") & " MHz"
+                    msgText = "Set to a valid frequency and retry: " & ControlChars.CrLf & ControlChars.CrLf & (mMinFreq_GHz * 1000.0#).ToString("######0.0###") & " MHz" & " <= Frequency <= " & (mMaxFreq_GHz * 1000.0#).ToString("######0.0###") & " MHz"
                 Case GblThreadDecls.FRQ_UNITS.GHZ
-                    dropdownString = "Set to a valid frequency and retry: " & ControlChars.CrLf & ControlChars.CrLf & mMinFreq_GHz.ToString("######0.0###") & " GHz" & " <= Frequency <= " & mMaxFreq_GHz.ToString("######0.0###") & " GHz"
+                    msgText = "Set to a valid frequency and retry: " & ControlChars.CrLf & ControlChars.CrLf & mMinFreq_GHz.ToString("######0.0###") & " GHz" & " <= Frequency <= " & mMaxFreq_GHz.ToString("######0.0###") & " GHz"
                 Case Else
             End Select
-            MessageBox.Show(dropdownString, "Set Frequency", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(msgText, "Set Frequency", MessageBoxButtons.OK, MessageBoxIcon.Error)
             CAC.ResumeMeasurements()
         Else
 

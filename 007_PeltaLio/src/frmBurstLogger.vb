@@ -107,7 +107,7 @@ Public Class frmBurstLogger
 
     End Sub
 
-    Private Sub frmLogger_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+    Private Sub frmBurstLogger_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
 
         If (MS.Count > 0) Then
             ' Collection indexes start at 1, so this is the first source added.
@@ -288,16 +288,13 @@ Public Class frmBurstLogger
     Private Sub SaveToolStripButton_Click(sender As Object, e As EventArgs) Handles SaveToolStripButton.Click
         ' The toolbar buttons send synthetic key presses, so they share the same guards as the
         ' keyboard shortcuts.
-        Dim ss As New KeyEventArgs(Keys.Control Or Keys.S)
-        HandleShortCut(ss)
+        HandleShortCut(New KeyEventArgs(Keys.Control Or Keys.S))
     End Sub
     Private Sub DeleteToolStripButton_Click(sender As Object, e As EventArgs) Handles DeleteToolStripButton.Click
-        Dim ss As New KeyEventArgs(Keys.Delete)
-        HandleShortCut(ss)
+        HandleShortCut(New KeyEventArgs(Keys.Delete))
     End Sub
     Private Sub CopyToolStripButton_Click(sender As Object, e As EventArgs) Handles CopyToolStripButton.Click
-        Dim ss As New KeyEventArgs(Keys.Control Or Keys.C)
-        HandleShortCut(ss)
+        HandleShortCut(New KeyEventArgs(Keys.Control Or Keys.C))
     End Sub
     ''' <summary>
     ''' handle clicking events for the data columns vis

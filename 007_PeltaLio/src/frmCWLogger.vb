@@ -120,7 +120,7 @@ Partial Public Class frmCWLogger
         MessageBox.Show("Fix this Sam...", "TODO", MessageBoxButtons.OK)
     End Sub
 
-    Private Sub frmLogger_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub frmCWLogger_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
 
         If MS.Count > 0 Then
             ' Collection indices start at 1, so this is the first source added.
@@ -306,7 +306,7 @@ Partial Public Class frmCWLogger
         HandleShortCut(e)
 
     End Sub
-    Private Sub frmBurstLogger_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp, cmdPause.KeyUp
+    Private Sub frmCWLogger_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp, cmdPause.KeyUp
         HandleShortCut(e)
     End Sub
 
@@ -328,20 +328,17 @@ Partial Public Class frmCWLogger
 
     Private Sub SaveToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SaveToolStripButton.Click
         '~~~ Simplest to reuse the global handler.
-        Dim K As New KeyEventArgs(Keys.S Or Keys.Control)
-        HandleShortCut(K)
+        HandleShortCut(New KeyEventArgs(Keys.S Or Keys.Control))
     End Sub
 
     Private Sub DeleteToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DeleteToolStripButton.Click
         '~~~ Simplest to reuse the global handler.
-        Dim K As New KeyEventArgs(Keys.Delete)
-        HandleShortCut(K)
+        HandleShortCut(New KeyEventArgs(Keys.Delete))
     End Sub
 
     Private Sub CopyToolStripButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CopyToolStripButton.Click
         '~~~ Simplest to reuse the global handler.
-        Dim K As New KeyEventArgs(Keys.C Or Keys.Control)
-        HandleShortCut(K)
+        HandleShortCut(New KeyEventArgs(Keys.C Or Keys.Control))
     End Sub
 
 

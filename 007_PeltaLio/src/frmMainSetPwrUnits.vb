@@ -9,11 +9,11 @@ Partial Public Class frmMain
       Dim response As Double
       Dim dcCorrFactor As Double
       Dim option476Cor As Double
-      Dim lngXcvrPwr As Long
+      Dim lRet As Long
       Dim varGaugeLimit As Object
       Dim mChangeAttributeController As CChangeAttributeController
-      Dim hackReference As PWR_UNITS
-      Dim hackLastPlsPulse As PWR_UNITS
+      Dim cwRefUnits As PWR_UNITS
+      Dim plsRefUnits As PWR_UNITS
 
       ' IIf evaluates every argument, so InterpRespCorr and the Log10 below run even when their
       ' option is off; only the selected value is used.
@@ -34,7 +34,6 @@ Partial Public Class frmMain
       mChangeAttributeController.lclSystemMtx = gblSysMeasMtx
       'Added this offset to account for the change from average to rms count.
       unitsChangedCntr = 5
-      'ASW-1820:
       '-Correct the  amount of time waited (because of average to rms change) in order to prevent the:
       'dB measurement value error....
       'It looks like the measurement value error still shows for some cases. (this is a really
@@ -47,7 +46,7 @@ Partial Public Class frmMain
       ' lclSystemMtx are set before it. The menus and gauge below are updated whatever status the
       ' call returns.
       mChangeAttributeController.PauseMeasurements()
-      lngXcvrPwr = LB_SetMeasurementPowerUnits(currDevNet.DeviceAddress, pwrUnits)
+      lRet = LB_SetMeasurementPowerUnits(currDevNet.DeviceAddress, pwrUnits)
       mChangeAttributeController.ResumeMeasurements()
 
       ' Each case sets this again. A value that matches no case keeps this assignment, with every
@@ -785,7 +784,7 @@ Partial Public Class frmMain
             End With
 
          Case DSP_UNITS.RELATIVE
-            'When relative power is selected the limit monitor needs to be disabled. PR33133
+            'When relative power is selected the limit monitor needs to be disabled.
             If (mnuLimitsEnabled.Checked Or m_LLStyle <> LIMIT_STYLE.LIMITS_OFF) Then
                ' This block runs when either the menu check or the stored style shows limits on.
                ' The buttons, menus and drop-down are turned off together so they keep matching
@@ -799,7 +798,7 @@ Partial Public Class frmMain
                mChangeAttributeController.PauseMeasurements()
                ' The device is also set to LIMITS_OFF, and m_LLStyle records it so that a later
                ' call with limits already off skips this block.
-               lngXcvrPwr = LB_SetLimitEnabled(currDevNet.DeviceAddress, LIMIT_STYLE.LIMITS_OFF)
+               lRet = LB_SetLimitEnabled(currDevNet.DeviceAddress, LIMIT_STYLE.LIMITS_OFF)
                mChangeAttributeController.ResumeMeasurements()
 
                m_LLStyle = LIMIT_STYLE.LIMITS_OFF
@@ -827,29 +826,29 @@ Partial Public Class frmMain
 
             If MeasMode = FUNC_CW Then
                mChangeAttributeController.PauseMeasurements()
-               lngXcvrPwr = LB_GetMeasurementPowerUnits(currDevNet.DeviceAddress, displayPwrUnits)
-               lngXcvrPwr = LB_GetCWReference(currDevNet.DeviceAddress, lastCWMeas, hackReference)
+               lRet = LB_GetMeasurementPowerUnits(currDevNet.DeviceAddress, displayPwrUnits)
+               lRet = LB_GetCWReference(currDevNet.DeviceAddress, lastCWMeas, cwRefUnits)
 
                ' The reference is re-based in dBm: convert it from its own units, add cwMeas as a
                ' dB amount, then convert back to the same units. Example: a 1 mW reference (0 dBm)
                ' plus 3 gives 3 dBm, about 2 mW.
-               offsetOld = UnitsConversion.ToDBM(lastCWMeas, hackReference)
+               offsetOld = UnitsConversion.ToDBM(lastCWMeas, cwRefUnits)
                offsetOld = offsetOld + cwMeas
-               offsetOld = UnitsConversion.FromDBM(offsetOld, hackReference)
+               offsetOld = UnitsConversion.FromDBM(offsetOld, cwRefUnits)
                lastCWMeas = offsetOld
                mChangeAttributeController.ResumeMeasurements()
 
             Else    ' pulse modes
 
                mChangeAttributeController.PauseMeasurements()
-               lngXcvrPwr = LB_GetMeasurementPowerUnits(currDevNet.DeviceAddress, displayPwrUnits)
-               lngXcvrPwr = LB_GetPulseReference(currDevNet.DeviceAddress, lastPlsPulse, lastPlsPk, lastPlsAvg, lastPlsDC, hackLastPlsPulse)
+               lRet = LB_GetMeasurementPowerUnits(currDevNet.DeviceAddress, displayPwrUnits)
+               lRet = LB_GetPulseReference(currDevNet.DeviceAddress, lastPlsPulse, lastPlsPk, lastPlsAvg, lastPlsDC, plsRefUnits)
 
                ' The pulse, peak and average references all use the units returned with the pulse
                ' reference, and each takes the same dBm round trip as the CW reference.
-               lastPlsPulse = UnitsConversion.FromDBM(UnitsConversion.ToDBM(lastPlsPulse, hackLastPlsPulse) + plsPulse, hackLastPlsPulse)
-               lastPlsPk = UnitsConversion.FromDBM(UnitsConversion.ToDBM(lastPlsPk, hackLastPlsPulse) + plsPk, hackLastPlsPulse)
-               lastPlsAvg = UnitsConversion.FromDBM(UnitsConversion.ToDBM(lastPlsAvg, hackLastPlsPulse) + plsAvg, hackLastPlsPulse)
+               lastPlsPulse = UnitsConversion.FromDBM(UnitsConversion.ToDBM(lastPlsPulse, plsRefUnits) + plsPulse, plsRefUnits)
+               lastPlsPk = UnitsConversion.FromDBM(UnitsConversion.ToDBM(lastPlsPk, plsRefUnits) + plsPk, plsRefUnits)
+               lastPlsAvg = UnitsConversion.FromDBM(UnitsConversion.ToDBM(lastPlsAvg, plsRefUnits) + plsAvg, plsRefUnits)
                ' The duty cycle reference is summed directly, without the dBm conversion.
                lastPlsDC = lastPlsDC + plsDC
                mChangeAttributeController.ResumeMeasurements()

@@ -145,18 +145,14 @@ Partial Public Class frmMeasurementLogger
       Me.SaveFileDialogCal.FileName = Me.strMostRecentCalDataFileName
     End If
     If Me.SaveFileDialogCal.ShowDialog() = Windows.Forms.DialogResult.OK Then
-      Dim d As Double
-      Dim s As Double
       sb.Clear()
       ' The header comes from the first two list view columns, which holds because the load and
       ' setup code remove the third column.
       sb.AppendLine(Me.lvCal.Columns(0).Text & delim & Me.lvCal.Columns(1).Text)
       For Each Pair As KeyValuePair(Of Double, Double) In Me.singleSensorCal
-        d = Pair.Key
-        s = Pair.Value
         ' Frequencies are written in Hz with no decimals and corrections with three decimals, the
         ' form LoadCalDataFromFile reads back.
-        sb.AppendLine(d.ToString("F0") & delim & s.ToString("F3"))
+        sb.AppendLine(Pair.Key.ToString("F0") & delim & Pair.Value.ToString("F3"))
       Next
       Try
         Using sw As New System.IO.StreamWriter(Me.SaveFileDialogCal.FileName, False)
@@ -276,9 +272,8 @@ Partial Public Class frmMeasurementLogger
     'Deprecated
   End Sub
   Private Sub cmdDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdDelete.Click, tsCmdDelete.Click
-    Dim f As New KeyEventArgs(Keys.Delete)
     Me.tabScalarMeasurements.SelectedIndex = 1
-    DeleteSelectedRow(f)
+    DeleteSelectedRow(New KeyEventArgs(Keys.Delete))
     Me.CalCopy_NewFreqList_2_FreqList()
   End Sub
   Private Sub cmdCalAll_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCalAll.Click
@@ -323,7 +318,7 @@ Partial Public Class frmMeasurementLogger
     ' Stopped first so the modal dialogs below cannot let another tick run in. Within this handler
     ' it is only turned back on when the second pass starts.
     Me.tmrCalibrationMeasurements.Enabled = False
-    Dim idxToMeasure As Double
+    Dim freqToMeasure As Double
 
     If Me.idxCalFreqList >= singleSensorCal.Keys.Count Then
       'Done measuring
@@ -418,12 +413,12 @@ Partial Public Class frmMeasurementLogger
       End If
     End If
     If Me.blnCalSinglePoint Then
-      ' Holds a frequency in Hz taken from the sorted key list, not a row index.
-      idxToMeasure = Me.singleSensorCal.Keys(Me.idxOfSinglePointCal)
+      ' Holds a frequency in Hz taken from the sorted key list.
+      freqToMeasure = Me.singleSensorCal.Keys(Me.idxOfSinglePointCal)
     Else
-      idxToMeasure = Me.singleSensorCal.Keys(Me.idxCalFreqList)
+      freqToMeasure = Me.singleSensorCal.Keys(Me.idxCalFreqList)
     End If
-    If MessageBox.Show("Set source frequency to " & (idxToMeasure / DBL_GIGA).ToString(FREQ_FORMAT) & " GHz", "Create Cal Data", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = Windows.Forms.DialogResult.Cancel Then
+    If MessageBox.Show("Set source frequency to " & (freqToMeasure / DBL_GIGA).ToString(FREQ_FORMAT) & " GHz", "Create Cal Data", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = Windows.Forms.DialogResult.Cancel Then
       MessageBox.Show("Calibration procedure will exit. The new calibration data will be lost.", "Create Cal Data", MessageBoxButtons.OK, MessageBoxIcon.Information)
       ' Cancelling throws away the partial results by resetting the working list from the active
       ' table. The timer stays off, so the run ends here.
@@ -433,10 +428,10 @@ Partial Public Class frmMeasurementLogger
     Else
       ' The frequency is set on every backend that is a source, whatever the measurement type.
       If IsNothing(Me._refSnsr) = False AndAlso TypeOf (_refSnsr) Is ISource Then
-        CType(Me._refSnsr, ISource).SetFrequency(idxToMeasure)
+        CType(Me._refSnsr, ISource).SetFrequency(freqToMeasure)
       End If
       If IsNothing(Me._measSnsr) = False AndAlso TypeOf (_measSnsr) Is ISource Then
-        CType(Me._measSnsr, ISource).SetFrequency(idxToMeasure)
+        CType(Me._measSnsr, ISource).SetFrequency(freqToMeasure)
       End If
       'Set the frequencies of the backend
       If Me._measType >= MEASUREMENT_TYPE.MEAS_DB Then

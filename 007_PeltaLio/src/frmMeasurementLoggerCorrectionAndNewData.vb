@@ -115,7 +115,7 @@ Partial Public Class frmMeasurementLogger
         y_watts = m * x_Hz + b
 
         'Convert back to DBM
-        Return CDbl(10 * Math.Log10(y_watts))
+        Return 10 * Math.Log10(y_watts)
     End Function
 
 
@@ -481,7 +481,7 @@ Partial Public Class frmMeasurementLogger
                             itm = New ListViewItem((Me.idxOfSinglePointREMEAS + 1).ToString(INDEX_FMT))
 
                             ' freq is in Hz; 2450000000 is shown as 2.450000.
-                            itm.SubItems.Add((CDbl(freq / DBL_GIGA)).ToString(FREQ_FORMAT))
+                            itm.SubItems.Add((freq / DBL_GIGA).ToString(FREQ_FORMAT))
                             ' Each CalCor call writes clCorr_dB. It stays 0 when correction is off
                             ' or no calibration points exist.
                             Dim clCorr_dB As Double
@@ -544,7 +544,7 @@ Partial Public Class frmMeasurementLogger
 
                             ' location and cable loss related items
                             'add the frequency
-                            itm.SubItems.Add((CDbl(freq / DBL_GIGA)).ToString(FREQ_FORMAT))
+                            itm.SubItems.Add((freq / DBL_GIGA).ToString(FREQ_FORMAT))
 
                             Dim clCorr_dB As Double
                             If chkEnableCalCorr.Checked Then
@@ -602,7 +602,7 @@ Partial Public Class frmMeasurementLogger
 
                             itm = New ListViewItem((Me.idxOfSinglePointREMEAS + 1).ToString(INDEX_FMT))
 
-                            itm.SubItems.Add((CDbl(freq / DBL_GIGA)).ToString(FREQ_FORMAT))
+                            itm.SubItems.Add((freq / DBL_GIGA).ToString(FREQ_FORMAT))
                             Dim clCorr_dB As Double
                             ' In the two-sensor path the calibration correction is applied whether
                             ' or not chkEnableCalCorr is checked.
@@ -649,7 +649,7 @@ Partial Public Class frmMeasurementLogger
 
                             ' location and cable loss related items
                             'add the frequency
-                            itm.SubItems.Add((CDbl(freq / DBL_GIGA)).ToString(FREQ_FORMAT))
+                            itm.SubItems.Add((freq / DBL_GIGA).ToString(FREQ_FORMAT))
                             Dim clCorr_dB As Double
                             If Me._measType = MEASUREMENT_TYPE.VSWR Then
                                 itm.SubItems.Add(CalCor_Value_1_Sensor(freq, val2use, clCorr_dB, MEASUREMENT_TYPE.VSWR).ToString("F3"))  'VSWR

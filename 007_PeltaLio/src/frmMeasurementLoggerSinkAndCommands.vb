@@ -184,14 +184,14 @@ Partial Public Class frmMeasurementLogger
             ' Only setup the frequency for the measurement object
             ' first quickly update freq settings so list (if swept) gets changed to cal settings list (back from meas list)
             CType(_measSnsr, ISource).GetFrequency()
-            CType(_measSnsr, ISource).SetFrequency(CDbl(udFreqGHz.Value * DBL_GIGA))
+            CType(_measSnsr, ISource).SetFrequency(udFreqGHz.Value * DBL_GIGA)
         Else
             ' first quickly update freq settings so list (if swept) gets changed to cal settings list (back from meas list)
             CType(_measSnsr, ISource).GetFrequency()
             CType(_refSnsr, ISource).GetFrequency()
             ' for this measurement, set the frequency to the frequency specified by the uD control
-            CType(_measSnsr, ISource).SetFrequency(CDbl(udFreqGHz.Value * DBL_GIGA))
-            CType(_refSnsr, ISource).SetFrequency(CDbl(udFreqGHz.Value * DBL_GIGA))
+            CType(_measSnsr, ISource).SetFrequency(udFreqGHz.Value * DBL_GIGA)
+            CType(_refSnsr, ISource).SetFrequency(udFreqGHz.Value * DBL_GIGA)
         End If
 
         ' invoke the trigger and make a measurement
@@ -210,10 +210,10 @@ Partial Public Class frmMeasurementLogger
         ' Each sensor is tuned only if it is present and is an ISource. A missing sensor is
         ' skipped without any message.
         If (Not IsNothing(_refSnsr)) AndAlso TypeOf (_refSnsr) Is ISource Then
-            CType(_refSnsr, ISource).SetFrequency(CDbl(udFreqGHz.Value * DBL_GIGA))
+            CType(_refSnsr, ISource).SetFrequency(udFreqGHz.Value * DBL_GIGA)
         End If
         If (Not IsNothing(_measSnsr)) AndAlso TypeOf (_measSnsr) Is ISource Then
-            CType(_measSnsr, ISource).SetFrequency(CDbl(udFreqGHz.Value * DBL_GIGA))
+            CType(_measSnsr, ISource).SetFrequency(udFreqGHz.Value * DBL_GIGA)
         End If
     End Sub
 

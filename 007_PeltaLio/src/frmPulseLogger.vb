@@ -299,7 +299,7 @@ Public Class frmPulseLogger
         HandleShortCut(e)
     End Sub
 
-    Private Sub frmBurstLogger_KeyUp(sender As Object, e As KeyEventArgs) Handles Me.KeyUp
+    Private Sub frmPulseLogger_KeyUp(sender As Object, e As KeyEventArgs) Handles Me.KeyUp
         HandleShortCut(e)
     End Sub
 
@@ -314,18 +314,15 @@ Public Class frmPulseLogger
     Private Sub SaveToolStripButton_Click(sender As Object, e As EventArgs) Handles SaveToolStripButton.Click
         ' The toolbar buttons build a synthetic KeyEventArgs so they pass through the same checks
         ' as the keyboard shortcuts.
-        Dim k As New KeyEventArgs(Keys.S Or Keys.Control)
-        HandleShortCut(k)
+        HandleShortCut(New KeyEventArgs(Keys.S Or Keys.Control))
     End Sub
 
     Private Sub DeleteToolStripButton_Click(sender As Object, e As EventArgs) Handles DeleteToolStripButton.Click
-        Dim k As New KeyEventArgs(Keys.Delete)
-        HandleShortCut(k)
+        HandleShortCut(New KeyEventArgs(Keys.Delete))
     End Sub
 
     Private Sub CopyToolStripButton_Click(sender As Object, e As EventArgs) Handles CopyToolStripButton.Click
-        Dim k As New KeyEventArgs(Keys.C Or Keys.Control)
-        HandleShortCut(k)
+        HandleShortCut(New KeyEventArgs(Keys.C Or Keys.Control))
     End Sub
 #End Region
 

@@ -139,10 +139,10 @@ Public Class frmRatioMeasSetup
 
 
         Dim measLogger As New frmMeasurementLogger()
-        Dim measSource As IMeasSink = measLogger
+        Dim measSink As IMeasSink = measLogger
         Dim measType As MEASUREMENT_TYPE = MEASUREMENT_TYPE.NOT_SET
 
-        If tabMeasurements.SelectedIndex = 0 Then
+        If tabMeasurements.SelectedIndex = REFL_MEAS_TAB Then
             'reflection measurement...
             If cboReflectionReferenceSensor.SelectedIndex < 0 Or cboReflectionMeasurementSensor.SelectedIndex < 0 Then
                 MessageBox.Show("A reference sensor, reflected sensor and reflection measurement must be selected", "Ratio Measurement Setup", _
@@ -152,15 +152,15 @@ Public Class frmRatioMeasSetup
 
             ' The last reference item is always the no-reference entry, which PopulateCombos
             ' appends after the sensors.
-            If CInt(cboReflectionReferenceSensor.SelectedIndex) = cboReflectionReferenceSensor.Items.Count - 1 Then
+            If cboReflectionReferenceSensor.SelectedIndex = cboReflectionReferenceSensor.Items.Count - 1 Then
                 'No Reference Sensor Selected
                 measType = MEASUREMENT_TYPE.VSWR_SINGLE_SENSOR
-                measSource.SetMeasType(measType)
-                measSource.AddRefSource(Nothing)                                                        'refSource null
+                measSink.SetMeasType(measType)
+                measSink.AddRefSource(Nothing)                                                        'refSource null
                 ' Collection is 1-based, and the combos were filled in snsrList order, so combo
                 ' index i maps to item i + 1. Each item is a frmMain that also acts as an
                 ' IMeasSource.
-                measSource.AddMeasSource(CType(Me.snsrList.Item(Me.cboReflectionMeasurementSensor.SelectedIndex + 1), IMeasSource))
+                measSink.AddMeasSource(CType(Me.snsrList.Item(Me.cboReflectionMeasurementSensor.SelectedIndex + 1), IMeasSource))
                 CType(Me.snsrList.Item(Me.cboReflectionMeasurementSensor.SelectedIndex + 1), frmMain).frmMeasLogger = measLogger
             Else
                 If cboReflectionReferenceSensor.SelectedIndex = cboReflectionMeasurementSensor.SelectedIndex Then
@@ -168,14 +168,14 @@ Public Class frmRatioMeasSetup
                     Exit Sub
                 End If
                 measType = MEASUREMENT_TYPE.VSWR
-                measSource.SetMeasType(measType)
-                measSource.AddRefSource(CType(Me.snsrList.Item(Me.cboReflectionReferenceSensor.SelectedIndex + 1), IMeasSource))
-                measSource.AddMeasSource(CType(Me.snsrList.Item(Me.cboReflectionMeasurementSensor.SelectedIndex + 1), IMeasSource))
+                measSink.SetMeasType(measType)
+                measSink.AddRefSource(CType(Me.snsrList.Item(Me.cboReflectionReferenceSensor.SelectedIndex + 1), IMeasSource))
+                measSink.AddMeasSource(CType(Me.snsrList.Item(Me.cboReflectionMeasurementSensor.SelectedIndex + 1), IMeasSource))
                 'Measurement can be written to two loggers.
                 CType(snsrList.Item(cboReflectionReferenceSensor.SelectedIndex + 1), frmMain).frmRefLogger = measLogger
                 CType(snsrList.Item(cboReflectionMeasurementSensor.SelectedIndex + 1), frmMain).frmMeasLogger = measLogger
             End If
-        ElseIf tabMeasurements.SelectedIndex = 1 Then
+        ElseIf tabMeasurements.SelectedIndex = THRU_MEAS_TAB Then
             'through measurement...
             If cboThroughReferenceSensor.SelectedIndex < 0 Or cboThroughMeasurementSensor.SelectedIndex < 0 Or cboThroughMeasurement.SelectedIndex < 0 Then
                 MessageBox.Show("A reference sensor, through sensor and through measurement must be selected", "Ratio Measurement Setup", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -187,19 +187,19 @@ Public Class frmRatioMeasSetup
                 MessageBox.Show("Reference sensor and through sensors must be different", "Ratio Measuremnt Setup", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End If
-            If CInt(cboThroughReferenceSensor.SelectedIndex) = cboThroughReferenceSensor.Items.Count - 1 Then
+            If cboThroughReferenceSensor.SelectedIndex = cboThroughReferenceSensor.Items.Count - 1 Then
                 'No Reference Sensor Selected
-                measType = CType((cboThroughMeasurement.SelectedIndex + 8), MEASUREMENT_TYPE)
-                measSource.SetMeasType(measType)
-                measSource.AddRefSource(Nothing)                                                        'refSource null
-                measSource.AddMeasSource(CType(Me.snsrList.Item(Me.cboThroughMeasurementSensor.SelectedIndex + 1), IMeasSource))
+                measType = CType((cboThroughMeasurement.SelectedIndex + MEASUREMENT_TYPE.GAIN_SINGLE_SENSOR), MEASUREMENT_TYPE)
+                measSink.SetMeasType(measType)
+                measSink.AddRefSource(Nothing)                                                        'refSource null
+                measSink.AddMeasSource(CType(Me.snsrList.Item(Me.cboThroughMeasurementSensor.SelectedIndex + 1), IMeasSource))
                 CType(Me.snsrList.Item(Me.cboThroughMeasurementSensor.SelectedIndex + 1), frmMain).frmMeasLogger = measLogger
             Else
                 ' With a reference sensor, Gain gives type 3 and Loss gives type 4.
-                measType = CType((cboThroughMeasurement.SelectedIndex + 3), MEASUREMENT_TYPE)
-                measSource.SetMeasType(measType)
-                measSource.AddRefSource(CType(Me.snsrList.Item(Me.cboThroughReferenceSensor.SelectedIndex + 1), IMeasSource))
-                measSource.AddMeasSource(CType(Me.snsrList.Item(Me.cboThroughMeasurementSensor.SelectedIndex + 1), IMeasSource))
+                measType = CType((cboThroughMeasurement.SelectedIndex + MEASUREMENT_TYPE.GAIN), MEASUREMENT_TYPE)
+                measSink.SetMeasType(measType)
+                measSink.AddRefSource(CType(Me.snsrList.Item(Me.cboThroughReferenceSensor.SelectedIndex + 1), IMeasSource))
+                measSink.AddMeasSource(CType(Me.snsrList.Item(Me.cboThroughMeasurementSensor.SelectedIndex + 1), IMeasSource))
                 'Measurement can be written to two loggers.
                 CType(snsrList.Item(cboThroughReferenceSensor.SelectedIndex + 1), frmMain).frmRefLogger = measLogger
                 CType(snsrList.Item(cboThroughMeasurementSensor.SelectedIndex + 1), frmMain).frmMeasLogger = measLogger

@@ -57,7 +57,7 @@ Public Class frmRespGraph
 	''' OriginX and the styling set here persist. DrawBdrAndTrace overwrites the Y origin, upper Y
 	''' and upper X on every paint.
 	''' </summary>
-	Private Sub frmGraph_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+	Private Sub frmRespGraph_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 		With gg
 			.FontColor = Color.MediumBlue
 			.ForeColor = Color.MediumBlue
@@ -134,7 +134,7 @@ Public Class frmRespGraph
 	''' The buffer is sized to the window, so it is disposed and reallocated at the new size on
 	''' every resize.
 	''' </summary>
-	Private Sub Form1_Resize(sender As Object, e As EventArgs) Handles Me.Resize
+	Private Sub frmRespGraph_Resize(sender As Object, e As EventArgs) Handles Me.Resize
 
 		'Re-create the graphics buffer for a new window size.   
 		context.MaximumBuffer = New Size(Me.Width + 1, Me.Height + 1)
@@ -230,8 +230,8 @@ Public Class frmRespGraph
 		yMax = Double.MinValue
 
 		For Each pt In trace
-			yMin = Math.Min(CDbl(pt.Y), yMin)
-			yMax = Math.Max(CDbl(pt.Y), yMax)
+			yMin = Math.Min(pt.Y, yMin)
+			yMax = Math.Max(pt.Y, yMax)
 		Next
 
 		' Get Y-Axis scale closely encompassing data 
