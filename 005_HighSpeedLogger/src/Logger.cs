@@ -680,9 +680,8 @@ namespace High_Speed_Logger
 
         private void btnHelp_Click(object sender, EventArgs e)
         {
-            // Built from the executable's folder, like button1_Click, so it does not depend on the
-            // current directory.
-            System.Diagnostics.Process.Start(Path.GetDirectoryName(Application.ExecutablePath) + HIGH_SPEED_LOGGER_HELP_FILE);
+            // The same help file as button1_Click, from the executable's folder.
+            button1_Click(sender, e);
         }
     }
     

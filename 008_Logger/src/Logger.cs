@@ -896,9 +896,8 @@ namespace Logger
 
         private void btnHelp_Click(object sender, EventArgs e)
         {
-            // Built from the executable's folder, like button1_Click, so it does not depend on the
-            // current directory.
-            Process.Start(System.IO.Path.GetDirectoryName(Application.ExecutablePath) + HIGH_SPEED_LOGGER_HELP_FILE);
+            // The same help file as button1_Click, from the executable's folder.
+            button1_Click(sender, e);
         }
     }
 }
