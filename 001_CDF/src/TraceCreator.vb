@@ -356,8 +356,9 @@ Public Class TraceCreator
             Next i
         Catch ex As Exception
             ' An exception, such as a zero XResolution making CInt overflow, leaves tr partly
-            ' filled and AvgPwr possibly unset.
+            ' filled and AvgPwr possibly unset, so it is passed on to the caller.
             Debugger.Break()
+            Throw
         End Try
     End Sub
     ''' <summary>
@@ -407,6 +408,7 @@ Public Class TraceCreator
             Next i
         Catch ex As Exception
             Debugger.Break()
+            Throw
         End Try
     End Sub
 #End Region

@@ -25,6 +25,8 @@ Public Class TraceCreatorTests
         TraceCreator.PDF(tr, samples, -5, 5, 1, avg)
         Assert.Equal({-5.0F, 0.0F, 3.0F}, {tr(0).X, tr(5).X, tr(8).X})
         Assert.Equal({50.0F, TraceCreator.MIN_PER_CENT, 50.0F}, {tr(0).Y, tr(5).Y, tr(8).Y})
+        ' A zero bin width can't bin the samples, and the caller is told so.
+        Assert.Throws(Of OverflowException)(Sub() TraceCreator.PDF(New PointF(10) {}, samples, -5, 5, 0, avg))
     End Sub
 End Class
 
