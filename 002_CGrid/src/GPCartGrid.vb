@@ -755,6 +755,7 @@ Public Class GPCartGrid
         myInverseTransform = Gbl.DeviceScaling(Me.ClientRectangle, m_grid, m_border)
         ptArry(0).X = e.X : ptArry(0).Y = e.Y
         myInverseTransform.TransformPoints(ptArry)
+        myInverseTransform.Dispose()
 
         ' Labels are hit-tested with the raw pixel point because the notation is laid out in
         ' device coordinates, while the grid test below needs the world point. A click on an
@@ -800,6 +801,7 @@ Public Class GPCartGrid
                 myInverseTransform = Gbl.DeviceScaling(Me.ClientRectangle, m_grid, m_border)
                 ptArry(0).X = e.X : ptArry(0).Y = e.Y
                 myInverseTransform.TransformPoints(ptArry)
+                myInverseTransform.Dispose()
                 ' With a gate active, a press makes the side nearest the click's world X the
                 ' active side. This happens before the in-grid test, so presses outside the grid
                 ' still change the active side.
@@ -836,6 +838,7 @@ Public Class GPCartGrid
         myInverseTransform = Gbl.DeviceScaling(Me.ClientRectangle, m_grid, m_border)
         ptArry(0).X = e.X : ptArry(0).Y = e.Y
         myInverseTransform.TransformPoints(ptArry)
+        myInverseTransform.Dispose()
 
         If Me.m_grid.PointInGird(ptArry(0)) Then
             Dim myGridEvntArgs As New GridEventArgs
@@ -856,6 +859,7 @@ Public Class GPCartGrid
         myInverseTransform = Gbl.DeviceScaling(Me.ClientRectangle, m_grid, m_border)
         ptArry(0).X = e.X : ptArry(0).Y = e.Y
         myInverseTransform.TransformPoints(ptArry)
+        myInverseTransform.Dispose()
 
         If Me.m_grid.PointInGird(ptArry(0)) Then
             Dim myGridEvntArgs As New GridEventArgs
@@ -889,6 +893,10 @@ Public Class GPCartGrid
             ' A control 10 pixels or smaller in either direction paints nothing.
             If Me.ClientRectangle.Height <= 10 Or _
                Me.ClientRectangle.Width <= 10 Then
+                myGraphics.Restore(gs)
+                myBrush.Dispose()
+                myPen.Dispose()
+                myFont.Dispose()
                 Exit Sub
             End If
             ' The notation is laid out and painted with an identity transform, so its text stays
@@ -897,7 +905,9 @@ Public Class GPCartGrid
             myGraphics.ResetTransform()
             m_notation.SetUpNotation(myGraphics, Me.ClientRectangle, m_border)
             m_notation.PaintNotation(myGraphics, myFont, myBrush)
-            myGraphics.Transform = Gbl.WorldScaling(Me.ClientRectangle, m_grid, m_border)
+            Dim worldMatrix As Drawing2D.Matrix = Gbl.WorldScaling(Me.ClientRectangle, m_grid, m_border)
+            myGraphics.Transform = worldMatrix
+            worldMatrix.Dispose()
             m_grid.DrawGrid(myGraphics, myPen)
 
             If Not m_trace Is Nothing Then
@@ -911,7 +921,9 @@ Public Class GPCartGrid
                 ' give an alpha that FromArgb rejects with an ArgumentException, which the
                 ' ApplicationException handler below does not catch.
                 Dim fillClr As Color = Drawing.Color.FromArgb(CInt(m_highLightOpacity * 255 / 100), m_highLightColor)
-                myGraphics.FillRectangle(New SolidBrush(fillClr), m_highLightRect)
+                Using fillBrush As New SolidBrush(fillClr)
+                    myGraphics.FillRectangle(fillBrush, m_highLightRect)
+                End Using
             End If
             ' Restoring the saved state returns the Graphics with the transform it arrived with.
             myGraphics.Restore(gs)
@@ -932,25 +944,29 @@ Public Class GPCartGrid
         Dim scaleTransform As System.Drawing.Drawing2D.Matrix
 
         myGraphics = Me.CreateGraphics
-        myGridBoundary = m_grid.GridBoundary
-        ptArry(0).X = myGridBoundary(0)
-        ptArry(0).Y = myGridBoundary(1)
-        ptArry(1).X = myGridBoundary(2)
-        ptArry(1).Y = myGridBoundary(3)
-        scaleTransform = Gbl.WorldScaling(Me.ClientRectangle, m_grid, m_border)
-        myGraphics.Transform = scaleTransform
-        ' With the world matrix installed, converting from World to Device applies exactly that
-        ' matrix, giving the pixel positions of the grid corners.
-        myGraphics.TransformPoints(Drawing.Drawing2D.CoordinateSpace.Device, Drawing.Drawing2D.CoordinateSpace.World, ptArry)
-        ' GridBoundary is (left, top, right, bottom), so the first point is the top-left corner
-        ' and the second the bottom-right. Rectangle fields are integers, so each Single is
-        ' rounded to a whole pixel on assignment.
-        myGridRect.X = ptArry(0).X
-        myGridRect.Y = ptArry(0).Y
-        myGridRect.Width = ptArry(1).X - ptArry(0).X
-        myGridRect.Height = ptArry(1).Y - ptArry(0).Y
+        Try
+            myGridBoundary = m_grid.GridBoundary
+            ptArry(0).X = myGridBoundary(0)
+            ptArry(0).Y = myGridBoundary(1)
+            ptArry(1).X = myGridBoundary(2)
+            ptArry(1).Y = myGridBoundary(3)
+            scaleTransform = Gbl.WorldScaling(Me.ClientRectangle, m_grid, m_border)
+            myGraphics.Transform = scaleTransform
+            scaleTransform.Dispose()
+            ' With the world matrix installed, converting from World to Device applies exactly that
+            ' matrix, giving the pixel positions of the grid corners.
+            myGraphics.TransformPoints(Drawing.Drawing2D.CoordinateSpace.Device, Drawing.Drawing2D.CoordinateSpace.World, ptArry)
+            ' GridBoundary is (left, top, right, bottom), so the first point is the top-left corner
+            ' and the second the bottom-right. Rectangle fields are integers, so each Single is
+            ' rounded to a whole pixel on assignment.
+            myGridRect.X = ptArry(0).X
+            myGridRect.Y = ptArry(0).Y
+            myGridRect.Width = ptArry(1).X - ptArry(0).X
+            myGridRect.Height = ptArry(1).Y - ptArry(0).Y
 
-        myGraphics.Dispose()
+        Finally
+            myGraphics.Dispose()
+        End Try
         Return myGridRect
     End Function
 
@@ -978,6 +994,7 @@ Public Class GPCartGrid
         rectScaledArry(0).X = rect.X : rectScaledArry(0).Y = rect.Y
         rectScaledArry(1).X = rect.X + rect.Width : rectScaledArry(1).Y = rect.Y + rect.Height
         scaleTransform.TransformPoints(rectScaledArry)
+        scaleTransform.Dispose()
 
         m_highLightRect.X = rectScaledArry(0).X
         ' Y comes from the transformed far corner, and Height is the first Y minus the second.
