@@ -19,6 +19,8 @@ Public Class NotationEventArgs
         Row = _row
         Col = _col
         CurrentText = _currentText
+        MouseX = _mouseX
+        MouseY = _mouseY
         ScaledRect = _scaledRect
         DeviceRect = _deviceRect
     End Sub
@@ -170,6 +172,7 @@ Public Class NotationDef
                 m_Notation(irow, ic).TextSize(g, fnt, m_ClientRect)
             Next
         Next
+        fnt.Dispose()
         Return totalSize
     End Function
     ''' <summary>
