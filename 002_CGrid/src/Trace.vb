@@ -766,6 +766,8 @@ Public Class Trace
          End Try
 
 
+      Else
+         tracePen.Dispose()
       End If
 
    End Sub
