@@ -200,10 +200,12 @@ Public Class frmMain
 
         If InstallDirCnt < 1 Then
             MessageBox.Show("Incorrect INI file. Application will be terminated (dir count)", "INI File Data", MessageBoxButtons.OK, MessageBoxIcon.Stop)
+            End
         End If
 
         If OSCnt < 1 Then
             MessageBox.Show("Incorrect INI file. Application will be terminated (OS count)", "INI File Data", MessageBoxButtons.OK, MessageBoxIcon.Stop)
+            End
         End If
 
         LoadDic(dicInstallDir, INI_DIR_SECTION, InstallDirCnt)
@@ -251,10 +253,10 @@ Public Class frmMain
 
         aryOS(OSIdx).DfltInstDir = Nothing
         For i = aryInstDirs.GetLowerBound(0) To aryInstDirs.GetUpperBound(0)
-            ' This is an exact, case-sensitive comparison. It replaces the trimmed,
-            ' case-insensitive result from CreateOSArray for the selected OS. If several entries
-            ' match, the last one wins because the loop does not exit.
-            If aryOS(OSIdx).DfltInstDirName = aryInstDirs(i).InstDirName Then
+            ' This is a trimmed, case-insensitive comparison, as in CreateOSArray, for the
+            ' selected OS. If several entries match, the last one wins because the loop does not
+            ' exit.
+            If Trim(aryOS(OSIdx).DfltInstDirName).ToUpper = Trim(aryInstDirs(i).InstDirName).ToUpper Then
                 aryOS(OSIdx).DfltInstDir = aryInstDirs(i)
             End If
         Next
@@ -267,14 +269,14 @@ Public Class frmMain
         ' Default install path is set, now see if it is possible to set an alternate path
         aryOS(OSIdx).AltInstDir1 = Nothing
         For i = aryInstDirs.GetLowerBound(0) To aryInstDirs.GetUpperBound(0)
-            If aryOS(OSIdx).AltInstDirName1 = aryInstDirs(i).InstDirName Then
+            If Trim(aryOS(OSIdx).AltInstDirName1).ToUpper = Trim(aryInstDirs(i).InstDirName).ToUpper Then
                 aryOS(OSIdx).AltInstDir1 = aryInstDirs(i)
             End If
         Next
 
         aryOS(OSIdx).AltInstDir2 = Nothing
         For i = aryInstDirs.GetLowerBound(0) To aryInstDirs.GetUpperBound(0)
-            If aryOS(OSIdx).AltInstDirName2 = aryInstDirs(i).InstDirName Then
+            If Trim(aryOS(OSIdx).AltInstDirName2).ToUpper = Trim(aryInstDirs(i).InstDirName).ToUpper Then
                 aryOS(OSIdx).AltInstDir2 = aryInstDirs(i)
             End If
         Next
@@ -356,6 +358,7 @@ Public Class frmMain
                         + IIf(aryOS(OSIdx).AltInstDir2.InstDirName = Nothing, 0, 1)
                     dlgResult = .ShowDialog()
                     Load_Default_Install = Not (Load_Default_Install)
+                    .Dispose()
                 End With
             Else
                 Dim dlgA As New dlgAlternate
@@ -370,6 +373,7 @@ Public Class frmMain
                         + IIf(aryOS(OSIdx).AltInstDir2.InstDirName = Nothing, 0, 1)
                     dlgResult = .ShowDialog()
                     Load_Default_Install = Not (Load_Default_Install)
+                    .Dispose()
                 End With
 
             End If
@@ -383,10 +387,10 @@ Public Class frmMain
     End Sub
 
     Private Sub btnInstallAlt1_Click(sender As Object, e As EventArgs) Handles btnInstallAlt1.Click
-        If aryOS(OSIdx).AltInstDirName1 <> ALT_INSTALL_NONE Then
+        If IsNothing(aryOS(OSIdx).AltInstDir1.InstDirName) = False Then
             ' For example "C:\Inst" + "DIR_A" gives "C:\Inst\DIR_A\Setup.exe".
             System.Diagnostics.Process.Start(strAppPath & IIf(strAppPath.EndsWith("\"), "", "\") & _
-                                      aryOS(OSIdx).AltInstDirName1 & "\" & _
+                                      aryOS(OSIdx).AltInstDir1.InstDirName & "\" & _
                                       SETUP_FILE_NAME)
         Else
             MessageBox.Show("An alternate installation #1 is unavailable for this OS")
@@ -394,9 +398,9 @@ Public Class frmMain
     End Sub
 
     Private Sub btnInstallAlt2_Click(sender As Object, e As EventArgs) Handles btnInstallAlt2.Click
-        If aryOS(OSIdx).AltInstDirName2 <> ALT_INSTALL_NONE Then
+        If IsNothing(aryOS(OSIdx).AltInstDir2.InstDirName) = False Then
             System.Diagnostics.Process.Start(strAppPath & IIf(strAppPath.EndsWith("\"), "", "\") & _
-                                      aryOS(OSIdx).AltInstDirName2 & "\" & _
+                                      aryOS(OSIdx).AltInstDir2.InstDirName & "\" & _
                                       SETUP_FILE_NAME)
         Else
             MessageBox.Show("An alternate installation #2 is unavailable for this OS")
@@ -421,6 +425,7 @@ Public Class frmMain
         ' Simulation bypasses SetOS and SetInstallDirs. The dialogs then use the InstDir values
         ' that CreateOSArray resolved (trimmed, case-insensitive) for the chosen index.
         OSIdx = dlgSim.OSIdx
+        dlgSim.Dispose()
 
         InstallDance()
 
