@@ -363,6 +363,7 @@ Module modMain
           IIf(aryOS(OSIdx).AltInstDir2.InstDirName = Nothing, 0, 1)
 
         DlgResult = dlg.ShowDialog()
+        dlg.Dispose()
         bFirstForm = Not (bFirstForm)
       Else
 
@@ -378,6 +379,7 @@ Module modMain
           IIf(aryOS(OSIdx).AltInstDir2.InstDirName = Nothing, 0, 1)
 
         DlgResult = dlg.ShowDialog()
+        dlg.Dispose()
         bFirstForm = Not (bFirstForm)
       End If
 
@@ -408,7 +410,11 @@ Module modMain
     ' LoadIniData must run before SetOS, because it fills aryOS and aryInstDirs.
     LoadIniData()
 
-    SetOS()
+    If SetOS() = False Then
+      MessageBox.Show("Operating system not supported. Application will be terminated.", _
+                "Operating System", MessageBoxButtons.OK, MessageBoxIcon.Error)
+      End
+    End If
 
     ' InstallDance indexes aryOS with OSIdx, which SetOS sets only when an entry matches.
     InstallDance()
