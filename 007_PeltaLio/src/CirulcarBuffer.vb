@@ -122,7 +122,11 @@ Public Class CirulcarBuffer
                     m_Tail = 0
                     m_Head = 0
                     Me.m_ary(CInt(m_Tail)) = value
-                    m_State = BUFFER_STATE.LT_CIRCULAR
+                    If m_Tail = m_ary.GetUpperBound(0) Then
+                        m_State = BUFFER_STATE.CIRCULAR
+                    Else
+                        m_State = BUFFER_STATE.LT_CIRCULAR
+                    End If
                     Return m_Tail
                 Case BUFFER_STATE.EMPTY
                     Return TAIL_INVALID
@@ -142,7 +146,8 @@ Public Class CirulcarBuffer
                     m_Head += 1
                     If m_Tail > m_ary.GetUpperBound(0) Then
                         m_Tail = 0
-                    ElseIf m_Head > m_ary.GetUpperBound(0) Then
+                    End If
+                    If m_Head > m_ary.GetUpperBound(0) Then
                         m_Head = 0
                     End If
                     Me.m_ary(CInt(m_Tail)) = value
