@@ -165,8 +165,13 @@ Module GblThreadDecls
 				.refPlsPeak = refPlsPeak
 				.refPlsAvg = refPlsAvg
 				.refPlsDC = refPlsDC
-				' refCrF is peak minus average whatever refUnits holds.
-				.refCrF = refPlsPeak - refPlsAvg
+				' refCrF is peak minus average; for V or W both values go through
+				' UnitsConversion.ToDBM before the subtraction.
+				If refUnits <> LB2_Declarations.PWR_UNITS.V And refUnits <> LB2_Declarations.PWR_UNITS.W Then
+					.refCrF = refPlsPeak - refPlsAvg
+				Else
+					.refCrF = UnitsConversion.ToDBM(refPlsPeak, refUnits) - UnitsConversion.ToDBM(refPlsAvg, refUnits)
+				End If
 				.refUnits = refUnits
 				.PF = PF
 				.RcdrIsOn = RcdrIsOn
