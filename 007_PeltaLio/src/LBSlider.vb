@@ -111,9 +111,9 @@ Public Class LBSlider
         drawValue = False
         g = Me.CreateGraphics
 
-        minString = String.Format("{0:F0}" & "GHz", m_Min)
+        minString = String.Format("{0:F0}" & m_Units, m_Min)
         minValueSize = g.MeasureString(minString, Me.Font)
-        maxString = String.Format("{0:F0}" & "GHz", m_Max)
+        maxString = String.Format("{0:F0}" & m_Units, m_Max)
         maxValueSize = g.MeasureString(maxString, Me.Font)
         ' This check uses a quarter of the height; Paint's own label decision uses half the height
         ' and no unit suffix.
@@ -391,11 +391,11 @@ Public Class LBSlider
             If PixelsPerTick(m_MinorTick) > 5 Then
                 minorTickLoc = Math.Ceiling(m_Min / m_MinorTick) * m_MinorTick
                 Dim majorTickPosition As Single
-                majorTickPosition = minorTickLoc
+                majorTickPosition = Math.Ceiling(m_Min / m_MajorTick) * m_MajorTick
                 While (minorTickLoc >= m_Min And minorTickLoc <= m_Max)
                     x = Value2Position(minorTickLoc)
                     ' Skips a minor tick lying within half a minor step of majorTickPosition,
-                    ' which starts at the first minor tick and moves on one major step at a time.
+                    ' which starts at the first major tick and moves on one major step at a time.
                     ' The half step absorbs Single rounding as locations are summed.
                     If majorTickPosition - m_MinorTick / 2 <= minorTickLoc Then
                         majorTickPosition = majorTickPosition + m_MajorTick
