@@ -176,15 +176,11 @@ Public Class LinGauge
             Return ABS_MIN
         End If
 
-        ' The quotient is rounded toward zero. For a negative minimum, the first major tick lies
-        ' at or above the minimum: -83 with interval 10 gives -80. For a positive minimum it can
-        ' fall below: 3 with interval 2.5 gives 2.5.
-        If mMinValue < 0 Then
-            ' CInt throws OverflowException when the quotient is outside the Integer range, e.g. a
-            ' tiny interval against a large minimum.
-            Return CInt(Math.Ceiling(mMinValue / mMajorTickInterval)) * mMajorTickInterval
-        End If
-        Return CInt(Math.Floor(mMinValue / mMajorTickInterval)) * mMajorTickInterval
+        ' The quotient is rounded up, so the first major tick lies at or above the minimum: -83
+        ' with interval 10 gives -80, and 3 with interval 2.5 gives 5.
+        ' CInt throws OverflowException when the quotient is outside the Integer range, e.g. a
+        ' tiny interval against a large minimum.
+        Return CInt(Math.Ceiling(mMinValue / mMajorTickInterval)) * mMajorTickInterval
 
     End Function
 
@@ -199,12 +195,8 @@ Public Class LinGauge
             Return ABS_MAX
         End If
 
-        ' The same rounding toward zero applies here. For a positive maximum the last major tick
-        ' is at or below it: 20 with 10 gives 20. For a negative maximum it can lie above: -83
-        ' gives -80.
-        If mMaxValue < 0 Then
-            Return CInt(Math.Ceiling(mMaxValue / mMajorTickInterval)) * mMajorTickInterval
-        End If
+        ' The quotient is rounded down, so the last major tick lies at or below the maximum: 20
+        ' with 10 gives 20, and -83 gives -90.
         Return CInt(Math.Floor(mMaxValue / mMajorTickInterval)) * mMajorTickInterval
 
     End Function
@@ -663,11 +655,8 @@ Public Class LinGauge
             Return mTitleSpace
         End Get
         Set(ByVal value As String)
-            If MeterAutoRange = True Then
-                mTitleSpace = value
-                Me.Refresh()
-            End If
-            mRequestedUnitsPrefix = value
+            mTitleSpace = value
+            Me.Refresh()
         End Set
     End Property
 
@@ -834,7 +823,7 @@ Public Class LinGauge
                         limTickMark(0).X = i
                         limTickMark(1).X = i
                         valText = Format(i, mNumericFormat)
-                        sizText = e.Graphics.MeasureString(valText, Me.Font)
+                        sizText = e.Graphics.MeasureString(valText, mNumericFont)
 
                         limTickMark(1).Y = Me.ClientRectangle.Height() * limMajorTickLength
                         matOrient.TransformPoints(limTickMark) '---map the endpoints---
@@ -936,8 +925,9 @@ Public Class LinGauge
 
         '---draw the lower left hand corner notiation---
         limTickMark(0).X = LeftMostMajorTickValue()
-        ' The caption's left edge lines up with the leftmost major tick. Only X is changed before
-        ' mapping, and Y stays at the top.
+        If Not ValidTickValue(limTickMark(0).X) Then limTickMark(0).X = mMinValue
+        ' The caption's left edge lines up with the leftmost major tick, or with the scale minimum
+        ' when there is none. Only X is changed before mapping, and Y stays at the top.
         matOrient.TransformPoints(limTickMark)
         If mNotationOn Then
             If mAutoAdjust = True Then
@@ -980,6 +970,7 @@ Public Class LinGauge
         limMinorTickPen.Dispose()
         limNeedleTickPen.Dispose()
         limNumericBrush.Dispose()
+        matOrient.Dispose()
 
     End Sub
 
