@@ -508,6 +508,7 @@ Public Class LogGraphGrid
         End If
         brush.Dispose()
         'Do the transform.
+        m_TransformReferenceSize = SizeF.Empty
         BuildTransform(deviceSize)
         ' From here on, coordinates and pen widths are in grid units.
         g.Transform = m_GridTransform
@@ -523,9 +524,9 @@ Public Class LogGraphGrid
         hdiv = (Me.m_UpperRight.X - Me.m_Origin.X) / Me.m_HorizontalDivisions
         pts(0).Y = Me.m_Origin.Y
         pts(1).Y = Me.m_UpperRight.Y
-        ' Eleven lines at Origin.X + i * hdiv, each at a fixed X from bottom to top. With 10
-        ' divisions the last one lands on UpperRight.X.
-        For i = 0 To 10
+        ' One line per division plus one at Origin.X + i * hdiv, each at a fixed X from bottom to
+        ' top. With 10 divisions the last one lands on UpperRight.X.
+        For i = 0 To CLng(Math.Floor(Me.m_HorizontalDivisions))
             pts(0).X = Me.m_Origin.X + hdiv * i
             pts(1).X = pts(0).X
             HorizPath.AddLine(pts(0), pts(1))
@@ -545,8 +546,8 @@ Public Class LogGraphGrid
         pen.Width = linewidth
         pts(0).X = Me.m_Origin.X
         pts(1).X = Me.m_UpperRight.X
-        ' Eleven lines at a fixed Y, each spanning the full width.
-        For i = 0 To 10
+        ' One line per division plus one at a fixed Y, each spanning the full width.
+        For i = 0 To CLng(Math.Floor(Me.m_VerticalDivisions))
             pts(0).Y = Me.m_Origin.Y + vdiv * i
             pts(1).Y = pts(0).Y
             VertPath.AddLine(pts(0), pts(1))
@@ -591,9 +592,9 @@ Public Class LogGraphGrid
         ' right and top for the labels. With the default gap of 0.05 that is 0.85.
         fract = 1 - 3 * m_BorderGap
 
-        ' The matrix is rebuilt only when deviceSize differs from the last size used. Changing the
-        ' corners or the gap at the same size keeps the old matrix. The reference size starts
-        ' empty, so the first non-empty size always builds it.
+        ' The matrix is rebuilt only when deviceSize differs from the last size used. DrawGrid
+        ' clears that size first, so each draw also follows changed corners or gap. The reference
+        ' size starts empty, so the first non-empty size always builds it.
         If (m_TransformReferenceSize <> deviceSize) Then
             m_TransformReferenceSize = deviceSize
             m_GridTransform.Reset()
