@@ -580,8 +580,8 @@ Partial Public Class frmMeasurementLogger
         ElseIf udStartFreq.Value < udStopFreq.Value And (udStartFreq.Value + udStepFreq.Value) >= udStopFreq.Value Then
             lngNumPoints = 1
         Else
-            ' CLng rounds to nearest. Example: start 1, stop 2, step 0.25 gives 4 + 1 = 5.
-            lngNumPoints = CLng((udStopFreq.Value - udStartFreq.Value) / udStepFreq.Value) + 1
+            ' Fix drops the fraction. Example: start 1, stop 2, step 0.25 gives 4 + 1 = 5.
+            lngNumPoints = CLng(Fix((udStopFreq.Value - udStartFreq.Value) / udStepFreq.Value)) + 1
         End If
         Me.lblStartStopStepPtCnt.Text = NUM_POINTS & lngNumPoints.ToString()
     End Sub
