@@ -202,7 +202,7 @@ Public Class dlgBurst
     Private Sub udOffsetTime_ValueChanged(sender As Object, e As EventArgs) Handles udOffsetTime.ValueChanged, udSweepTime.ValueChanged
         Dim newIncrVal As Decimal = Resolution()
 
-        If udOffsetTime.Value <> newIncrVal Then
+        If udOffsetTime.Value <> newIncrVal Or udOffsetTime.Increment <> newIncrVal Then
 
             udOffsetTime.Increment = newIncrVal
             ' Rounds to the nearest multiple of the increment, e.g. offset 30003 with increment 10
