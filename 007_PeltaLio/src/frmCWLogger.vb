@@ -271,7 +271,7 @@ Partial Public Class frmCWLogger
     End Sub
 
     Private Sub frmCWLogger_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        For Each S As IPulseMeasurementSource In Me.MS
+        For Each S As ICWMeasurementSource In Me.MS
             RemoveSource(S)
             blnIsClosed = True
         Next
