@@ -248,7 +248,7 @@ Partial Public Class frmMain
                 dblTmp = dblTmp + cwMeas
                 dblTmp = FromDBM(dblTmp, tmpUnits)
                 lastCWMeas = dblTmp
-                LB_SetCWReference(currDevNet.DeviceAddress, lastCWMeas, lastCWUnits)
+                LB_SetCWReference(currDevNet.DeviceAddress, lastCWMeas, tmpUnits)
             Else
                 LB_SetCWReference(currDevNet.DeviceAddress, cwMeas, displayPwrUnits)
             End If
@@ -534,14 +534,17 @@ Partial Public Class frmMain
         End If
         gblSysMeasMtx.ReleaseMutex()
 
-        LB_SetTTLTriggerInEnabled(currDevNet.DeviceAddress, FEATURE_STATE.ST_ON)
         If mnuTrgExternal.Checked Then
-            SetupTriggerMenusButtons(TRIG_MODE.EXT_CONT)
-        Else
             If mnuTrgSingle.Checked Then
                 SetupTriggerMenusButtons(TRIG_MODE.EXT_SNGL)
             Else
                 SetupTriggerMenusButtons(TRIG_MODE.EXT_CONT)
+            End If
+        Else
+            If mnuTrgSingle.Checked Then
+                SetupTriggerMenusButtons(TRIG_MODE.INT_SNGL)
+            Else
+                SetupTriggerMenusButtons(TRIG_MODE.INT_CONT)
             End If
         End If
     End Sub
