@@ -33,7 +33,7 @@ Partial Public Class frmMain
                 Dim retVal As Long = LB_Recall(currDevNet.DeviceAddress, register)
                 cac1.ResumeMeasurements()
 
-                Dim drvrerr As Integer
+                Dim drvrerr As Integer = retVal
                 If drvrerr >= 0 Then
                     ' The three display timers stop before the device is read back, so no tick
                     ' redraws from half-updated fields. Nothing in this method starts them again.
@@ -257,17 +257,17 @@ Partial Public Class frmMain
                 MIN_FREQ = 10000000.0#
                 MAX_FREQ = 12500000000.0#
                 slFreq.LowerNeedleWarningValue = 0.01
-                slFreq.UpperNeedleWarningValue = 12500000000.0#
+                slFreq.UpperNeedleWarningValue = 12.5
             Case Gbl_Library.LB2_Declarations.MODEL_NUMBER.LB579A
                 MIN_FREQ = 10000000.0#
                 MAX_FREQ = 18000000000.0#
                 slFreq.LowerNeedleWarningValue = 0.01
-                slFreq.UpperNeedleWarningValue = 18000000000.0#
+                slFreq.UpperNeedleWarningValue = 18
             Case Gbl_Library.LB2_Declarations.MODEL_NUMBER.LB589A
                 MIN_FREQ = 10000000.0#
                 MAX_FREQ = 26500000000.0#
                 slFreq.LowerNeedleWarningValue = 0.01
-                slFreq.UpperNeedleWarningValue = 26500000000.0#
+                slFreq.UpperNeedleWarningValue = 26.5
             Case Gbl_Library.LB2_Declarations.MODEL_NUMBER.LB679A
                 MIN_FREQ = 10000000.0#
                 MAX_FREQ = 26500000000.0#
@@ -354,6 +354,7 @@ Partial Public Class frmMain
             SetExtendedAveraging(dialog.ExtendedAveraging)
             EnableExtendedAveraging(dialog.ExtendedAveragingEnabled)
         End If
+        dialog.Dispose()
     End Sub
 #End Region
 
