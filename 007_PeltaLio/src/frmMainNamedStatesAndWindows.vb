@@ -77,7 +77,7 @@ Partial Public Class frmMain
             nRestoredMode = LB_RestoreCurrStateFrom(currDevNet.DeviceAddress, sName)
             cac.ResumeMeasurements()
 
-            If lReturn >= 0 Then
+            If nRestoredMode >= 0 Then
                 ' All measurement timers stop before the restored settings are read back from the
                 ' device.
                 tmrCW.Enabled = False
