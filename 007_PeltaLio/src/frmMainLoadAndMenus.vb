@@ -85,13 +85,13 @@ Partial Public Class frmMain
                 Call LB_GetFilterOpt(currDevNet.SerialNumber, ModelAndOption.Opt4)
                 LB_BlinkLED_Addr(currDevNet.DeviceAddress)
                 Call LB_InitializeSensor_Addr(currDevNet.DeviceAddress)
+
+                gblSysMeasMtx.ReleaseMutex()
             Catch ex As Exception
                 MsgBox(ex.GetBaseException.ToString & vbCrLf & ex.Message)
 
                 gblSysMeasMtx.ReleaseMutex()
             End Try
-
-            gblSysMeasMtx.ReleaseMutex()
 
             'Now we are good to destroy and recreate Resources. 
 
@@ -470,7 +470,7 @@ Partial Public Class frmMain
                     End If
                 Else
                     If mnuTrgInternal.Checked Then
-                        SetMeasurementMode(MeasMode, TRIG_MODE.INT_SNGL)
+                        SetMeasurementMode(MeasMode, TRIG_MODE.INT_CONT)
                     Else
                         SetMeasurementMode(MeasMode, TRIG_MODE.EXT_CONT)
                     End If

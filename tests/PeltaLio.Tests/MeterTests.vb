@@ -175,6 +175,10 @@ Public Class MeterTests
                          m.mnuSingleMeas.PerformClick()
                          Assert.Equal(1, Readings(m, 1))
                          Assert.Equal("Single Meas", m.btnMeasure.Text)
+                         ' Single unchecked (its shortcut) goes back to continuous.
+                         m.mnuTrgSingle.PerformClick()
+                         Assert.True(m.tsmiTrgInternalContinuous.Checked)
+                         Assert.False(m.mnuSingleMeas.Enabled)
                      End Sub)
     End Sub
 
