@@ -222,8 +222,8 @@ Partial Public Class frmMain
         Me.mdsDisplayPwr.DisplayText = " ---.---- dBm"
         Me.mdsDisplayFreq.DisplayText = " 1.000 GHz"
         Me.mdsDC.DisplayText = "DC   --.--- %"
-        Me.mdsAvg.DisplayText = "Pk  ---.--- dBM"
-        Me.mdsPk.DisplayText = "Avg ---.--- dBM"
+        Me.mdsAvg.DisplayText = "Avg ---.--- dBM"
+        Me.mdsPk.DisplayText = "Pk  ---.--- dBM"
         Me.mdsCrF.DisplayText = "CrF --.--- dB"
         ' 1e9 Hz matches the " 1.000 GHz" text set above.
         dblFrequency = 1000000000.0#
@@ -602,16 +602,16 @@ Partial Public Class frmMain
             blnDutyCycleEnabled = False
             'Not aloud to turn on DC while in Peak pwr mode
             btnDutyCycle.Image = imgIcons.Images(IIf(blnDutyCycleEnabled, 8, 7))
-            Me.mnuOffsetEnabled.Checked = blnDutyCycleEnabled
-            drpMnuMeasOffsets.Checked = mnuOffsetEnabled.Checked
-            Me.mnuMeasOffset.Checked = blnDutyCycleEnabled
+            Me.mnuDCEnabled.Checked = blnDutyCycleEnabled
+            drpMnuDCEnabled.Checked = mnuDCEnabled.Checked
+            Me.mnuMeasDC.Checked = blnDutyCycleEnabled
         Else
             'Toggle's enabling back on and off
             blnDutyCycleEnabled = Not blnDutyCycleEnabled
             btnDutyCycle.Image = imgIcons.Images(IIf(blnDutyCycleEnabled, 8, 7))
-            Me.mnuOffsetEnabled.Checked = blnDutyCycleEnabled
-            drpMnuMeasOffsets.Checked = mnuOffsetEnabled.Checked
-            Me.mnuMeasOffset.Checked = blnDutyCycleEnabled
+            Me.mnuDCEnabled.Checked = blnDutyCycleEnabled
+            drpMnuDCEnabled.Checked = mnuDCEnabled.Checked
+            Me.mnuMeasDC.Checked = blnDutyCycleEnabled
         End If
     End Sub
 
