@@ -447,6 +447,8 @@ Partial Public Class frmMain
                               .MajorTickInterval = 2.5
                         End Select
 
+                        .MinorTickIntervals = 5
+
                      Case 16 To 18
                         .NotationUnitPrefix = "P"
 
