@@ -3,10 +3,10 @@ Partial Public Class frmMeasurementLogger
     Implements IMeasSink
 
     Public Sub AddRefSource(ByVal source As IMeasSource) Implements IMeasSink.AddRefSource
+        If _refSnsr IsNot Nothing Then RemoveRefSource(_refSnsr)
         If (Not IsNothing(source)) Then
-            ' Every call adds another NewMeasData handler, so passing the same source twice
-            ' delivers each reading twice. Passing Nothing clears the field but leaves the earlier
-            ' source's handlers attached.
+            ' The earlier source's handlers are detached first, so each reading is delivered
+            ' once, and passing Nothing leaves no handlers attached.
             AddHandler source.NewMeasData, AddressOf NewMeasData
             _refSnsr = source
             If (TypeOf (source) Is frmMain) Then
@@ -44,10 +44,10 @@ Partial Public Class frmMeasurementLogger
     End Sub
 
     Public Sub AddMeasSource(ByVal source As IMeasSource) Implements IMeasSink.AddMeasSource
+        If _measSnsr IsNot Nothing Then RemoveMeasSource(_measSnsr)
         If (Not IsNothing(source)) Then
-            ' Every call adds another NewMeasData handler, so passing the same source twice
-            ' delivers each reading twice. Passing Nothing clears the field but leaves the earlier
-            ' source's handlers attached.
+            ' The earlier source's handlers are detached first, so each reading is delivered
+            ' once, and passing Nothing leaves no handlers attached.
             AddHandler source.NewMeasData, AddressOf NewMeasData
             _measSnsr = source
             If (TypeOf (source) Is frmMain) Then
@@ -132,9 +132,12 @@ Partial Public Class frmMeasurementLogger
 
     Public Function Sources() As Collection Implements IMeasSink.Sources
         Dim c As New Collection
-        ' Both sensors must be set here, because reading SN on Nothing throws. Collection.Add also
-        ' throws on a duplicate key, so two sensors with the same SN cannot both be returned.
-        c.Add(Item:=_refSnsr, Key:=_refSnsr.SN)
+        ' A missing reference sensor is left out, because reading SN on Nothing throws.
+        ' Collection.Add also throws on a duplicate key, so two sensors with the same SN cannot
+        ' both be returned.
+        If (Not IsNothing(_refSnsr)) Then
+            c.Add(Item:=_refSnsr, Key:=_refSnsr.SN)
+        End If
         c.Add(Item:=_measSnsr, Key:=_measSnsr.SN)
         Return c
     End Function
