@@ -67,6 +67,7 @@ Public Class frmPulseLogger
     End Sub
 
     Public Sub RemoveSource(ByVal source As IPulseMeasurementSource) Implements IPulseMeasurementSink.RemoveSource
+        RemoveHandler source.NewPulseData, AddressOf NewData
     End Sub
 
     Public Sub AddSource(ByVal source As IPulseMeasurementSource) Implements IPulseMeasurementSink.AddSource
@@ -306,6 +307,11 @@ Public Class frmPulseLogger
     Private Sub frmPulseLogger_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles Me.FormClosed
         ' Owners can poll IsClosed so they do not feed data into a closed form.
         _IsClodsed = True
+        If MS IsNot Nothing Then
+            For Each src As IPulseMeasurementSource In MS
+                RemoveSource(src)
+            Next
+        End If
     End Sub
 #End Region
 

@@ -269,8 +269,13 @@ Public Class WindowsTests
                          Try
                              CheckLogger(lg.lv, lg.cmdPause, lg.SaveToolStripButton, lg.CopyToolStripButton, lg.DeleteToolStripButton, lg.mnuCrest_dB, 3, Sub() Pump(300))
                              Assert.Equal({"222222", "1.000000"}, lg.lv.Items(0).SubItems.Cast(Of ListViewItem.ListViewSubItem).Skip(1).Take(2).Select(Function(c) c.Text))
-                         Finally
+                             ' A closed logger gets no more readings.
                              lg.Close()
+                             Dim rows As Integer = lg.lv.Items.Count
+                             Pump(500)
+                             Assert.Equal(rows, lg.lv.Items.Count)
+                         Finally
+                             If Not lg.IsClosed Then lg.Close()
                              m.mnuAvgPwr.PerformClick()
                          End Try
                          Pump(500)
