@@ -125,9 +125,9 @@ Public Class frmRespGraph
 				myPen = New Pen(Color.Red, CSng(multiplier))
 				g.DrawPath(myPen, pth)
 				myPen.Dispose()
-				pth.Dispose()
 			End If
 		End If
+		pth.Dispose()
 	End Sub
 
 	''' <summary>
@@ -142,8 +142,10 @@ Public Class frmRespGraph
 			grafx.Dispose()
 			grafx = Nothing
 		End If
-		grafx = context.Allocate(Me.CreateGraphics(),
-			New Rectangle(0, 0, Me.Width, Me.Height))
+		Using formGraphics As Graphics = Me.CreateGraphics()
+			grafx = context.Allocate(formGraphics,
+				New Rectangle(0, 0, Me.Width, Me.Height))
+		End Using
 
 		' Redraw
 		Me.Refresh()
@@ -272,5 +274,8 @@ Public Class frmRespGraph
 	Public Sub UnloadMe()
 		Me.Visible = False
 		MyBase.Dispose()
+		If (grafx IsNot Nothing) Then
+			grafx.Dispose()
+		End If
 	End Sub
 End Class
