@@ -284,6 +284,11 @@ Public Class frmBurstLogger
     End Sub
     Private Sub frmBurstLogger_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         _IsClodsed = True
+        If MS IsNot Nothing Then
+            For Each source As IBurstMeasurementSource In MS
+                RemoveHandler source.NewBurstData, AddressOf Me.NewBurstData
+            Next
+        End If
     End Sub
     Private Sub SaveToolStripButton_Click(sender As Object, e As EventArgs) Handles SaveToolStripButton.Click
         ' The toolbar buttons send synthetic key presses, so they share the same guards as the
