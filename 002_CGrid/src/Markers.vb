@@ -250,10 +250,10 @@ Public Class Markers
             Case MkrStates.OFF
                 Return (False)
             Case MkrStates.NORMAL
-                grid.GetGridBoundary(left, bottom, right, top)
+                grid.GetGridBoundary(left, top, right, bottom)
                 Return (Between(m_mkrs(idx).NormalMkr.X, left, right) And Between(m_mkrs(idx).NormalMkr.Y, bottom, top))
             Case MkrStates.DELTA
-                grid.GetGridBoundary(left, bottom, right, top)
+                grid.GetGridBoundary(left, top, right, bottom)
                 Return (Between(m_mkrs(idx).NormalMkr.X, left, right) And Between(m_mkrs(idx).NormalMkr.Y, bottom, top) And
                         Between(m_mkrs(idx).DeltaMkr.X, left, right) And Between(m_mkrs(idx).DeltaMkr.Y, bottom, top))
         End Select
@@ -338,7 +338,7 @@ Public Class Markers
         Dim lb As Integer, ub As Integer, mid As Integer
         Dim left As Single, bottom As Single, right As Single, top As Single
 
-        grid.GetGridBoundary(left, bottom, right, top)
+        grid.GetGridBoundary(left, top, right, bottom)
 
         lb = 0
         ub = (tr.Length - 1)

@@ -728,14 +728,14 @@ Public Class Trace
             If m_trace Is Nothing Then Exit Sub
 
             Dim rect As RectangleF = Nothing
-            Dim xmin, xmax, ymin, ymax As Single
+            Dim xmin, xmax, yTop, yBottom As Single
 
-            grid.GetGridBoundary(xmin, ymin, xmax, ymax)
+            grid.GetGridBoundary(xmin, yTop, xmax, yBottom)
 
             rect.X = xmin
-            rect.Y = ymin
+            rect.Y = yTop
             rect.Width = xmax - xmin
-            rect.Height = ymax - ymin
+            rect.Height = yBottom - yTop
 
             ' Clips to the grid boundary so trace, marker and gate drawing outside the grid is cut
             ' off.
@@ -782,13 +782,14 @@ Public Class Trace
          Dim first As Integer = -1
          Dim last As Integer = -1
 
-         Dim xmin, xmax, ymin, ymax As Single
+         Dim xmin, xmax, yTop, yBottom As Single
 
-         ' GridBoundary holds xmin, ymin, xmax, ymax in that order, matching GetGridBoundary.
+         ' GridBoundary holds left, top, right and bottom in that order, matching GetGridBoundary;
+         ' Y grows upward, so yTop is the larger.
          xmin = grid.GridBoundary(0)
          xmax = grid.GridBoundary(2)
-         ymin = grid.GridBoundary(1)
-         ymax = grid.GridBoundary(3)
+         yTop = grid.GridBoundary(1)
+         yBottom = grid.GridBoundary(3)
 
          For j As Integer = 0 To m_trace.GetUpperBound(0)
             If m_trace(j).X >= xmin Then
@@ -814,7 +815,7 @@ Public Class Trace
             For j As Integer = first To last
                ' We just need to limit the y values.  Everything else is fine
                gboundPts(i).X = m_trace(j).X
-               gboundPts(i).Y = CSng(IIf(m_trace(j).Y <= ymax, ymax, IIf(m_trace(j).Y >= ymin, ymin, m_trace(j).Y)))
+               gboundPts(i).Y = CSng(IIf(m_trace(j).Y <= yBottom, yBottom, IIf(m_trace(j).Y >= yTop, yTop, m_trace(j).Y)))
                i += 1
             Next j
             Return gboundPts
