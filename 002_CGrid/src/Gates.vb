@@ -433,7 +433,6 @@ Public Class Gates
             ' Restores the saved world transform so that later drawing on g is in grid coordinates
             ' again.
             g.Transform = curXfrm
-            curXfrm.Dispose() : curXfrm = Nothing
         ElseIf m_gates(idx).GateActv Then ' gate activated but null notation, draw a pointer of some sort at each end
             grid.GetGridBoundary(dLeft, dTop, dRight, dBottom)
             dleft2 = lclMin(m_gates(idx).SideA, m_gates(idx).SideB) : dRight2 = lclMax(m_gates(idx).SideA, m_gates(idx).SideB)
@@ -451,9 +450,8 @@ Public Class Gates
             g.DrawString(NO_NOTATION_TXT, fnt, br, ptFs(0))
             g.DrawString(NO_NOTATION_TXT, fnt, br, ptFs(1))
             g.Transform = curXfrm
-            curXfrm.Dispose() : curXfrm = Nothing
         End If
-        If (curXfrm IsNot Nothing) Then curXfrm.Dispose() : curXfrm = Nothing
+        curXfrm.Dispose()
     End Sub
 
     Private Sub DrawGate(idx As Int32, g As Drawing.Graphics, fnt As Font, br As Brush, grid As GridDefinition)
