@@ -541,11 +541,7 @@ Partial Public Class frmMain
                 SetupTriggerMenusButtons(TRIG_MODE.EXT_CONT)
             End If
         Else
-            If mnuTrgSingle.Checked Then
-                SetupTriggerMenusButtons(TRIG_MODE.INT_SNGL)
-            Else
-                SetupTriggerMenusButtons(TRIG_MODE.INT_CONT)
-            End If
+            mnuTrgInternal_Click(sender, e)
         End If
     End Sub
 
