@@ -186,6 +186,7 @@ namespace Dallaren_TestHarness
 				}
 				
 				lstPP_GetTrace.Items.Add("  Idx      Amp(dBm)");
+				sb.Clear();
 				for (int i = 0; i < trAry.GetLength(0); i++)
 				{
 					// Each row is a 6-wide index and a 12-wide amplitude with three decimals, e.g.

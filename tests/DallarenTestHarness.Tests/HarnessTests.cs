@@ -301,6 +301,9 @@ public class HarnessTests : IDisposable
             new[] { "lblPP_GetTraceAvgPower", "lblPP_GetTracePkPwr", "lblPP_GetTraceCrestFactor", "lblPP_GetTraceDC" }.Select(Text));
         Assert.Equal(1001, Get<ListBox>("lstPP_GetTrace").Items.Count);
         Assert.Equal("     0       0.000", Get<ListBox>("lstPP_GetTrace").Items[1]);
+        // a second copy of the same trace copies it once
+        Click("btnCopy");
+        Assert.Equal(1000, Clipboard.GetText().Split('\n').Length - 1);
         // a continuous sweep follows the input
         Set("checkBox1", true);
         Click("btnPP_GetTrace");
