@@ -290,7 +290,7 @@ Partial Public Class CDFDisplay
                 Dim myWidth = ((m_Trace(1).X - m_Trace(0).X) / 2)
                 Dim myFloor As Object = myWidth / 2
                 Dim yFloor As Object = 0.0001
-                For a As Integer = m_Trace.GetLowerBound(0) + 1 To m_Trace.GetUpperBound(0)
+                For a As Integer = m_Trace.GetLowerBound(0) + 1 To m_Trace.GetUpperBound(0) + 1
                     ' Each bar rises from 0.0001 percent up to log10(Y).
                     myRect(a) = New RectangleF(m_Trace(a - 1).X - myFloor, CType(Math.Log10(yFloor), Single), CType(myWidth, Single), -(Math.Log10(yFloor) - Math.Log10(m_Trace(a - 1).Y)))
                 Next

@@ -47,6 +47,19 @@ Public Class CDFDisplayTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub PowerDensity_DrawsTheLastPointsBar()
+        ' Only the last of six points rises above the 0.0001 % floor of the bars.
+        Dim tr(5) As PointF
+        For i As Integer = 0 To 5
+            tr(i) = New PointF(i, If(i = 5, 50.0F, 0.0001F))
+        Next
+        Using d As New CDFDisplay With {.Size = New Size(400, 300), .MaxPower = 20, .MinPower = 0,
+                .DisplayMode = CDFDisplay.DISPLAY_MODE.POWER_DENSITY, .Trace = tr, .TraceColor = Color.Red}
+            Assert.True(Count(d.Controls(0), Function(c) c.R > 60 And c.R > 2 * c.B And c.R > c.G) > 0)
+        End Using
+    End Sub
+
     Private Shared Function Count(c As Control, match As Func(Of Color, Boolean)) As Integer
         Dim n As Integer = 0
         Using bmp As New Bitmap(c.Width, c.Height)
