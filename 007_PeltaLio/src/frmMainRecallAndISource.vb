@@ -412,7 +412,7 @@ Partial Public Class frmMain
     ''' Resets both accumulators whenever either feature is on. When both are off, the click does
     ''' nothing.
     ''' </summary>
-    Private Sub btnResetMaxHoldExtAvg_Click(sender As Object, e As EventArgs) Handles btnResetMaxHoldExtAvg.Click, mnuPulseSetup.Click
+    Private Sub btnResetMaxHoldExtAvg_Click(sender As Object, e As EventArgs) Handles btnResetMaxHoldExtAvg.Click
         If mnuMaxHoldEnabled.Checked Or mnuExtAvgEnabled.Checked Then
             ResetMaxHold()
             ResetExtendedAverging()

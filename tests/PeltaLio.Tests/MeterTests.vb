@@ -102,6 +102,24 @@ Public Class MeterTests
     End Sub
 
     <Fact>
+    Public Sub MaxHold_KeepsThePeakUntilReset_PulseSetupLeavesIt()
+        program.OnUi(Sub()
+                         Dim m As frmMain = Meter(1)
+                         m.btnMeasurementMode.PerformClick()
+                         m.mnuMaxHoldEnabled.PerformClick()
+                         Until(Function() False, 1)
+                         Assert.Equal("Pk  0.000 dBm", m.mdsPk.DisplayText)
+                         File.WriteAllText(simFile, File.ReadAllText(simFile).Replace("power=0 ", "power=-6 "))
+                         Answering(Of dlgPulse)(Sub(d) Return, AddressOf m.mnuPulseSetup.PerformClick)
+                         Until(Function() False, 1)
+                         Assert.Equal("Pk  0.000 dBm", m.mdsPk.DisplayText)
+                         m.btnResetMaxHoldExtAvg.PerformClick()
+                         Assert.True(Until(Function() m.mdsPk.DisplayText = "Pk  -6.000 dBm"), m.mdsPk.DisplayText)
+                         m.mnuMaxHoldEnabled.PerformClick()
+                     End Sub)
+    End Sub
+
+    <Fact>
     Public Sub PassFail_ShowsTheVerdictOfALimitOnEitherSide()
         program.OnUi(Sub()
                          Dim m As frmMain = Meter(0)
