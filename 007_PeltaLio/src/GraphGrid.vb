@@ -290,15 +290,11 @@ Public Class GraphGrid
 		End Set
 	End Property
 
-	''' <summary>
-	''' Read as an Integer, the 0.05 default comes back as 0. The only Integer within 0..0.2 is 0,
-	''' so 0 is the only value the setter accepts.
-	''' </summary>
-	Public Property BorderGap As Integer
+	Public Property BorderGap As Double
 		Get
-			Return CInt(m_BorderGap)
+			Return m_BorderGap
 		End Get
-		Set(value As Integer)
+		Set(value As Double)
 			If (value >= BORDER_GAP_MIN And value <= BORDER_GAP_MAX) Then
 				m_BorderGap = value
 			End If
@@ -364,9 +360,9 @@ Public Class GraphGrid
 			Return m_LegendTitles
 		End Get
 		Set(value As String())
-			' DrawGrid indexes these arrays up to LegendCount - 1, so they must be at least that
-			' long.
-			If (value.GetUpperBound(0) < 5) Then
+			' DrawGrid indexes these arrays up to LegendCount - 1, and LegendCount may be up to 5,
+			' so they must hold at least five entries.
+			If (value.GetUpperBound(0) >= 4) Then
 				m_LegendTitles = value
 			End If
 		End Set
@@ -377,22 +373,20 @@ Public Class GraphGrid
 			Return m_LegendColors
 		End Get
 		Set(value As Color())
-			If (value.GetUpperBound(0) < 5) Then
+			If (value.GetUpperBound(0) >= 4) Then
 				m_LegendColors = value
 			End If
 		End Set
 	End Property
 
 	Public Sub SetLegendTitle(idx As Long, txt As String)
-		' Only indexes 1..4 pass this check, so entry 0 cannot be read or written through these
-		' methods.
-		If (idx > 0 And idx < 5) Then
+		If (idx >= 0 And idx < 5) Then
 			m_LegendTitles(CInt(idx)) = txt
 		End If
 	End Sub
 
 	Public Function GetLegendTitle(idx As Long) As String
-		If (idx > 0 And idx < 5) Then
+		If (idx >= 0 And idx < 5) Then
 			GetLegendTitle = m_LegendTitles(CInt(idx))
 		Else
 			GetLegendTitle = Nothing
@@ -400,13 +394,13 @@ Public Class GraphGrid
 	End Function
 
 	Public Sub SetLegendColor(idx As Long, col As Color)
-		If (idx > 0 And idx < 5) Then
+		If (idx >= 0 And idx < 5) Then
 			m_LegendColors(CInt(idx)) = col
 		End If
 	End Sub
 
 	Public Function GetLegendColor(idx As Long) As Color
-		If (idx > 0 And idx < 5) Then
+		If (idx >= 0 And idx < 5) Then
 			GetLegendColor = m_LegendColors(CInt(idx))
 		Else
 			GetLegendColor = Color.Black
@@ -486,7 +480,7 @@ Public Class GraphGrid
 
 		' draw the legend
 		height = g.MeasureString("A", m_UnitsFont).Height
-		If (m_LegendCount > 0) Then
+		If (m_LegendVisible And m_LegendCount > 0) Then
 			For i = 0 To m_LegendCount - 1
 				titleSize = g.MeasureString(" " & m_LegendTitles(CInt(i)), m_UnitsFont)
 				g.DrawString(" " & m_LegendTitles(CInt(i)), m_UnitsFont, sBrush, CSng(m_BorderGap * deviceSize.Width), CSng(2.0 * m_BorderGap * deviceSize.Height + titleSize.Height * i + 2))

@@ -302,11 +302,11 @@ Public Class LogGraphGrid
     ''' <summary>The percentage of the grid that is off limits to graphing like
     ''' a margin.
     ''' </summary>
-    Public Property BorderGap() As Integer
+    Public Property BorderGap() As Double
         Get
             Return m_BorderGap
         End Get
-        Set(ByVal Value As Integer)
+        Set(ByVal Value As Double)
             If Value >= BORDER_GAP_MIN And Value <= BORDER_GAP_MAX Then
                 'If the user set the value too high do not set the value.
                 m_BorderGap = Value
@@ -374,8 +374,8 @@ Public Class LogGraphGrid
             Return m_LegendTitles
         End Get
         Set(ByVal Value As String())
-            ' Arrays of up to five entries are accepted, and Value must not be Nothing.
-            If Value.GetUpperBound(0) < 5 Then
+            ' Arrays of at least five entries are accepted, and Value must not be Nothing.
+            If Value.GetUpperBound(0) >= 4 Then
                 m_LegendTitles = Value
             End If
         End Set
@@ -386,7 +386,7 @@ Public Class LogGraphGrid
             Return m_LegendColors
         End Get
         Set(ByVal Value As Color())
-            If Value.GetUpperBound(0) < 5 Then
+            If Value.GetUpperBound(0) >= 4 Then
                 m_LegendColors = Value
             End If
         End Set
@@ -497,7 +497,7 @@ Public Class LogGraphGrid
         ' LegendCount must not exceed the lengths of the title and colour arrays, or the loop
         ' indexes past them. Each row sits one text height below the last, starting 2 px under 2 *
         ' gap of the height, with a 12 px colour swatch after its text.
-        If Me.m_LegendCount > 0 Then
+        If Me.m_LegendVisible And Me.m_LegendCount > 0 Then
             For i = 0 To Me.m_LegendCount - 1
                 textSize = g.MeasureString(" " & Me.m_LegendTitles(i), Me.m_UnitsFont)
                 g.DrawString(" " & Me.m_LegendTitles(i), Me.m_UnitsFont, brush, Me.m_BorderGap * deviceSize.Width, 2 * Me.m_BorderGap * deviceSize.Height + textSize.Height * i + 2)

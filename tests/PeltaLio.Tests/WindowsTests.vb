@@ -99,6 +99,15 @@ Public Class WindowsTests
     End Sub
 
     <Fact>
+    Public Sub ResponseGraphGrid_RefusesLegendArraysShorterThanTheLegend()
+        Dim gg As New GraphGrid With {.LegendTitles = {"a", "b", "c"}, .LegendColor = {Drawing.Color.Red, Drawing.Color.Blue}, .LegendCount = 5}
+        Using bmp As New Drawing.Bitmap(400, 300), g As Drawing.Graphics = Drawing.Graphics.FromImage(bmp)
+            gg.DrawGrid(g, bmp.Size)
+        End Using
+        Assert.Equal(5, gg.LegendTitles.Length)
+    End Sub
+
+    <Fact>
     Public Sub SetFrequency_ShowsTheMetersFrequency_OkSendsTheNewOne()
         program.OnUi(Sub()
                          Dim m As frmMain = program.Meter(0)
